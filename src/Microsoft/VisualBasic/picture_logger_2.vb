@@ -1,0 +1,7 @@
+Imports TORTERIO
+Namespace Global.Microsoft.VisualBasic
+Namespace FileIO
+
+
+End Namespace
+End Namespace

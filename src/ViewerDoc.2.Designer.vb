@@ -1,0 +1,51 @@
+Partial Class ViewerDoc
+    Inherits WeifenLuo.WinFormsUI.Docking.DockContent
+
+    Friend WithEvents dwfMain As AxExpressViewerDll.AxCExpressViewerControl
+    Friend WithEvents toolTipDWF As System.Windows.Forms.ToolTip
+    Friend WithEvents timDWFRefresh As System.Windows.Forms.Timer
+    Friend WithEvents toolDraw As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbDrawSymbol As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDrawPoly As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDrawArea As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDrawAreaFilled As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDrawCircle As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDrawCircleFilled As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDrawText As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolContainer As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents toolModify As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbDeleteGItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbCopyGItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbMoveGItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolViewer As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbPan As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbZoom As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbZoomWnd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbZoomFit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolMeasure As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbMeaAngle As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbMeaPoly As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbMeaArea As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbMeaAreaFilled As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton7 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblProjectError As System.Windows.Forms.Label
+    Friend WithEvents lblContextFont As System.Windows.Forms.Label
+    Friend WithEvents lstViewLog As System.Windows.Forms.ListBox
+    Friend WithEvents tsbSelect As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDrawCommit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDrawAbort As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents hlpButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolDWFCommands As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents timMouseClickDelay As System.Windows.Forms.Timer
+    Friend WithEvents timViewerSelectorSetDelay As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsPrint As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbPrintSplit As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tsbPrint2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbPrintFitAuto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbPrintFitList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolRedraw As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbRedraw As System.Windows.Forms.ToolStripButton
+End Class
