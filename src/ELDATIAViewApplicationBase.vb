@@ -6,7 +6,7 @@ Public Class ELDATIAViewApplicationBase
     Inherits Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
 
 #Region "Fields"
-    Private m_SplashForm As ucSplash
+    Private m_SplashForm As FSplash
     Private m_ShowSplash As Boolean
     Private m_Loaded As Boolean = False
     Private m_OpenHandlers As New List(Of ApplicationServices.StartupNextInstanceEventArgs)
@@ -16,7 +16,7 @@ Public Class ELDATIAViewApplicationBase
     ''' <summary>
     ''' Access to the performed splashform
     ''' </summary>
-    Public ReadOnly Property SplashForm() As ucSplash
+    Public ReadOnly Property SplashForm() As FSplash
         Get
             Return m_SplashForm
         End Get
@@ -44,7 +44,7 @@ Public Class ELDATIAViewApplicationBase
         LogHandler.LogPerfInfo(GetType(ELDATIAViewApplicationBase), "ELDATIAViewApplicationBase", "base CreateMainform")
         If Me.m_ShowSplash Then
             'Splashform laden
-            Me.m_SplashForm = New ucSplash
+            Me.m_SplashForm = New FSplash
             Me.m_SplashForm.Show()
         End If
         Try

@@ -89,7 +89,7 @@ Public Class FLayerSettingEdit
 
     Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
         If Utilites.M_Utilities.CheckString(txtName.Text) Then
-            If Not m_OldLSName.ToUpper = txtName.Text Then
+            If Not m_OldLSName = txtName.Text Then
                 Call XMLStructure.LayerSettingsManager.RenameSetting(m_OldLSName, txtName.Text)
             End If
 
@@ -142,6 +142,12 @@ Public Class FLayerSettingEdit
     Private Sub splRKVVLayer_SplitterMoved(ByVal sender As Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles splRKVVLayer.SplitterMoved
         'hack to change focus and delete selection
         Call txtDummy.Focus()
+    End Sub
+
+    Private Sub cmdRefreshRLayers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, Button2.Click
+        lstRLayer.Items.Clear()
+        lstRLayer2.Items.Clear()
+        Call FillRLayerList()
     End Sub
 
 #End Region

@@ -66,9 +66,9 @@ Public Class FLayerSettingGroupEdit
             Exit Sub
         End If
 
-        ' Rename is called whenever the typed name differs from the old name in upper case, and it
-        ' always gets the name as loaded, so the group is looked up by its stored name.
-        If Me.m_OldLsgName.ToUpper <> Me.txtName.Text Then
+        ' Rename is called whenever the typed name differs from the old name, and it always gets
+        ' the name as loaded, so the group is looked up by its stored name.
+        If Me.m_OldLsgName <> Me.txtName.Text Then
             XMLStructure.LayerSettingsManager.RenameSettingGroup(Me.m_OldLsgName, Me.txtName.Text)
         End If
 

@@ -144,6 +144,9 @@ Partial Public Class FMainMDI
 
                         ' Event zum Laden des aktiven Projektes abonnieren
                         AddHandler pProjectDocWnd.LoadActiveProject, New ProjectDoc.LoadActiveProjectEventHandler(AddressOf RequestLoadProject)
+                        AddHandler pProjectDocWnd.LoadActiveProject, AddressOf ProjectDocLoadedProject
+                        AddHandler pProjectDocWnd.UnloadProject, AddressOf ProjectDocUnloadProject
+                        AddHandler pProjectDocWnd.RequestLoadThemes, AddressOf ProjectDocRequestLoadThemes
                     End Sub, GetType(FMainMDI), "ProjectDocWnd", "Create", True)
             End If
             Return pProjectDocWnd
@@ -271,6 +274,7 @@ Partial Public Class FMainMDI
                     Sub()
                         'Config-Dokumentenfenster erzeugen
                         pConfigDocWnd = New ConfigDoc()
+                        AddHandler pConfigDocWnd.ApplicationConfigurationChanged, AddressOf ConfigDocConfigurationChanged
                     End Sub, GetType(FMainMDI), "ConfigDocWnd", "Create", True)
             End If
             Return pConfigDocWnd
@@ -691,5 +695,27 @@ Partial Public Class FMainMDI
     End Sub
 
 #End Region 'Window Routines
+
+    Private Sub ProjectDocLoadedProject(sender As Object, e As EventArgs)
+        ' The Explorer's Load reads the start folder itself when it is first shown.
+        If ProjectFileTreeDocWnd.IsHandleCreated Then ProjectFileTreeDocWnd.ReLoadTree()
+    End Sub
+
+    Private Sub ProjectDocUnloadProject(sender As Object, e As EventArgs)
+        CheckXMLDocChanged()
+    End Sub
+
+    Private Sub ProjectDocRequestLoadThemes(sender As Object, e As EventArgs)
+        ThemeConfigDocWnd.LoadThemes()
+    End Sub
+
+    Private Sub ConfigDocConfigurationChanged(sender As Object, e As EventArgs)
+        Try
+            ProjectFileTreeDocWnd.InitProjectFileTree(My.Settings.us_TreeFilter_Pos, My.Settings.us_TreeFilter_Neg)
+            ViewerDocWnd.DrawGraphdoc(True, 10)
+        Catch ex As Exception
+            LogHandler.LogError(GetType(FMainMDI), ex.Message, ex)
+        End Try
+    End Sub
 
 End Class

@@ -182,7 +182,8 @@ Partial Public Class FMainMDI
 
 	Private Sub InitializeFormLayout()
 		'Read Properties
-		dockpanMain.ShowOnlyActiveDocumentCaption = PropertyService.Get("ELDATIAView.DockPanel.ShowOnlyActiveDocumentCaption", False)
+		' DockPanelSuite 3.1.1 has no DockPanel.ShowOnlyActiveDocumentCaption, so the setting is read but not applied.
+		Dim showOnlyActiveDocumentCaption As Boolean = PropertyService.Get("ELDATIAView.DockPanel.ShowOnlyActiveDocumentCaption", False)
 		Dim theme As New WeifenLuo.WinFormsUI.Docking.VS2015TORTERIOTheme
 		dockpanMain.Theme = theme
 		dockpanMain.ShowDocumentIcon = True
@@ -334,10 +335,11 @@ Partial Public Class FMainMDI
 
 			LogHandler.LogPerfInfo(GetType(FMainMDI), "ELDATIAViewApplicationBase", "Before Plandarstellungen initialize.")
 			ViewerDocWnd.tsPlanDarstellung.Visible = True
-			PlanDarstellungsManager.InitLayerSettings(ViewerDocWnd.tsPlanDarstellung, XMLProject.ActiveProject.DefaultDataSource)
+			PlanDarstellungsManager.InitLayerSettings(ViewerDocWnd.tsPlanDarstellung, XMLProject.ActiveProject?.DefaultDataSource)
 			LogHandler.LogPerfInfo(GetType(FMainMDI), "ELDATIAViewApplicationBase", "After Plandarstellungen initialize.")
 
             AddHandler TORTERIO.XMLStructure.LayerSettingsManager.RequestRedraw, AddressOf LayerSettingRequestRedraw
+            AddHandler PlanDarstellungsManager.RequestRedraw, AddressOf LayerSettingRequestRedraw
 
             AddHandler Application.Idle, AddressOf AppIdle
 

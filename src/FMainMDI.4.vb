@@ -78,12 +78,14 @@ Partial Public Class FMainMDI
 
   Private Sub ReadCmdLineArgs()
     Try
-      ' An odd count leaves the table empty. Arguments are read as key/value pairs: "a 1 b 2"
-      ' gives a=1 and b=2, and the first value wins for a repeated key.
-      If My.Application.CommandLineArgs.Count Mod 2 = 0 Then
-        For i As Integer = 0 To My.Application.CommandLineArgs.Count - 1 Step 2
-          If Not pCmdLineArgs.ContainsKey(My.Application.CommandLineArgs(i)) Then
-            pCmdLineArgs.Add(My.Application.CommandLineArgs(i), My.Application.CommandLineArgs(i + 1))
+      ' The single flags Main reads are skipped. An odd count of the rest leaves the table empty.
+      ' Arguments are read as key/value pairs: "a 1 b 2" gives a=1 and b=2, and the first value
+      ' wins for a repeated key.
+      Dim pArgs As List(Of String) = My.Application.CommandLineArgs.Where(Function(a) Not {"-nosplash", "-multiinstance", "-console", "-dpiaware"}.Contains(a.ToLower)).ToList()
+      If pArgs.Count Mod 2 = 0 Then
+        For i As Integer = 0 To pArgs.Count - 1 Step 2
+          If Not pCmdLineArgs.ContainsKey(pArgs(i)) Then
+            pCmdLineArgs.Add(pArgs(i), pArgs(i + 1))
           End If
         Next
       End If

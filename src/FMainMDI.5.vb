@@ -174,7 +174,7 @@ Partial Public Class FMainMDI
 
         If System.IO.Directory.Exists(cachePath) Then
 
-            For Each dir In Directory.GetDirectories(cachePath)
+            For Each dir As String In Directory.GetDirectories(cachePath)
 
                 Dim rLockFilePerDirectory As String = IO.Path.Combine(dir, "lockfile")
                 Dim blnDeleteFolder As Boolean = False

@@ -178,12 +178,11 @@ Partial Public Class FMainMDI
             Dim menuitems As New List(Of ToolStripMenuItem)
 
             For Each fName In files
-                ' The 16 characters after the last underscore must follow "yyyyddMMHHmmssff": 4
-                ' year, 2 day, 2 month, then hour, minute, second and hundredths at 2 each. Day
-                ' comes before month. A shorter or unparsable name throws, and the outer Catch
-                ' only logs it, so the whole list stays empty.
+                ' The 16 characters after the last underscore follow "yyyyMMddHHmmssff", as the
+                ' backups are named when written. A shorter or unparsable name throws, and the
+                ' outer Catch only logs it, so the whole list stays empty.
                 Dim timeString = fName.Substring(fName.LastIndexOf("_") + 1, 16)
-                Dim d = DateTime.ParseExact(timeString, "yyyyddMMHHmmssff", Threading.Thread.CurrentThread.CurrentCulture)
+                Dim d = DateTime.ParseExact(timeString, "yyyyMMddHHmmssff", Threading.Thread.CurrentThread.CurrentCulture)
 
                 Dim tsmi As New ToolStripMenuItem()
 

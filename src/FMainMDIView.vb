@@ -455,12 +455,12 @@ Partial Public Class FMainMDI
             File.Copy(templateFile, appDataFile)
           End If
           ' A template profile marked Fixed wins even when the local copy is newer. The local
-          ' file is renamed to "<name>.bak_" plus the local time as yyyyMMddHHmmss, and then the
+          ' file is renamed to "<name>.bak_" plus the local time as yyyyMMddHHmmssff, and then the
           ' template is copied over it. When both times are equal, neither this branch nor the
           ' one above runs.
           If templateFile.ToLower.EndsWith(".profile") AndAlso templateFileWriteTime < appDataFileWriteTime AndAlso ProfilesDoc.LoadProfileFromFile(templateFile).Fixed Then
             If File.Exists(appDataFile) Then
-              File.Move(appDataFile, String.Format("{0}.bak_{1:yyyyMMddHHmmss}", appDataFile, Now()))
+              File.Move(appDataFile, String.Format("{0}.bak_{1:yyyyMMddHHmmssff}", appDataFile, Now()))
             End If
             If Not Directory.Exists(Path.GetDirectoryName(appDataFile)) Then
               Directory.CreateDirectory(Path.GetDirectoryName(appDataFile))
@@ -576,8 +576,8 @@ Partial Public Class FMainMDI
     'Create database appender and register within config
     Dim appender As New log4net.Appender.AdoNetAppender()
 
-    ' text looked up (not to be localized)
-    appender.ConnectionType = "System.Data.SqlClient.SqlConnection, System.Data, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089"
+    ' The connection type of the project's data source (SqlClient on SQL Server).
+    appender.ConnectionType = ActiveProject.DefaultDataSource.Connection.GetType().AssemblyQualifiedName
 
     ' default bindcommandtext
     appender.CommandText = "INSERT INTO T_FM_ERRORLOG ([Date],[Thread],[Level],[Logger],[User],[Message],[Exception]) VALUES (@log_date,@thread, @log_level, @logger, @user, @message, @exception)"

@@ -126,7 +126,7 @@ Public Class FRepWiz
                 If XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.SelectedObjects.Count > 0 Then
                     optSelected.Enabled = True
                 Else
-                    optSelected.Enabled = True
+                    optSelected.Enabled = False
                 End If
 
                 Me.cmbTFPosition.SelectedIndex = 0
@@ -142,9 +142,13 @@ Public Class FRepWiz
     End Sub
 
 
-    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click, cmdBack.Click
         Me.pDoReport = False
         Me.Close()
+    End Sub
+
+    Private Sub cmdHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdHelp.Click
+        PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm")
     End Sub
 
     Private Sub cmdDotIt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDotIt.Click

@@ -112,6 +112,7 @@ Public Class FThemeReport
                 End If
 
             End If
+            RemoveHandler tstxtFilter.LostFocus, AddressOf FilterTextChanged
             AddHandler tstxtFilter.LostFocus, AddressOf FilterTextChanged
         Catch ex As Exception
 

@@ -129,9 +129,9 @@ Public Class PlanDarstellungsManager
       ' Above 500 no case matches and pds stays Nothing, so only the None entry is loaded.
       Select Case GroupLvl
         Case <= 100
-          pds = DBLayerPlanDarstellung.SelectPlanDarstellungen(XMLProject.ActiveProject.DefaultDataSource, -1)
+          pds = DBLayerPlanDarstellung.SelectPlanDarstellungen(m_ds, -1)
         Case <= 500
-          pds = DBLayerPlanDarstellung.SelectPlanDarstellungen(XMLProject.ActiveProject.DefaultDataSource, TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser.ID)
+          pds = DBLayerPlanDarstellung.SelectPlanDarstellungen(m_ds, TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser.ID)
       End Select
 
       If pds IsNot Nothing Then
@@ -363,7 +363,7 @@ Public Class PlanDarstellungsManager
       m_ToolStrip.ResumeLayout()
     Catch ex As Exception
       If m_ToolStrip IsNot Nothing Then
-        m_ToolStrip.SuspendLayout()
+        m_ToolStrip.ResumeLayout()
       End If
     End Try
 
@@ -613,7 +613,7 @@ Public Class PlanDarstellungsManager
     If LayerSettingsManager.LayerSettings IsNot Nothing Then
       For Each singleSetting As LayerSetting In LayerSettingsManager.LayerSettings.Values
         If singleSetting.Status = LayerSettingStatusEnum.Show Then
-          planDarstellung.ActiveLayerSettings.Add(singleSetting.Name)
+          planDarstellung.ActiveLayerSettings.Add(singleSetting.RealKey)
         End If
       Next
     End If

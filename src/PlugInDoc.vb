@@ -185,7 +185,7 @@ Public Class PlugInDoc
             txtPlugInDesc.Enabled = True
             chkLoadPlugIn.Enabled = True
             txtPlugInDesc.Text = CType(e.Node.Tag, PlugInContainer).PlugInDescription
-            chkLoadPlugIn.Checked = CBool(IIf(My.Settings.ss_PlugInStartUp.Contains(e.Node.Name & ";"), True, False))
+            chkLoadPlugIn.Checked = CBool(IIf(My.Settings.ss_PlugInStartUp.Contains(CType(e.Node.Tag, PlugInContainer).PlugInAssembly.FullName & ";"), True, False))
 
             lblPlugVersion.Text = CType(e.Node.Tag, PlugInContainer).PlugInAssembly.GetName.Version.ToString(3)
 
@@ -215,7 +215,7 @@ Public Class PlugInDoc
             txtPlugInDesc.Enabled = True
             chkLoadPlugIn.Enabled = True
             txtPlugInDesc.Text = CType(e.Node.Tag, PlugInContainer).PlugInDescription
-            chkLoadPlugIn.Checked = CBool(IIf(My.Settings.ss_PlugInStartUp.Contains(e.Node.Name & ";"), True, False))
+            chkLoadPlugIn.Checked = CBool(IIf(My.Settings.ss_PlugInStartUp.Contains(CType(e.Node.Tag, PlugInContainer).PlugInAssembly.FullName & ";"), True, False))
 
             lblPlugVersion.Text = CType(e.Node.Tag, PlugInContainer).PlugInAssembly.GetName.Version.ToString(3)
 

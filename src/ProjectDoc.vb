@@ -635,7 +635,7 @@ Public Class ProjectDoc : Inherits DockContent
                     If MsgBox(Localization.ResourceManager.Instance.GetResource("TORTERIO.ProjectDoc.MessageTextError$cmnuProjectTree_ItemClicked_6"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$cmnuProjectTree_ItemClicked_6_TITLE")) = vbYes Then
                         Dim SelProjNext As Boolean = False
                         'Projekt
-                        If trvProjects.SelectedNode.Name = XMLProject.ActiveProject.Name Then 'Wenn aktives Projekt
+                        If XMLProject.ActiveProject IsNot Nothing AndAlso trvProjects.SelectedNode.Name = XMLProject.ActiveProject.Name Then 'Wenn aktives Projekt
                             MsgBox(Localization.ResourceManager.Instance.GetResource("TORTERIO.ProjectDoc.MessageTextError$cmnuProjectTree_ItemClicked_7"), MsgBoxStyle.Information, Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$cmnuProjectTree_ItemClicked_7_TITLE"))
 
                             RaiseEvent UnloadProject(Me, New EventArgs)

@@ -111,17 +111,6 @@ Partial Public Class ViewerDoc
             m_Viewer = ifcViewer
         End Sub
 
-        Public ReadOnly Property ShowSpaces As Boolean Implements IIfcViewer.ShowSpaces
-            Get
-                Dim spaceType As Type = GetType(Xbim.Ifc4.ProductExtension.IfcSpace)
-                Return m_Viewer.DrawingControl3DInstance.ExcludedTypes.Contains(spaceType)
-            End Get
-        End Property
-
-        Public Event ModelLoaded As EventHandler Implements IIfcViewer.ModelLoaded
-
-        Public Event SelectionChanged As EventHandler Implements IIfcViewer.SelectionChanged
-
         Private m_SnapToCameraPoints As Boolean = True
         Public Cameras As List(Of ISHGBase)
         Private m_CurrentCamera As ISHGBase

@@ -27,7 +27,11 @@ Partial Public Class ViewerDoc
     Partial Private Class IfcViewerInterop
         Implements TORTERIO2DEngine.TORTERIOIfc.IIfcViewer
 
-        Public WriteOnly Property ShowSpaces As Boolean Implements TORTERIOIfc.IIfcViewer.ShowSpaces
+        Public Property ShowSpaces As Boolean Implements TORTERIOIfc.IIfcViewer.ShowSpaces
+            Get
+                Dim spaceType As Type = GetType(Xbim.Ifc4.ProductExtension.IfcSpace)
+                Return Not m_Viewer.DrawingControl3DInstance.ExcludedTypes.Contains(spaceType)
+            End Get
             Set(value As Boolean)
                 ' Both schema variants are listed because a loaded model can be IFC4 or IFC2x3.
                 Dim type1 = GetType(Xbim.Ifc4.ProductExtension.IfcSpace)
@@ -409,17 +413,17 @@ Partial Public Class ViewerDoc
             If Me.m_SyncSelection AndAlso Not m_IgnoreSyncSelection AndAlso m_SelectedElements.Count > 0 Then
                 Dim selectedElement As TORTERIO.TORTERIO2DEngine.TORTERIOIfc.TORTERIOIfcElement = m_SelectedElements(0)
                 If selectedElement.ELDATIAId <> String.Empty Then
-                    PlugInManager.Instance.ZoomOnElement(String.Empty, selectedElement.ELDATIAId, String.Empty, String.Empty)
+                    PlugInLib.PlugInManager.Instance.ZoomOnElement(String.Empty, selectedElement.ELDATIAId, String.Empty, String.Empty)
                     Return
                 ElseIf selectedElement.HID <> String.Empty Then
-                    PlugInManager.Instance.ZoomOnElement(String.Empty, String.Empty, selectedElement.HID, String.Empty)
+                    PlugInLib.PlugInManager.Instance.ZoomOnElement(String.Empty, String.Empty, selectedElement.HID, String.Empty)
                     Return
                 Else
                     For Each Gbase As TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase In TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
                         Dim n As TORTERIOGraphNode = DirectCast(Gbase.AttachedObjects, TORTERIOGraphNode)
                         If n IsNot Nothing AndAlso n.ThemeFieldValColl IsNot Nothing AndAlso n.ThemeFieldValColl.ContainsKey("GLOBALID") Then
                             If n.ThemeFieldValColl("GLOBALID") = selectedElement.GlobalId Then
-                                PlugInManager.Instance.ZoomOnElement(Gbase)
+                                PlugInLib.PlugInManager.Instance.ZoomOnElement(Gbase)
                                 Return
                             End If
                         End If

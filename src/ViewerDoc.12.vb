@@ -94,6 +94,14 @@ Partial Public Class ViewerDoc
             End If
             Return result
         End Function
+        ''' <summary>
+        ''' The bounding box of the element's geometry in the viewer's model placement.
+        ''' </summary>
+        Private Function GetBoundingBox(element As TORTERIOIfcElement) As Object
+            Dim modelPosition = m_Viewer.DrawingControl3DInstance.ModelPositions(m_Viewer.Model.Model)
+            Return WpfMeshGeometry3D.GetGeometry(element.IfcXBimElement, modelPosition.Transform, Nothing).GetBounds()
+        End Function
+
         Public Event ViewportCameraChanged As EventHandler Implements TORTERIOIfc.IIfcViewer.ViewportCameraChanged
 
 

@@ -40,7 +40,6 @@ Partial Public Class ViewerDoc
     Private WM_MBUTTONUP As Integer = CInt(Val("&H0208"))
     Private WM_MBUTTONDBLCLK As Integer = CInt(Val("&H0209"))
     Private pIFC_IgnoreSelectionChanged As Boolean = False
-    Private pIFC_SelectionTimer As New System.Windows.Forms.Timer
 
 #Region " Properties "
 

@@ -23,7 +23,7 @@ Partial Public Class ViewerDoc
                 tComputeItem = 1
             End Try
 
-            For Each command As ECompositeViewer.IAdCommand In AdComm
+            For Each command As AdCommon.IAdCommand In AdComm
                 Select Case AdComm.ItemName(tComputeItem)
                     Case String.Empty
                     ' The viewer's own toolbars, bands and panels are hidden. RIBBONBAR is also

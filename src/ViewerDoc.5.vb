@@ -8,7 +8,6 @@ Imports TORTERIO.TORTERIO2DEngine.Math.Math
 Partial Public Class ViewerDoc
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent
 
-    Private Property pDeselectMode As Boolean
 
 #Region "Handles Viewer Events"
 
@@ -305,7 +304,7 @@ Partial Public Class ViewerDoc
             End If
 
             Dim SingleText As IEnumerable(Of ISHGBase) = From elem As ISHGBase In .GraphObjects _
-                        Where elem.Equals(GetType(ISHGText))
+                        Where TypeOf elem Is ISHGText
 
             If SingleText IsNot Nothing AndAlso SingleText.Count > 0 Then
 

@@ -22,6 +22,10 @@ Partial Public Class ViewerDoc
         Try
             ' Taken before shutdown and copying, so the recorded load time includes both.
             pDrawingOpenTime = DateTime.Now
+            If Add2BackNav AndAlso Not String.IsNullOrEmpty(pSourcePath) AndAlso pSourcePath <> Path Then
+                pBackLinks.Insert(0, pSourcePath)
+                tsbNavBack.Enabled = True
+            End If
             ' The 2D engine is suspended while the drawing changes. StartUp2DEngine resumes it
             ' once loading has ended.
             ShutDown2DEngine()
@@ -186,7 +190,12 @@ Partial Public Class ViewerDoc
         ' Measured before the events and engine startup run, so those are excluded here. The trace
         ' log below measures again and includes them.
         pLastDwfLoadLoadDuration = (DateTime.Now - pDrawingOpenTime)
-        Call IFC_OnEndLoadDrawing(pSourcePath, False)
+        Try
+            Call IFC_OnEndLoadDrawing(pSourcePath, False)
+        Catch ex As Exception
+            ' The IFC pane needs WPF, which not every runtime can load; the 2D plan still opens.
+            LogHandler.LogError(GetType(ViewerDoc), "IFC pane not available.", ex)
+        End Try
         RaiseEvent OnEndLoadDrawing(Me, New EventArgs)
         StartUp2DEngine()
         pItemLoading = False
@@ -226,6 +235,7 @@ Partial Public Class ViewerDoc
                 TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.AddEventHandler(System.Guid.NewGuid.ToString, New TORTERIO2DEngine.TORTERIODocuments.ISHGDocument.DisplayScaleChanged(AddressOf OnDisplayScaleChanged))
 
                 TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.AddEventHandler(System.Guid.NewGuid.ToString, New TORTERIO2DEngine.TORTERIODocuments.ISHGDocument.SelectionChanged(AddressOf IFC_OnXmlDocSelectedElementChanged))
+                TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.AddEventHandler(System.Guid.NewGuid.ToString, New TORTERIO2DEngine.TORTERIODocuments.ISHGDocument.SelectionChanged(AddressOf SelectionChanged))
                 ReadViewerCoords()
             End If
         End If
@@ -428,6 +438,7 @@ Partial Public Class ViewerDoc
                 ' of each load counts once and later SHEET events for the same path are ignored.
                 If pLastDrawing <> Me.pSourcePath Then
                     pLastDrawing = pSourcePath
+                    Me.BeginInvoke(New FormCrossThreadDelegate(AddressOf Me.EndLoadDrawingHanlder))
                     If Me.dwfMain.InvokeRequired Then
 
                     Else

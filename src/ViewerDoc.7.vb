@@ -123,7 +123,7 @@ Partial Public Class ViewerDoc
                         ' The stored path is uppercased so the %APPPATH% placeholder matches
                         ' however it is cased, then doubled backslashes are collapsed. For
                         ' example, "%AppPath%\\sym.png" becomes AppDataPath & "\SYM.PNG".
-                        Dim img As Image = Image.FromFile(My.Settings.us_StdSymbol.ToUpper.Replace("%APPPATH%", PlugInManager.AppDataPath).Replace("\\", "\"))
+                        Dim img As Image = Image.FromFile(My.Settings.us_StdSymbol.ToUpper.Replace("%APPPATH%", PlugInLib.PlugInManager.AppDataPath).Replace("\\", "\"))
                         XMLDoc.CurrentXMLDoc.GraphDoc.ExcecuteCmd(ISHGDocument.DrawCommands.Symbol, img)
                     Catch ex As Exception
                         ' If the symbol image cannot be loaded, an error is shown and no draw

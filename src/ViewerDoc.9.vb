@@ -2,7 +2,6 @@ Imports TORTERIO.TORTERIO2DEngine
 Imports TORTERIO.XMLStructure
 Imports TORTERIO.TORTERIOGeometrics
 Imports TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects
-Imports System.Xml
 Imports System.Drawing.Printing
 Imports TORTERIO.Localization
 Imports System.Text.RegularExpressions
@@ -180,7 +179,7 @@ Partial Public Class ViewerDoc
     End Sub
 
     Private Sub hlpButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles hlpButton.Click
-        PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm::/grafik.chm::/grafik.htm#GrafikUeberschrift")
+        PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm::/grafik.chm::/grafik.htm#GrafikUeberschrift")
     End Sub
 
     Private Sub toolTipDWF_Draw(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawToolTipEventArgs) Handles toolTipDWF.Draw
@@ -567,7 +566,7 @@ Partial Public Class ViewerDoc
 
 #Region "IFC"
 
-    Private WithEvents pIFC_SelectionTimer As System.Windows.Forms.Timer
+    Private WithEvents pIFC_SelectionTimer As New System.Windows.Forms.Timer
 
     ''' <summary>
     ''' Initialisiert den Button und die Event, wenn der Viewer in der UI aktiviert wurde.
@@ -664,6 +663,15 @@ Partial Public Class ViewerDoc
 
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' When the IFC model is loaded, its spatial hierarchy is read and the interop reports the
+    ''' model as loaded.
+    ''' </summary>
+    Private Sub OnIfcLoadCompleted(sender As Object, e As EventArgs)
+        If pIFCViewer.Model IsNot Nothing Then BuildSpatialHierachy(pIFCViewer.Model)
+        If pIfcViewerInterop IsNot Nothing Then pIfcViewerInterop.RaiseModelLoadedEvent()
     End Sub
 
     Private Sub BuildSpatialHierachy(store As IfcStore)

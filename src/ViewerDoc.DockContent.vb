@@ -100,13 +100,6 @@ Partial Public Class ViewerDoc
         SelectAllNeighbors = 5
     End Enum
 
-    Private Structure SetViewInfo
-        Public inLeft As Double
-        Public inRight As Double
-        Public inBottom As Double
-        Public inTop As Double
-        Public inCoorSpace As Integer
-    End Structure
 
 #End Region
 

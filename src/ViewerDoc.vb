@@ -19,11 +19,10 @@ Partial Public Class ViewerDoc
     'OnEndLoadDrawing Event
     Public Event OnEndLoadDrawing As OnEndLoadDrawingEventHandler
     ''' <summary>
-    ''' Declared Private, so only code in this class can raise or handle this event and the next
-    ''' one.
+    ''' Raised when the viewer's context menu is built and when one of its items is clicked.
     ''' </summary>
-    Private Event ViewerContextMenuCreated As ViewerContextMenuCreatedEventHandler
-    Private Event ViewerContextMenuClicked As ViewerContextMenuClickedEventHandler
+    Public Event ViewerContextMenuCreated As ViewerContextMenuCreatedEventHandler
+    Public Event ViewerContextMenuClicked As ViewerContextMenuClickedEventHandler
 
     'SaveXML Event
     Public Event SaveXML As SaveXMLEventHandler
