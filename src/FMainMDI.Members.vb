@@ -112,18 +112,12 @@ Partial Public Class FMainMDI
     End Sub
 
     ''' <summary>
-    ''' Offers to save the project list when it differs from AppData\Projects\Projects.xml.
+    ''' Offers to save the project list to AppData\Projects\Projects.xml when it changed.
     ''' </summary>
     Private Sub CheckProjectChanged()
         Try
-            If XMLProject.XMLProjects Is Nothing Then Return
-            Dim projectsFile As String = Path.Combine(PlugInManager.AppDataPath, "Projects", "Projects.xml")
-            Dim currentFile As String = Path.Combine(PlugInManager.AppTempPath, "Projects.current.xml")
-            XMLProject.SaveProjects(currentFile)
-            Dim changed As Boolean = Not File.Exists(projectsFile) OrElse File.ReadAllText(projectsFile) <> File.ReadAllText(currentFile)
-            File.Delete(currentFile)
-            If changed AndAlso MsgBox(Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageText$CheckProjectChanged"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$CheckProjectChanged_TITLE")) = MsgBoxResult.Yes Then
-                XMLProject.SaveProjects(projectsFile)
+            If XMLProject.Changed AndAlso MsgBox(Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageText$CheckProjectChanged"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$CheckProjectChanged_TITLE")) = MsgBoxResult.Yes Then
+                XMLProject.SaveProjects(Path.Combine(PlugInManager.AppDataPath, "Projects", "Projects.xml"))
             End If
         Catch ex As Exception
             LogHandler.ShowError(GetType(FMainMDI), Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$CheckProjectChanged"), Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$CheckProjectChanged_TITLE"), ex)

@@ -1,9 +1,14 @@
 #!/usr/bin/env bash
 # Builds the program, the stand-in plug-in and the tests, then runs the tests under Mono and Xvfb.
+# The tests get an AppData folder of their own (XDG_CONFIG_HOME) and run from the test output
+# folder, which also holds the plugins folder.
 set -euo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 dotnet build stubs/PlugIn/StandInPlugIn.vbproj
 dotnet build tests/TORTERIO.Tests/TORTERIO.Tests.vbproj
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
-xvfb-run -a mono --debug "$runner" tests/TORTERIO.Tests/bin/Debug/TORTERIO.Tests.dll -noshadow -parallel none
+out=tests/TORTERIO.Tests/bin/Debug
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$out/"
+rm -rf "$out/plugins" && cp -r src/bin/Debug/plugins "$out/plugins"
+export XDG_CONFIG_HOME=$(mktemp -d)
+timeout 1800 xvfb-run -a mono --debug "$out/xunit.console.exe" "$out/TORTERIO.Tests.dll" -noshadow -parallel none "$@"

@@ -146,9 +146,26 @@ Namespace XMLStructure
                 pActiveProject = activePrj
             End If
             pActiveGroup = If(CStr(root.Attribute("ActiveGroup")), If(activePrj?.GroupName, ""))
+            pSavedState = ProjectsXml().ToString()
         End Sub
 
+        Private Shared pSavedState As String
+
+        ''' <summary>True when the project list differs from what was last loaded or saved.</summary>
+        Public Shared ReadOnly Property Changed As Boolean
+            Get
+                Return pSavedState IsNot Nothing AndAlso ProjectsXml().ToString() <> pSavedState
+            End Get
+        End Property
+
         Public Shared Sub SaveProjects(fileName As String)
+            Dim root As XElement = ProjectsXml()
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(fileName)))
+            Call New XDocument(root).Save(fileName)
+            pSavedState = root.ToString()
+        End Sub
+
+        Private Shared Function ProjectsXml() As XElement
             Dim root As New XElement("Projects", New XAttribute("ActiveGroup", pActiveGroup))
             If pGroups IsNot Nothing Then
                 For Each g As XMLProjectGroup In pGroups
@@ -167,9 +184,8 @@ Namespace XMLStructure
                     root.Add(el)
                 Next
             End If
-            Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(fileName)))
-            Call New XDocument(root).Save(fileName)
-        End Sub
+            Return root
+        End Function
 
         ''' <summary>Adds a new project by name, or a project object; False when the name already exists.</summary>
         Public Shared Function AddProject(project As Object) As Boolean
