@@ -522,7 +522,8 @@ Partial Public Class FMainMDI
             ' Only floating windows are moved. Hidden, auto-hide and side-docked panels keep their
             ' state.
             If pDockContent.DockState = DockState.Float Then
-                pDockContent.DockState = DockState.Document
+                ' Tool windows may not become documents (DockPanelSuite throws "The dock state is invalid"): they go back to their last docked place.
+                If pDockContent.IsDockStateValid(DockState.Document) Then pDockContent.DockState = DockState.Document Else pDockContent.IsFloat = False
             End If
         Next
     End Sub
@@ -538,7 +539,8 @@ Partial Public Class FMainMDI
             IsFullScreen = Not IsFullScreen
 
             '----- Menus und Toolbars ein- bzw. ausblneden
-            EinAusblendenMenusToolbars(IsFullScreen)
+            ' Full screen hides menu, tool panels and status strip (the flag was passed uninverted, so the first click hid nothing).
+            EinAusblendenMenusToolbars(Not IsFullScreen)
         Catch ex As Exception
             ' Errors are reported through LogHandler with localized text and are not rethrown.
             LogHandler.ShowError(GetType(FMainMDI), ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.ToolStripMenuItem$VollbildToolStripMenuItem"), ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$ERROR_TITLE_1"), ex)

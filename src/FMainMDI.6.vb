@@ -518,7 +518,7 @@ Partial Public Class FMainMDI
         CType(sender, Form).Dispose()
     End Sub
 
-    Private Sub dockpanMain_ActiveContentChanged(sender As Object, e As EventArgs)
+    Private Sub dockpanMain_ActiveContentChanged(sender As Object, e As EventArgs) Handles dockpanMain.ActiveContentChanged
         If TypeOf dockpanMain.ActiveContent Is FDockContentTemplate Then
             Dim Fdock As FDockContentTemplate = CType(dockpanMain.ActiveContent, FDockContentTemplate)
             Dim Cont As PlugInContainer = Fdock.PlugIn

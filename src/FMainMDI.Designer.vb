@@ -274,6 +274,7 @@ Partial Class FMainMDI
         '
         Me.VollbildToolStripMenuItem.Name = "VollbildToolStripMenuItem"
         Me.VollbildToolStripMenuItem.Text = "Vollbild"
+        Me.VollbildToolStripMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F11
         '
         'ToolStripSeparator11
         '

@@ -102,7 +102,7 @@ Partial Public Class FMainMDI
     Private Sub CheckXMLDocChanged()
         Try
             If XMLDoc.CurrentXMLDoc IsNot Nothing AndAlso XMLDoc.CurrentXMLDoc.Changed Then
-                If MsgBox(Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageText$CheckXMLDocChanged"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$CheckXMLDocChanged_TITLE")) = MsgBoxResult.Yes Then
+                If MsgBox(Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$CheckXMLDocChanged"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$CheckXMLDocChanged_TITLE")) = MsgBoxResult.Yes Then
                     XMLDoc.CurrentXMLDoc.Save()
                 End If
             End If
@@ -116,13 +116,33 @@ Partial Public Class FMainMDI
     ''' </summary>
     Private Sub CheckProjectChanged()
         Try
-            If XMLProject.Changed AndAlso MsgBox(Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageText$CheckProjectChanged"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$CheckProjectChanged_TITLE")) = MsgBoxResult.Yes Then
+            If XMLProject.Changed AndAlso MsgBox(Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$CheckProjectChanged"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$CheckProjectChanged_TITLE")) = MsgBoxResult.Yes Then
                 XMLProject.SaveProjects(Path.Combine(PlugInManager.AppDataPath, "Projects", "Projects.xml"))
             End If
         Catch ex As Exception
             LogHandler.ShowError(GetType(FMainMDI), Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$CheckProjectChanged"), Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$CheckProjectChanged_TITLE"), ex)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Binds the log mail's CreateObject line. Mono has no COM class registry ("Cannot create ActiveX component"), so a
+    ''' ProgId it cannot create is looked for as a loaded class marked with that ProgId.
+    ''' </summary>
+    Private Shared Function CreateObject(ByVal progId As String) As Object
+        Try
+            Return Interaction.CreateObject(progId)
+        Catch ex As Exception
+            For Each asm In AppDomain.CurrentDomain.GetAssemblies().Where(Function(a) Not a.IsDynamic)
+                Dim t As Type = Nothing
+                Try
+                    t = asm.GetExportedTypes().FirstOrDefault(Function(x) x.GetCustomAttributes(GetType(Runtime.InteropServices.ProgIdAttribute), False).Cast(Of Runtime.InteropServices.ProgIdAttribute)().Any(Function(a) a.Value = progId))
+                Catch
+                End Try
+                If t IsNot Nothing Then Return Activator.CreateInstance(t)
+            Next
+            Throw
+        End Try
+    End Function
 
     ''' <summary>
     ''' Node values are read-only for users whose "SecurityLevel" group level is above 500 (a

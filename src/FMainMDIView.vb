@@ -172,7 +172,8 @@ Partial Public Class FMainMDI
 
         ' The cursor is reset so the modal selector does not show a wait cursor.
         Me.Cursor = Cursors.Default
-        If dlg.ShowDialog(Me) Then
+        ' Cancel (2) also converts to True, which opened the preselected row instead of the -project/active project.
+        If dlg.ShowDialog(Me) = DialogResult.OK Then
           ' A selection from the dialog takes precedence, and any "-project" switch is then
           ' ignored.
           ProjectDocWnd.InitializeProjects(dlg.SelectedProject)

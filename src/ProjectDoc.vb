@@ -339,8 +339,9 @@ Public Class ProjectDoc : Inherits DockContent
     ''' When the group cannot be changed, the text is set back to the active group under pDropEvent,
     ''' so the handler does not run again.
     ''' </summary>
-    Private Sub cmbProjGroups_TextChanged(sender As Object, e As EventArgs) Handles cmbProjGroups.TextChanged
-        If Not pDropEvent Then
+    Private Sub cmbProjGroups_TextChanged(sender As Object, e As EventArgs) Handles cmbProjGroups.TextChanged, cmbProjGroups.SelectedIndexChanged
+        ' Mono raises no TextChanged for a selection in a DropDownList, .NET raises both events.
+        If Not pDropEvent AndAlso cmbProjGroups.Text <> XMLProject.ActiveProjectGroup Then
             If ChangeProjectGroup(cmbProjGroups.Text) Then
                 FillProjectCombo(True)
             Else
@@ -543,7 +544,8 @@ Public Class ProjectDoc : Inherits DockContent
         If sDevice = Me.mnuNewProjectGroup.Name Then 'neue Projektgruppe
             Dim sGroupName As String = InputBox("Bitte einen Namen für die Projektgruppen angeben", "Projektverwaltung")
 
-            If M_Utilities.CheckString(sGroupName) Then
+            ' An existing group name is refused like an invalid one; the tree and combo would list it twice.
+            If M_Utilities.CheckString(sGroupName) AndAlso (XMLProject.XMLProjectGroups Is Nothing OrElse Not XMLProject.XMLProjectGroups.ContainsKey(sGroupName)) Then
                 XMLProject.AddProjectGroup(sGroupName)
                 Dim newProjectGroup As XMLProjectGroup = DirectCast(XMLProject.XMLProjectGroups(sGroupName), XMLProjectGroup)
                 Dim NodeProjektgruppe As TreeNode = trvProjects.Nodes.Add(sGroupName, sGroupName)

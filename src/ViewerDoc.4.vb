@@ -78,6 +78,8 @@ Partial Public Class ViewerDoc
                 ' The old buffer is dropped on every resize. A new one is allocated only in Normal
                 ' window state, so otherwise BufGfx stays Nothing.
                 XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.BufGfx = Nothing
+                ' Mono clips a CreateGraphics surface to the size it was made with: the next draw makes a new one.
+                XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.Graph = Nothing
                 If Me.WindowState = FormWindowState.Normal Then
                     UpdateBufGfx()
                 End If
@@ -91,8 +93,19 @@ Partial Public Class ViewerDoc
 
         lblProjectError.Location = New Point(toolContainer.ContentPanel.Width / 2 - lblProjectError.Width / 2,
                                              toolContainer.ContentPanel.Height / 2)
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then LayoutToolStripsInRow()
 
+    End Sub
 
+    ''' <summary>Mono's ToolStripPanel overlaps the designer's strips and hides a second row: each panel shows its visible strips side by side.</summary>
+    Private Sub LayoutToolStripsInRow()
+        For Each panel In {toolContainer.TopToolStripPanel, toolContainer.BottomToolStripPanel}
+            Dim x = 0
+            For Each ts In panel.Controls.OfType(Of ToolStrip)().Where(Function(t) t.Visible).ToList()
+                ts.Location = New Point(x, 0)
+                x += ts.Width
+            Next
+        Next
     End Sub
 
     Private Sub ViewerDoc_ResizeBegin(sender As Object, e As EventArgs) _

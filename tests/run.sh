@@ -11,4 +11,6 @@ out=tests/TORTERIO.Tests/bin/Debug
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$out/"
 rm -rf "$out/plugins" && cp -r src/bin/Debug/plugins "$out/plugins"
 export XDG_CONFIG_HOME=$(mktemp -d)
+# My.Settings (user.config) goes to XDG_DATA_HOME under Mono: keep it per run as well.
+export XDG_DATA_HOME=$XDG_CONFIG_HOME
 timeout 1800 xvfb-run -a mono --debug "$out/xunit.console.exe" "$out/TORTERIO.Tests.dll" -noshadow -parallel none "$@"

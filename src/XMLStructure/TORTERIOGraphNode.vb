@@ -273,7 +273,11 @@ Namespace XMLStructure
                 LogHandler.ShowError(GetType(TORTERIOFileLink), "Die Datei '" & Link & "' wurde nicht gefunden.")
                 Return
             End If
-            Process.Start(New ProcessStartInfo(Link) With {.UseShellExecute = True})
+            Try
+                Process.Start(New ProcessStartInfo(Link) With {.UseShellExecute = True})
+            Catch ex As Exception When TypeOf ex Is ComponentModel.Win32Exception OrElse TypeOf ex Is IO.FileNotFoundException
+                LogHandler.ShowError(GetType(TORTERIOFileLink), "Die Datei '" & Link & "' konnte nicht geöffnet werden.", ex)
+            End Try
         End Sub
 
         Public Overrides Function ToString() As String

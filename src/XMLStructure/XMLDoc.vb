@@ -22,7 +22,7 @@ Namespace XMLStructure.XMLDocument
     End Class
 
     ''' <summary>
-    ''' The data file of a plan (&lt;plan&gt;.&lt;us_XMLDataExt&gt; beside the drawing; format in notes/xmlformat.md):
+    ''' The data file of a plan (&lt;plan&gt;.&lt;us_XMLDataExt&gt; beside the drawing; format in the README):
     ''' themes, the plan's viewports, and the 2D engine document (GraphDoc) with its layers and graph
     ''' elements, each element carrying its TORTERIOGraphNode. Stored as plain XML, gzip-compressed
     ''' (".gzip" appended) and/or as binary XML (extension ".rkvv").

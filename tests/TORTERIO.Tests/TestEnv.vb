@@ -67,6 +67,8 @@ Public Module TestEnv
     PrepareLikeMain()
     Dim app As New ELDATIAViewApplicationBase(False, False)
     GetType(FMainMDI).GetField("m_Application", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, app)
+    ' New builds the window only for the process's first main window; each test gets a whole one.
+    GetType(FMainMDI).GetField("FirstInstance", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, True)
     Dim main As New FMainMDI()
     main.Show()
     Pump(1500)
@@ -89,5 +91,33 @@ Public Module TestEnv
       Threading.Thread.Sleep(10)
     End While
   End Sub
+
+  ''' <summary>
+  ''' Runs act once on the first visible form of type T (a modal dialog the code under test opens).
+  ''' Gives up after timeoutMs, then closes every open modal form, so a test never hangs on one.
+  ''' </summary>
+  Public Sub WhenShown(Of T As Form)(act As Action(Of T), Optional timeoutMs As Integer = 20000)
+    Dim until As Date = Now.AddMilliseconds(timeoutMs)
+    Dim tm As New Timer With {.Interval = 50}
+    AddHandler tm.Tick, Sub()
+                          Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                          If f Is Nothing AndAlso Now < until Then Return
+                          tm.Stop()
+                          tm.Dispose()
+                          If f IsNot Nothing Then
+                            act(f)
+                          Else
+                            For Each m As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                              m.Close()
+                            Next
+                          End If
+                        End Sub
+    tm.Start()
+  End Sub
+
+  ''' <summary>Calls a private method (an event handler the program joins to a menu item or button).</summary>
+  Public Function CallPrivate(obj As Object, name As String, ParamArray args As Object()) As Object
+    Return obj.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static).Invoke(obj, args)
+  End Function
 
 End Module

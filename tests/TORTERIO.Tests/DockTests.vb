@@ -1,0 +1,404 @@
+Imports System.Reflection
+Imports System.Xml.Linq
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.TORTERIOGeometrics
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.XMLStructure.XMLDocument
+Imports TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects
+Imports WeifenLuo.WinFormsUI.Docking
+
+''' <summary>The dock windows as the main window creates and joins them.</summary>
+Public Class DockTests
+
+  ''' <summary>Runs act on the next modal form (input box, message box, file dialog); closes it after a timeout.</summary>
+  Private Shared Sub WhenModal(act As Action(Of Form))
+    Dim until As Date = Now.AddSeconds(15)
+    Dim tm As New Timer With {.Interval = 50}
+    AddHandler tm.Tick, Sub()
+                          Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                          If f Is Nothing AndAlso Now < until Then Return
+                          tm.Stop()
+                          If f IsNot Nothing Then act(f)
+                        End Sub
+    tm.Start()
+  End Sub
+
+  ''' <summary>Closes the main window, answering its questions about unsaved data with No.</summary>
+  Private Shared Sub CloseMain(main As FMainMDI)
+    Dim until As Date = Now.AddSeconds(10)
+    Dim tm As New Timer With {.Interval = 100}
+    AddHandler tm.Tick, Sub()
+                          If Now > until Then
+                            tm.Stop()
+                            Return
+                          End If
+                          Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                          If f Is Nothing Then Return
+                          Dim b = Controls(f).OfType(Of Button)().FirstOrDefault(Function(x) {"No", "Nein", "OK"}.Contains(x.Text.Replace("&", "")))
+                          If b Is Nothing Then
+                            f.Close()
+                          Else
+                            b.PerformClick()
+                          End If
+                        End Sub)
+    tm.Start()
+    main.Close()
+    TestEnv.Pump(300)
+    tm.Stop()
+  End Sub
+
+  Private Shared Function Controls(c As Control) As IEnumerable(Of Control)
+    Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
+  End Function
+
+  Private Shared Sub Press(f As Form, text As String)
+    Controls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = text).PerformClick()
+  End Sub
+
+  ''' <summary>Answers an input box (or a file dialog's name box) with text.</summary>
+  Private Shared Sub Enter(text As String, Optional button As String = Nothing)
+    WhenModal(Sub(f)
+                Dim box As Control = If(CType(Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown), Control),
+                                        Controls(f).OfType(Of TextBox)().First(Function(t) Not t.Multiline))
+                box.Text = text
+                If button Is Nothing Then f.AcceptButton.PerformClick() Else Press(f, button)
+              End Sub)
+  End Sub
+
+  Private Shared ReadOnly Property Settings As Object
+    Get
+      Return GetType(FMainMDI).Assembly.GetType("TORTERIO.Settings").GetProperty("Default", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+    End Get
+  End Property
+
+  Private Shared Sub Menu(owner As Object, name As String)
+    CType(TestEnv.Member(owner, name), ToolStripItem).PerformClick()
+    TestEnv.Pump(300)
+  End Sub
+
+  Private Shared Sub ClickElement(main As FMainMDI, x As Double, y As Double)
+    Dim ctrl As Control = CType(TestEnv.Member(TestEnv.Member(main, "ViewerDocWnd"), "dwfMain"), Control)
+    Dim s = XMLDoc.CurrentXMLDoc.GraphDoc.TransformPoint(New TORTERIOPoint(x, y))
+    For Each m In {"OnMouseDown", "OnMouseUp"}
+      GetType(Control).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {New MouseEventArgs(MouseButtons.Left, 1, CInt(s.X), CInt(s.Y), 0)})
+    Next
+    TestEnv.Pump(200)
+  End Sub
+
+  Private Shared Sub WithMain(test As Action(Of FMainMDI, String))
+    Dim dir = TestEnv.CreateDemoProject("Dock")
+    Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    Try
+      test(main, dir)
+    Finally
+      CloseMain(main)
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' Projects.xml with two projects in group Tests (Alpha active on a.dwf, Beta on b\second.dwf) and
+  ''' group G2 with Gamma on its own folder.
+  ''' </summary>
+  Private Shared Function WriteProjects() As String()
+    Dim dirs = {TestEnv.CreateDemoProject("Alpha"), TestEnv.CreateDemoProject("Beta"), TestEnv.CreateDemoProject("Gamma")}
+    Dim file = Path.Combine(PlugInManager.AppDataPath, "Projects", "Projects.xml")
+    Dim projects = XDocument.Load(file)
+    Dim gamma = projects.Root.Element("Project")
+    Dim alpha As New XElement(gamma) : alpha.SetAttributeValue("Name", "Alpha") : alpha.SetAttributeValue("RootDWF", Path.Combine(dirs(0), "demo.dwf")) : alpha.SetAttributeValue("StartFolder", dirs(0))
+    Dim beta As New XElement(gamma) : beta.SetAttributeValue("Name", "Beta") : beta.SetAttributeValue("Active", "False") : beta.SetAttributeValue("RootDWF", Path.Combine(dirs(1), "second.dwf")) : beta.SetAttributeValue("StartFolder", dirs(1))
+    gamma.SetAttributeValue("Group", "G2") : gamma.SetAttributeValue("Active", "False")
+    projects.Root.Add(New XElement("Group", New XAttribute("Name", "G2")))
+    gamma.AddBeforeSelf(alpha, beta)
+    projects.Save(file)
+    Return dirs
+  End Function
+
+  <Fact>
+  Public Sub AProjectSwitchLoadsItsStartPlanAndTheExplorerShowsItsFolder()
+    Dim dirs = WriteProjects()
+    Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    Try
+      Dim doc As ProjectDoc = CType(TestEnv.Member(main, "ProjectDocWnd"), ProjectDoc)
+      Dim viewer As ViewerDoc = CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc)
+      Menu(main, "mnuExplorerDoc")
+      Dim projects = CType(TestEnv.Member(doc, "cmbProjects"), ComboBox)
+      projects.SelectedIndex = projects.Items.IndexOf("Beta")
+      TestEnv.Pump(1500)
+      Assert.Equal("Beta", XMLProject.ActiveProject.Name)
+      Assert.Equal(Path.Combine(dirs(1), "second.dwf"), viewer.DWFPath)
+      Dim tree = CType(TestEnv.Member(TestEnv.Member(main, "ProjectFileTreeDocWnd"), "trvDirTree"), AsyncTreeView)
+      Assert.Equal(dirs(1), tree.BaseDir)
+      ' A group chosen in the group combo loads its first project (Mono raises no TextChanged for it).
+      Dim groups = CType(TestEnv.Member(doc, "cmbProjGroups"), ComboBox)
+      groups.SelectedIndex = groups.Items.IndexOf("G2")
+      TestEnv.Pump(1500)
+      Assert.Equal("Gamma", XMLProject.ActiveProject.Name)
+      Assert.Equal(Path.Combine(dirs(2), "demo.dwf"), viewer.DWFPath)
+    Finally
+      CloseMain(main)
+    End Try
+  End Sub
+
+  ''' <summary>A new group and project are saved to Projects.xml; deleting a project that is not active keeps the active one.</summary>
+  <Fact>
+  Public Sub NewGroupAndProjectAreSavedAndAnInactiveProjectIsDeleted()
+    WriteProjects()
+    Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    Try
+      Dim doc As ProjectDoc = CType(TestEnv.Member(main, "ProjectDocWnd"), ProjectDoc)
+      Dim tree = CType(TestEnv.Member(doc, "trvProjects"), TreeView)
+      Dim menuClick = Sub(name As String) TestEnv.CallPrivate(doc, "cmnuProjectTree_ItemClicked", TestEnv.Member(doc, "cmnuProjectTree"), New ToolStripItemClickedEventArgs(CType(TestEnv.Member(doc, name), ToolStripItem)))
+      Enter("Neu")
+      menuClick("mnuNewProjectGroup")
+      tree.SelectedNode = tree.Nodes("Neu")
+      Enter("Delta")
+      menuClick("mnuNewProject")
+      tree.SelectedNode = tree.Nodes("Tests").Nodes("Beta")
+      WhenModal(Sub(f) Press(f, "Yes"))
+      menuClick("mnuDeleteProject")
+      menuClick("mnuSaveProjects")
+      Dim saved = XDocument.Load(Path.Combine(PlugInManager.AppDataPath, "Projects", "Projects.xml")).Root
+      Assert.Contains("Neu", saved.Elements("Group").Select(Function(g) CStr(g.Attribute("Name"))))
+      Assert.Equal({"Alpha", "Gamma", "Delta"}, saved.Elements("Project").Select(Function(p) CStr(p.Attribute("Name"))).ToArray())
+      Assert.Equal("Neu", CStr(saved.Elements("Project").Last().Attribute("Group")))
+      Assert.Equal("Alpha", XMLProject.ActiveProject.Name)
+    Finally
+      CloseMain(main)
+    End Try
+  End Sub
+
+  ''' <summary>The include/exclude filters from the settings and the name filter; dialog mode lists the checked files.</summary>
+  <Fact>
+  Public Sub TheExplorerFiltersAndItsDialogModeReturnsTheCheckedFiles()
+    WithMain(Sub(main, dir)
+               File.WriteAllText(Path.Combine(dir, "notes.pdf"), "pdf")
+               Menu(main, "mnuExplorerDoc")
+               Dim explorer As ProjectFileTreeDoc = CType(TestEnv.Member(main, "ProjectFileTreeDocWnd"), ProjectFileTreeDoc)
+               Dim tree = CType(TestEnv.Member(explorer, "trvDirTree"), AsyncTreeView)
+               Dim names = Function() tree.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray()
+               TestEnv.Pump(500)
+               Assert.Equal({"demo.dwf", "notes.pdf", "second.dwf"}, names())
+               Dim filter = CType(TestEnv.Member(explorer, "txtFileTreeFilter"), TextBox)
+               filter.Text = "sec"
+               TestEnv.CallPrivate(explorer, "txtFileTreeFilter_KeyDown", filter, New KeyEventArgs(Keys.Enter))
+               TestEnv.Pump(500)
+               Assert.Equal({"second.dwf"}, names())
+               filter.Text = ""
+
+               Dim dlg As New ProjectFileTreeDoc With {.ShowAsDialog = True}
+               dlg.InitProjectFileTree("*.dwf", "")
+               dlg.TreeCheckBoxes = True
+               WhenModal(Sub(f)
+                           TestEnv.Pump(500)
+                           CType(TestEnv.Member(f, "trvDirTree"), TreeView).Nodes(1).Checked = True
+                           CType(TestEnv.Member(f, "cmdOK"), Button).PerformClick()
+                         End Sub)
+               Assert.Equal(DialogResult.OK, dlg.ShowDialog())
+               Assert.Equal({Path.Combine(dir, "second.dwf")}, dlg.CheckedNodes.Select(Function(n) CType(n.Tag, AsyncTreeView.NodeInfo).FileName).ToArray())
+             End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub APropertyEditedInThePropertyWindowIsPublishedForAnElementWithoutId()
+    WithMain(Sub(main, dir)
+               ClickElement(main, 200, 50)
+               Dim element = CType(XMLDoc.CurrentXMLDoc.GraphDoc.SelectedObjects(0), ISHGBase)
+               Assert.Equal("G2", element.Name)
+               element.ELDATIAId = ""
+               Dim doc As PropertyDoc = CType(TestEnv.Member(main, "PropertyDocWnd"), PropertyDoc)
+               Dim grid = CType(TestEnv.Member(doc, "prgObject"), PropertyGrid)
+               Dim prop = ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)("Flaeche")
+               prop.SetValue(grid.SelectedObject, "42")
+               TestEnv.CallPrivate(doc, "prgObject_PropertyValueChanged", grid, Nothing)
+               Assert.Equal("42", CStr(CType(element.AttachedObjects, TORTERIOGraphNode).ThemeFieldValColl("Flaeche")))
+               Dim published = CType(CType(PlugInManager.Instance.ElementsDataProviders("BaseObjectData"), Object).Published, Dictionary(Of String, String()))
+               Assert.True(published.ContainsKey("G2"))
+             End Sub)
+  End Sub
+
+  ''' <summary>A file dropped on the links list becomes a link of the node and opens in its program; the node's new appointment is listed in the appointments window.</summary>
+  <Fact>
+  Public Sub AFileLinkIsAddedAndOpenedAndAnAppointmentReachesTheAppointmentsWindow()
+    WithMain(Sub(main, dir)
+               Dim marker = Path.Combine(dir, "opened.txt")
+               Dim script = Path.Combine(dir, "open.sh")
+               File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ok > '" & marker & "'" & vbLf)
+               Process.Start("chmod", "+x " & script).WaitForExit()
+               ClickElement(main, 200, 50)
+               Dim links As FileLinksDoc = CType(TestEnv.Member(main, "FileLinksDocWnd"), FileLinksDoc)
+               Dim list = CType(TestEnv.Member(links, "lstDocuments"), ListView)
+               Dim data As New DataObject(DataFormats.FileDrop, New String() {script})
+               TestEnv.CallPrivate(links, "lstDocuments_DragDrop", list, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+               Assert.Equal(script, links.SelectedGraphNode.FileLinks.Single().Link)
+               list.Items(0).Selected = True
+               TestEnv.CallPrivate(links, "cmnuDocumentList_ItemClicked", TestEnv.Member(links, "cmnuDocumentList"), New ToolStripItemClickedEventArgs(CType(TestEnv.Member(links, "mnuLinkOpen"), ToolStripItem)))
+               Dim until = Now.AddSeconds(5)
+               While Not File.Exists(marker) AndAlso Now < until
+                 TestEnv.Pump(100)
+               End While
+               Assert.True(File.Exists(marker))
+
+               WhenModal(Sub(f)
+                           Controls(f).OfType(Of TextBox)().First(Function(t) Not t.Multiline).Text = "Begehung"
+                           f.AcceptButton.PerformClick()
+                         End Sub)
+               CType(TestEnv.Member(links, "tsbNewTermin"), ToolStripItem).PerformClick()
+               Assert.Equal("G2", CType(links.SelectedGraphNode.Termine(1), TORTERIOTermin).ParObject)
+               Menu(main, "mnuTermineDoc")
+               Dim termine = CType(TestEnv.Member(TestEnv.Member(main, "TermineDocWnd"), "lstTermine"), ListView)
+               Assert.Equal({"Begehung", "G2"}, {termine.Items(0).SubItems(1).Text, termine.Items(0).SubItems(3).Text})
+             End Sub)
+  End Sub
+
+  ''' <summary>A link whose program cannot be started reports it instead of failing in the menu handler.</summary>
+  <Fact>
+  Public Sub ALinkThatCannotBeStartedIsReported()
+    Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+    IO.File.WriteAllText(file, "pdf")
+    Dim shown As String = Nothing
+    WhenModal(Sub(f)
+                shown = f.Text
+                f.Close()
+              End Sub)
+    Dim link As New TORTERIOFileLink With {.Link = file}
+    link.OpenLink()
+    Assert.NotNull(shown)
+  End Sub
+
+  <Fact>
+  Public Sub PlugInTabsShowInTheInfoPanelAndItsMenuArrangesThem()
+    WithMain(Sub(main, dir)
+               PlugInManager.Instance.InfoPanel.TabPages.Add(New TabPage("Plug-in"))
+               Menu(main, "mnuInfoPanel")
+               Dim panel As InfoPanelDoc = CType(TestEnv.Member(main, "InfoPanelDocWnd"), InfoPanelDoc)
+               Dim tabs = CType(TestEnv.Member(panel, "tabMain"), TabControl)
+               Assert.Equal("Plug-in", tabs.TabPages(0).Text)
+               Assert.Same(TestEnv.Member(panel, "cmnuTabControl"), panel.TabPageContextMenuStrip)
+               Menu(panel, "mnuAppFlatButtons")
+               Menu(panel, "mnuAlignBottom")
+               Assert.Equal(TabAppearance.FlatButtons, tabs.Appearance)
+               Assert.Equal(TabAlignment.Bottom, tabs.Alignment)
+               Assert.True(CType(TestEnv.Member(panel, "mnuAppFlatButtons"), ToolStripMenuItem).Checked)
+               Assert.False(CType(TestEnv.Member(panel, "mnuAppNormal"), ToolStripMenuItem).Checked)
+               Menu(panel, "AusblendenToolStripMenuItem")
+               Assert.True(panel.IsHidden)
+             End Sub)
+  End Sub
+
+  ''' <summary>The stand-in plug-in is listed, opens from the list, and its "load at start" mark is kept and shown again.</summary>
+  <Fact>
+  Public Sub APlugInIsFoundAndOpenedFromThePlugInWindowAndMarkedForTheStart()
+    WithMain(Sub(main, dir)
+               Dim startup = Settings.ss_PlugInStartUp
+               Try
+                 Menu(main, "mnuPluginDoc")
+                 Dim doc As PlugInDoc = CType(TestEnv.Member(main, "PlugInDocWnd"), PlugInDoc)
+                 Dim tree = CType(TestEnv.Member(doc, "trvPlugIns"), TreeView)
+                 Dim search = CType(TestEnv.Member(doc, "tbSearch"), TextBox)
+                 search.Text = "FMS"
+                 Dim node = tree.Nodes.Cast(Of TreeNode)().Single()
+                 Assert.Equal("FMS Baum", node.Text)
+                 tree.SelectedNode = node
+                 Dim check = CType(TestEnv.Member(doc, "chkLoadPlugIn"), CheckBox)
+                 check.Checked = True
+                 tree.SelectedNode = Nothing
+                 tree.SelectedNode = node
+                 Assert.True(check.Checked)
+                 TestEnv.CallPrivate(doc, "trvPlugIns_NodeMouseDoubleClick", tree, New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 2, 0, 0))
+                 TestEnv.Pump(300)
+                 Assert.True(doc.PManager.LoadedPlugIns.ContainsKey("FMS Baum"))
+                 Assert.Contains(Application.OpenForms.OfType(Of FDockContentTemplate)(), Function(f) f.Text = "FMS Baum")
+               Finally
+                 Settings.ss_PlugInStartUp = startup
+               End Try
+             End Sub)
+  End Sub
+
+  ''' <summary>A PropertyService value edited in the settings grid is saved to the config file, and saving applies the Explorer filters.</summary>
+  <Fact>
+  Public Sub ASettingChangedInTheConfigWindowIsSavedAndApplied()
+    WithMain(Sub(main, dir)
+               Dim filter = Settings.us_TreeFilter_Pos
+               Try
+                 Menu(main, "mnuConfigDoc")
+                 Dim doc As ConfigDoc = CType(TestEnv.Member(main, "ConfigDocWnd"), ConfigDoc)
+                 Dim tree = CType(TestEnv.Member(doc, "trvConfig"), TreeView)
+                 Dim node = tree.Nodes.Find("tnProgSettings", True)(0)
+                 tree.SelectedNode = node
+                 TestEnv.CallPrivate(doc, "trvConfig_NodeMouseClick", tree, New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+                 Dim grid = CType(TestEnv.Member(doc, "prgConfig"), PropertyGrid)
+                 Dim props = ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)
+                 props("ELDATIAView__Quickinfo__Delay").SetValue(grid.SelectedObject, 1234)
+                 props("us_TreeFilter_Pos").SetValue(grid.SelectedObject, "*.xml")
+                 CType(TestEnv.Member(doc, "cmdSaveSettings"), Button).PerformClick()
+                 Dim config = XDocument.Load(Path.Combine(PlugInManager.AppDataPath, "Config", "ELDATIAView.xml"))
+                 Assert.Equal("1234", config.Root.Elements("Property").Single(Function(p) CStr(p.Attribute("key")) = "ELDATIAView.Quickinfo.Delay").Attribute("value").Value)
+                 Dim explorer = CType(TestEnv.Member(TestEnv.Member(main, "ProjectFileTreeDocWnd"), "trvDirTree"), AsyncTreeView)
+                 Assert.Equal("*.xml", explorer.FilesInclude)
+               Finally
+                 Settings.us_TreeFilter_Pos = filter
+                 Settings.Save()
+               End Try
+             End Sub)
+  End Sub
+
+  ''' <summary>A new profile keeps the layout it was saved with and brings it back when made current; a save keeps a backup.</summary>
+  <Fact>
+  Public Sub AProfileIsSavedAndRestoredWithItsLayout()
+    WithMain(Sub(main, dir)
+               Dim current = Settings.ss_CurrentProfile
+               Try
+                 Menu(main, "mnuExplorerDoc")
+                 Menu(main, "mnuProfilesDoc")
+                 Dim doc As ProfilesDoc = CType(TestEnv.Member(main, "ProfilesDocWnd"), ProfilesDoc)
+                 Dim name = "P" & Guid.NewGuid().ToString("N").Substring(0, 6)
+                 Enter(name)
+                 CType(TestEnv.Member(doc, "cmdNew"), Button).PerformClick()
+                 Dim file = Path.Combine(PlugInManager.AppDataPath, "Profile", name & ".profile")
+                 Assert.True(IO.File.Exists(file))
+                 Dim explorer = CType(TestEnv.Member(main, "ProjectFileTreeDocWnd"), DockContent)
+                 explorer.Hide()
+                 doc.SetCurrentProfile(name.ToLower(), doc.DeserDockContent)
+                 TestEnv.Pump(500)
+                 Assert.Equal(name.ToLower(), Settings.ss_CurrentProfile)
+                 Assert.False(CType(TestEnv.Member(main, "ProjectFileTreeDocWnd"), DockContent).IsHidden)
+                 CType(TestEnv.Member(doc, "cmdSaveNow"), Button).PerformClick()
+                 Assert.Single(Directory.GetFiles(Path.GetDirectoryName(file), name & ".profile.bak_*"))
+               Finally
+                 Settings.ss_CurrentProfile = current
+                 Settings.Save()
+               End Try
+             End Sub)
+  End Sub
+
+  ''' <summary>An exported theme comes back by import after it was deleted (admin window, SOAP file).</summary>
+  <Fact>
+  Public Sub AThemeIsExportedDeletedAndImportedAgain()
+    WithMain(Sub(main, dir)
+               PropertyService.Set("ELDATIAView.Security.AdminUser", "admin")
+               PropertyService.Set("ELDATIAView.Security.AdminPasswordHash", PlugInLib.Security.SecurityProvider.HashPassword("geheim"))
+               WhenModal(Sub(f)
+                           CType(TestEnv.Member(f, "txtUser"), TextBox).Text = "admin"
+                           CType(TestEnv.Member(f, "txtPassword"), TextBox).Text = "geheim"
+                           CType(TestEnv.Member(f, "cmdOK"), Button).PerformClick()
+                         End Sub)
+               Menu(main, "mnuAdmin")
+               Menu(main, "mnuThemeConfigDoc")
+               Dim doc As ThemeConfigDoc = CType(TestEnv.Member(main, "ThemeConfigDocWnd"), ThemeConfigDoc)
+               Dim list = CType(TestEnv.Member(doc, "lstThemes"), ListView)
+               Dim export = Path.Combine(dir, "themes.xml")
+               list.Items("Raum").Selected = True
+               Enter(export, "Save")
+               CType(TestEnv.Member(doc, "cmdThemeExport"), Button).PerformClick()
+               Assert.True(File.Exists(export))
+               WhenModal(Sub(f) Press(f, "Yes"))
+               CType(TestEnv.Member(doc, "cmdRemoveTheme"), Button).PerformClick()
+               Assert.Null(XMLDoc.MainXMLDoc.Themes("Raum"))
+               Enter(export, "Open")
+               CType(TestEnv.Member(doc, "cmdThemeImport"), Button).PerformClick()
+               Assert.Equal(2, CType(XMLDoc.MainXMLDoc.Themes("Raum"), TORTERIOTheme).FieldTable.Rows.Count)
+               Assert.Contains("Raum", list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+             End Sub)
+  End Sub
+
+End Class

@@ -1,0 +1,154 @@
+Imports System.Reflection
+Imports TORTERIO.TORTERIOGeometrics
+Imports TORTERIO.TORTERIO2DEngine.TORTERIODocuments
+Imports TORTERIO.XMLStructure.XMLDocument
+
+''' <summary>The graphics window as the main window joins it: plan load, selection, drawing, measuring, navigation.</summary>
+Public Class ViewerTests
+
+  Private Shared Function Doc() As ISHGDocument
+    Return XMLDoc.CurrentXMLDoc.GraphDoc
+  End Function
+
+  Private Shared Sub Mouse(viewer As ViewerDoc, name As String, x As Single, y As Single)
+    Dim ctrl As Control = CType(TestEnv.Member(viewer, "dwfMain"), Control)
+    GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {New MouseEventArgs(MouseButtons.Left, 1, CInt(x), CInt(y), 0)})
+  End Sub
+
+  ''' <summary>A left click on the viewer control at a drawing point.</summary>
+  Private Shared Sub ClickAt(viewer As ViewerDoc, x As Double, y As Double)
+    Dim s = Doc().TransformPoint(New TORTERIOPoint(x, y))
+    Mouse(viewer, "OnMouseDown", s.X, s.Y)
+    Mouse(viewer, "OnMouseUp", s.X, s.Y)
+    TestEnv.Pump(100)
+  End Sub
+
+  Private Shared Sub Click(viewer As ViewerDoc, button As String)
+    CType(TestEnv.Member(viewer, button), ToolStripItem).PerformClick()
+    TestEnv.Pump(50)
+  End Sub
+
+  ''' <summary>A click on a tool strip button as the strip reports it (Mono's PerformClick raises no ItemClicked).</summary>
+  Private Shared Sub ClickTool(viewer As ViewerDoc, button As String)
+    Dim item = CType(TestEnv.Member(viewer, button), ToolStripItem)
+    GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(item.Owner, {New ToolStripItemClickedEventArgs(item)})
+    TestEnv.Pump(50)
+  End Sub
+
+  Private Shared Sub WithViewer(test As Action(Of FMainMDI, ViewerDoc))
+    TestEnv.CreateDemoProject("Viewer")
+    Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    Try
+      test(main, CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc))
+    Finally
+      main.Close()
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub OpeningAPlanRaisesEndLoadDrawingAndStartsTheEngineOnItsData()
+    WithViewer(Sub(main, viewer)
+                 Dim ended As Integer = 0
+                 AddHandler viewer.OnEndLoadDrawing, Sub(s, e) ended += 1
+                 Dim second As String = Path.Combine(Path.GetDirectoryName(viewer.DWFPath), "second.dwf")
+                 viewer.OpenDrawing(second)
+                 TestEnv.Pump(1500)
+                 Assert.Equal(1, ended)
+                 Assert.Equal(second, viewer.DWFPath)
+                 Assert.Equal(3, Doc().GraphObjects.Count)
+                 Assert.False(Doc().Suspended)
+               End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub BackAndForwardReturnToThePlansOpenedBefore()
+    WithViewer(Sub(main, viewer)
+                 Dim first As String = viewer.DWFPath
+                 Dim second As String = Path.Combine(Path.GetDirectoryName(first), "second.dwf")
+                 viewer.OpenDrawing(second)
+                 TestEnv.Pump(1000)
+                 Click(viewer, "tsbNavBack")
+                 TestEnv.Pump(1000)
+                 Assert.Equal(first, viewer.DWFPath)
+                 Click(viewer, "tsbNavForward")
+                 TestEnv.Pump(1000)
+                 Assert.Equal(second, viewer.DWFPath)
+               End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub AClickSelectsTheElementUnderItAndEscapeClearsIt()
+    WithViewer(Sub(main, viewer)
+                 ClickAt(viewer, 200, 50)
+                 Assert.Equal("G2", Doc().SelectedObjects.Cast(Of TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase).Single().Name)
+                 ClickAt(viewer, 70, 50)
+                 Assert.Equal("G1", Doc().SelectedObjects.Cast(Of TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase).Single().Name)
+                 Dim ctrl = TestEnv.Member(viewer, "dwfMain")
+                 ctrl.GetType().GetMethod("Control_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {ctrl, New KeyEventArgs(Keys.Escape)})
+                 Assert.Equal(0, Doc().SelectedObjects.Count)
+               End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub ARectangleSelectsTheElementsInsideIt()
+    WithViewer(Sub(main, viewer)
+                 Dim a = Doc().TransformPoint(New TORTERIOPoint(10, 90)), b = Doc().TransformPoint(New TORTERIOPoint(130, 10))
+                 Mouse(viewer, "OnMouseDown", a.X, a.Y)
+                 Mouse(viewer, "OnMouseUp", b.X, b.Y)
+                 TestEnv.Pump(100)
+                 Dim names = Doc().SelectedObjects.Cast(Of TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase).Select(Function(o) o.Name).OrderBy(Function(n) n).ToList()
+                 Assert.Equal({"G1", "G3"}, names)
+               End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub AFrozenLayerHidesItsObjectsFromSelection()
+    WithViewer(Sub(main, viewer)
+                 Doc().LayerManager.GetLayer("Räume").Frozen = True
+                 ClickAt(viewer, 200, 50)
+                 Assert.Equal(0, Doc().SelectedObjects.Count)
+               End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub ADrawnPolylineIsCommittedIntoTheDocumentAndAnAbortedOneIsNot()
+    WithViewer(Sub(main, viewer)
+                 Click(viewer, "tsbDrawPoly")
+                 ClickAt(viewer, 300, 20)
+                 ClickAt(viewer, 350, 60)
+                 Click(viewer, "tsbDrawCommit")
+                 Assert.Equal(4, Doc().GraphObjects.Count)
+                 Assert.False(Doc().CMDActive)
+                 Click(viewer, "tsbDrawArea")
+                 ClickAt(viewer, 300, 100)
+                 Click(viewer, "tsbDrawAbort")
+                 Assert.Equal(4, Doc().GraphObjects.Count)
+                 Doc().RemoveGraphObject(Doc().GraphObjects.Cast(Of TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase).Last())
+               End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub AMeasuredDistanceIsReported()
+    WithViewer(Sub(main, viewer)
+                 ClickTool(viewer, "tsbMeaPoly")
+                 ClickAt(viewer, 20, 20)
+                 ClickAt(viewer, 50, 60)
+                 Assert.StartsWith("Länge: 50", Doc().ActiveText)
+                 Click(viewer, "tsbDrawCommit")
+                 Assert.Equal(3, Doc().GraphObjects.Count)
+               End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub ScreenAndDrawingCoordinatesRoundTripWithRotation()
+    WithViewer(Sub(main, viewer)
+                 Doc().Rotation = 30
+                 Dim p As New TORTERIOPoint(120, 80)
+                 Dim s = Doc().TransformPoint(Doc().RotatePoint(Doc().TransformPointCAD(Doc().RotationNullPoint), p, 30))
+                 Dim back = Doc().TransformPointCAD_WithRotation(s)
+                 Assert.Equal(120, back.X, 3)
+                 Assert.Equal(80, back.Y, 3)
+               End Sub)
+  End Sub
+
+End Class
