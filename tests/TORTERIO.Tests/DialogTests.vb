@@ -8,6 +8,20 @@ Public Class DialogTests
     Return CType(TestEnv.Member(owner, name), T)
   End Function
 
+  ''' <summary>Closes the main window, answering its "save the changed plan?" question with No.</summary>
+  Private Shared Sub CloseWithoutSaving(main As FMainMDI)
+    Dim tm As New Timer With {.Interval = 100}
+    AddHandler tm.Tick, Sub()
+                          For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                            f.DialogResult = DialogResult.No
+                          Next
+                        End Sub
+    tm.Start()
+    main.Close()
+    tm.Stop()
+    tm.Dispose()
+  End Sub
+
   Private Shared Function EngineLayerFrozen(name As String) As Boolean
     Return CType(XMLDoc.CurrentXMLDoc.GraphDoc.LayerManager.GetLayer(name), TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer).Frozen
   End Function
@@ -66,7 +80,7 @@ Public Class DialogTests
       Assert.False(EngineLayerFrozen("Räume"))
       Assert.Equal(LayerSettingStatusEnum.ON, LayerSettingsManager.LayerSettings("RAEUME").Status)
     Finally
-      main.Close()
+      CloseWithoutSaving(main)
     End Try
   End Sub
 
@@ -102,7 +116,7 @@ Public Class DialogTests
       Assert.False(EngineLayerFrozen("Räume"))
       Assert.Same(pdOn, PlanDarstellungsManager.CurrentPlanDarstellung)
     Finally
-      main.Close()
+      CloseWithoutSaving(main)
     End Try
   End Sub
 
@@ -141,7 +155,7 @@ Public Class DialogTests
       Assert.Equal("second.xml", Path.GetFileName(XMLDoc.CurrentXMLDoc.XMLPath))
       Assert.Equal({"G2"}, XMLDoc.CurrentXMLDoc.GraphDoc.SelectedObjects.Cast(Of Object).Select(Function(o) CStr(CallByName(o, "Name", CallType.Get))).ToArray())
     Finally
-      main.Close()
+      CloseWithoutSaving(main)
     End Try
   End Sub
 
@@ -204,7 +218,7 @@ Public Class DialogTests
       Next
       Assert.Equal(2, New TORTERIOUpdate().ConfigCount)
     Finally
-      main.Close()
+      CloseWithoutSaving(main)
     End Try
   End Sub
 

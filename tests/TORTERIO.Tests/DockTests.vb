@@ -40,7 +40,7 @@ Public Class DockTests
                           Else
                             b.PerformClick()
                           End If
-                        End Sub)
+                        End Sub
     tm.Start()
     main.Close()
     TestEnv.Pump(300)

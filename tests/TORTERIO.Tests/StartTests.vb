@@ -78,8 +78,8 @@ Public Class StartTests
     Dim dir = TestEnv.CreateDemoProject("Url")
     Dim data = Path.Combine(dir, "standin.xml")
     File.WriteAllText(data, "<StandInData><Plan name=""Zweiter"" rkvid=""AT0001B01G00EG"" path=""second.dwf""><Element hid=""H2""/></Plan></StandInData>")
-    PropertyService.Set("StandInPlugIn.DataFile", data)
     Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    PropertyService.Set("StandInPlugIn.DataFile", data)
     Try
       Dim app As ELDATIAViewApplicationBase = GetType(FMainMDI).GetField("m_Application", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
       GetType(WindowsFormsApplicationBase).GetProperty("MainForm", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(app, main)
