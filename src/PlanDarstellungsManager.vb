@@ -312,9 +312,9 @@ Public Class PlanDarstellungsManager
 
 
 
-      ' The None entry is ordered by a run of underscores plus its display text, all others by
-      ' Sort.
-      Dim sortedDarstellungen = m_PlanDarstellungen.OrderBy(Function(x) If(x.Key = m_NondeKey, "_________" + x.Value.DisplayText, x.Value.Sort)).ToDictionary(Function(x) x.Key, Function(x) x.Value)
+      ' The None entry comes first, all others by Sort. (A key mixing text for None and numbers
+      ' for the others could not be compared, so with two or more entries the list stayed empty.)
+      Dim sortedDarstellungen = m_PlanDarstellungen.OrderBy(Function(x) x.Key <> m_NondeKey).ThenBy(Function(x) x.Value.Sort).ToDictionary(Function(x) x.Key, Function(x) x.Value)
 
       For Each item As PlanDarstellung In sortedDarstellungen.Values
         If item IsNot Nothing Then

@@ -25,26 +25,24 @@ Public Class DockTests
 
   ''' <summary>Closes the main window, answering its questions about unsaved data with No.</summary>
   Private Shared Sub CloseMain(main As FMainMDI)
-    Dim until As Date = Now.AddSeconds(10)
     Dim tm As New Timer With {.Interval = 100}
-    AddHandler tm.Tick, Sub()
-                          If Now > until Then
-                            tm.Stop()
-                            Return
-                          End If
-                          Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                          If f Is Nothing Then Return
-                          Dim b = Controls(f).OfType(Of Button)().FirstOrDefault(Function(x) {"No", "Nein", "OK"}.Contains(x.Text.Replace("&", "")))
-                          If b Is Nothing Then
-                            f.Close()
-                          Else
-                            b.PerformClick()
-                          End If
-                        End Sub
+    AddHandler tm.Tick, Sub(s, e) AnswerNo()
     tm.Start()
     main.Close()
     TestEnv.Pump(300)
     tm.Stop()
+  End Sub
+
+  Private Shared Sub AnswerNo()
+    Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+    If f Is Nothing Then Return
+    Dim answers = New String() {"No", "Nein", "OK"}
+    Dim b = Controls(f).OfType(Of Button)().FirstOrDefault(Function(x) answers.Contains(x.Text.Replace("&", "")))
+    If b Is Nothing Then
+      f.Close()
+    Else
+      b.PerformClick()
+    End If
   End Sub
 
   Private Shared Function Controls(c As Control) As IEnumerable(Of Control)

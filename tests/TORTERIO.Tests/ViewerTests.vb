@@ -41,7 +41,11 @@ Public Class ViewerTests
     Try
       test(main, CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc))
     Finally
-      main.Close()
+      Using answer As New Timer With {.Interval = 200}
+        AddHandler answer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
+        answer.Start()
+        main.Close()
+      End Using
     End Try
   End Sub
 
@@ -123,7 +127,6 @@ Public Class ViewerTests
                  ClickAt(viewer, 300, 100)
                  Click(viewer, "tsbDrawAbort")
                  Assert.Equal(4, Doc().GraphObjects.Count)
-                 Doc().RemoveGraphObject(Doc().GraphObjects.Cast(Of TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase).Last())
                End Sub)
   End Sub
 
