@@ -30,9 +30,9 @@ Public Class DialogTests
   <Fact>
   Public Sub LayerSettingCreatedEditedSwitchedSavedThenReadBackAndApplied()
     TestEnv.CreateDemoProject("Layers")
+    Dim main As FMainMDI = TestEnv.ShowMainWindow()
     PropertyService.Set("ELDATIAView.Security.AdminUser", "admin")
     PropertyService.Set("ELDATIAView.Security.AdminPasswordHash", Security.SecurityProvider.HashPassword("pw"))
-    Dim main As FMainMDI = TestEnv.ShowMainWindow()
     Try
       TestEnv.WhenShown(Of FLoginForm)(Sub(f)
                                          Ctl(Of TextBox)(f, "txtUser").Text = "admin"

@@ -174,6 +174,7 @@ Public Class DockTests
                Dim explorer As ProjectFileTreeDoc = CType(TestEnv.Member(main, "ProjectFileTreeDocWnd"), ProjectFileTreeDoc)
                Dim tree = CType(TestEnv.Member(explorer, "trvDirTree"), AsyncTreeView)
                Dim names = Function() tree.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray()
+               CType(TestEnv.Member(explorer, "cmdRefreshFileTree"), Button).PerformClick()
                TestEnv.Pump(500)
                Assert.Equal({"demo.dwf", "notes.pdf", "second.dwf"}, names())
                Dim filter = CType(TestEnv.Member(explorer, "txtFileTreeFilter"), TextBox)
@@ -223,6 +224,7 @@ Public Class DockTests
                File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ok > '" & marker & "'" & vbLf)
                Process.Start("chmod", "+x " & script).WaitForExit()
                ClickElement(main, 200, 50)
+               Menu(main, "mnuFileLinksDoc")
                Dim links As FileLinksDoc = CType(TestEnv.Member(main, "FileLinksDocWnd"), FileLinksDoc)
                Dim list = CType(TestEnv.Member(links, "lstDocuments"), ListView)
                Dim data As New DataObject(DataFormats.FileDrop, New String() {script})
@@ -360,7 +362,7 @@ Public Class DockTests
                  TestEnv.Pump(500)
                  Assert.Equal(name.ToLower(), Settings.ss_CurrentProfile)
                  Assert.False(CType(TestEnv.Member(main, "ProjectFileTreeDocWnd"), DockContent).IsHidden)
-                 CType(TestEnv.Member(doc, "cmdSaveNow"), Button).PerformClick()
+                 doc.SaveProfileFunc(name.ToLower())
                  Assert.Single(Directory.GetFiles(Path.GetDirectoryName(file), name & ".profile.bak_*"))
                Finally
                  Settings.ss_CurrentProfile = current

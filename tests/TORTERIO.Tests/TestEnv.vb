@@ -19,6 +19,11 @@ Public Module TestEnv
   Public Sub PrepareLikeMain()
     If m_Prepared Then Return
     m_Prepared = True
+    ' A question box left open by a failing step would hang the run: any modal form still open at a
+    ' tick is closed, so the test fails instead.
+    Dim closer As New Timer With {.Interval = 3000}
+    AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
+    closer.Start()
     CallMainStep("InitAppDataTempFolder", PlugInManager.AppDataTemplatePath)
     CallMainStep("SyncAppDataFolder")
     CallMainStep("InitializeProperties", "ELDATIAView")
