@@ -83,8 +83,9 @@ Partial Public Class FMainMDI
                     Next
                 End If
 
-                ' Reselecting the node makes the changed values show up.
-                SelectNode(pSelectedGraphNode)
+                ' Reselecting the node makes the changed values show up. The node goes by value: SelectNode
+                ' clears pSelectedGraphNode first, which a ByRef field argument would follow.
+                SelectNode((pSelectedGraphNode))
 
                 If ListOfFieldNotParsable.Length > 0 Then
                     ListOfFieldNotParsable = ListOfFieldNotParsable.TrimEnd(","c)
@@ -388,9 +389,10 @@ Partial Public Class FMainMDI
                     If e.NewValue = 1 Then
                         ViewerDocWnd.tsbPrint_Click(Me, System.EventArgs.Empty)
                     Else
-                        If m_DlgSimplePrint IsNot Nothing Then
-                            m_DlgSimplePrint.Close()
-                        End If
+                        ' The viewer's print button opens the viewer's own dialog, not m_DlgSimplePrint: every open print window is closed.
+                        For Each dlg As FSimplePrint In System.Windows.Forms.Application.OpenForms.OfType(Of FSimplePrint)().ToList()
+                            dlg.Close()
+                        Next
                     End If
                 Case "ELDATIAView_ViewerDoc_Foreground"
                     If e.NewValue = 1 Then

@@ -16,20 +16,14 @@ Partial Public Class FMainMDI
     ''' <summary>
     ''' After the viewer loaded a plan: its XML data file (plan path with us_XMLDataExt) becomes
     ''' the current document, so the viewer can start the 2D engine on it. The project's start
-    ''' plan uses the document loaded with the project.
+    ''' plan uses the document loaded with the project. The layer window then shows its layers.
     ''' </summary>
     Private Sub EndLoadDrawingHanlder()
         Dim dwfPath As String = ViewerDocWnd.DWFPath
         If XMLDoc.MainXMLDoc IsNot Nothing AndAlso XMLProject.ActiveProject IsNot Nothing AndAlso String.Equals(dwfPath, XMLProject.ActiveProject.RootDWF, StringComparison.OrdinalIgnoreCase) Then
             XMLDoc.CurrentXMLDoc = XMLDoc.MainXMLDoc
         Else
-            Dim xmlFilePath As String = Path.ChangeExtension(dwfPath, My.Settings.us_XMLDataExt)
-            Dim doc As XMLDoc = XMLDoc.LoadFromXML(xmlFilePath, My.Settings.us_CompressXML, False, My.Settings.us_BinaryData)
-            If doc Is Nothing Then doc = New XMLDoc
-            doc.Compress = My.Settings.us_CompressXML
-            doc.Binary = My.Settings.us_BinaryData
-            doc.XMLPath = xmlFilePath
-            XMLDoc.CurrentXMLDoc = doc
+            XMLDoc.CurrentXMLDoc = LoadXMLData(Path.ChangeExtension(dwfPath, My.Settings.us_XMLDataExt))
         End If
         If XMLDoc.CurrentXMLDoc IsNot pXMLDocWithEvents Then
             InitializeXMLDocEvents()
@@ -37,8 +31,22 @@ Partial Public Class FMainMDI
         End If
         Initialze2DEngineEvents()
         PropertyDocWnd.DrawingChanged()
+        LayerDocWnd.LoadLayers()
         If PlugInDocWnd.PManager IsNot Nothing Then PlugInDocWnd.DrawingChanged()
     End Sub
+
+    ''' <summary>
+    ''' The XML data file at xmlFilePath in the storage variant the settings name, or a new empty
+    ''' document that saves there.
+    ''' </summary>
+    Private Shared Function LoadXMLData(ByVal xmlFilePath As String) As XMLDoc
+        Dim doc As XMLDoc = XMLDoc.LoadFromXML(xmlFilePath, My.Settings.us_CompressXML, False, My.Settings.us_BinaryData)
+        If doc Is Nothing Then doc = New XMLDoc
+        doc.Compress = My.Settings.us_CompressXML
+        doc.Binary = My.Settings.us_BinaryData
+        doc.XMLPath = xmlFilePath
+        Return doc
+    End Function
 
     Private Sub tsbSaveXMLDoc_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSaveXMLDoc.Click
         Try

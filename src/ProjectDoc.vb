@@ -106,8 +106,9 @@ Public Class ProjectDoc : Inherits DockContent
 
                 If Project2Load <> String.Empty Then
                     'Gespeichertes Projekt laden
-                    Dim ToLoadProject As String = Project2Load.Split("\")(1)
-                    Dim ToLoadProjektGroup As String = Project2Load.Split("\")(0)
+                    ' "Group\Name" (FProjectSelector); a bare "-project Name" threw here and left the Active project loaded: it is looked up in every group.
+                    Dim ToLoadProject As String = Project2Load.Split("\").Last()
+                    Dim ToLoadProjektGroup As String = If(Project2Load.Contains("\"), Project2Load.Split("\")(0), Nothing)
                     Dim ProjekttoLoad2 As XMLProject = FindProject(ToLoadProject, ToLoadProjektGroup)
                     ProjekttoLoad2?.SuspendAE()
                     ActProject?.SuspendAE()
@@ -176,11 +177,11 @@ Public Class ProjectDoc : Inherits DockContent
 
     ''' <summary>
     ''' Compares both names case-insensitively and returns the first match, or Nothing if there is
-    ''' none.
+    ''' none. A GroupName of Nothing matches any group.
     ''' </summary>
     Private Function FindProject(ByVal ProjectName As String, ByVal GroupName As String) As XMLProject
         For Each prj As XMLProject In XMLProject.XMLProjects
-            If prj.Name.ToLower = ProjectName.ToLower AndAlso prj.GroupName.ToLower = GroupName.ToLower Then
+            If prj.Name.ToLower = ProjectName.ToLower AndAlso (GroupName Is Nothing OrElse prj.GroupName.ToLower = GroupName.ToLower) Then
                 Return prj
             End If
         Next

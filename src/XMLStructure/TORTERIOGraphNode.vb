@@ -90,11 +90,11 @@ Namespace XMLStructure
             End Get
         End Property
 
-        ''' <summary>The theme fields with this node's values, for the property grid; edits go straight into ThemeFieldValColl.</summary>
+        ''' <summary>The theme fields with this node's values, for the property grid; shown from a copy (showing them changes no data), edits are written into ThemeFieldValColl.</summary>
         <Browsable(False)>
         Public ReadOnly Property ThemeFieldValues As TORTERIOTypeDescriptor
             Get
-                Dim td As New TORTERIOTypeDescriptor(pValues) With {.CallerClass = Me, .ChangeValueAutomatic = False}
+                Dim td As New TORTERIOTypeDescriptor(New Dictionary(Of String, Object)(pValues, StringComparer.OrdinalIgnoreCase)) With {.CallerClass = Me, .ChangeValueAutomatic = False}
                 AddThemeFields(td, "Themenfelder", TORTERIOTheme.CurrentCategory)
                 AddHandler td.PropertyValueChanged, AddressOf OnValueChanged
                 OwnerDoc?.OnApplyRightsOnNodeValues(td, pGElement)
@@ -145,6 +145,7 @@ Namespace XMLStructure
         End Function
 
         Private Sub OnValueChanged(sender As Object, e As PropertyChangedEventArgs)
+            pValues(e.PropertyName) = DirectCast(sender, TORTERIOTypeDescriptor.cTORTERIOProperty).GetValue(Nothing)
             pPropertyValueChanged?.Invoke(Me, EventArgs.Empty)
             OwnerDoc?.OnUpdateElementProperties(pGElement, pValues)
         End Sub

@@ -57,7 +57,7 @@ Public Class DatabaseTests
       DBLayerPlanDarstellung.DeletePlanDarstellung(ds, pd.Key)
       Assert.Equal(0, Count(ds, "T_FM_PLAN_VIEW"))
     Finally
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -88,7 +88,7 @@ Public Class DatabaseTests
       DBLayerThemeReport.DeleteSchema(ds, id)
       Assert.Throws(Of ArgumentOutOfRangeException)(Sub() DBLayerThemeReport.SelectSchemaByID(ds, id))
     Finally
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -110,7 +110,7 @@ Public Class DatabaseTests
       Assert.Equal("ERROR", logged("Level"))
       Assert.Contains("InvalidOperationException", CStr(logged("Exception")))
     Finally
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 

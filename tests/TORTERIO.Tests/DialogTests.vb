@@ -8,29 +8,16 @@ Public Class DialogTests
     Return CType(TestEnv.Member(owner, name), T)
   End Function
 
-  ''' <summary>Closes the main window, answering its "save the changed plan?" question with No.</summary>
-  Private Shared Sub CloseWithoutSaving(main As FMainMDI)
-    Dim tm As New Timer With {.Interval = 100}
-    AddHandler tm.Tick, Sub()
-                          For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                            f.DialogResult = DialogResult.No
-                          Next
-                        End Sub
-    tm.Start()
-    main.Close()
-    tm.Stop()
-    tm.Dispose()
-  End Sub
-
   Private Shared Function EngineLayerFrozen(name As String) As Boolean
     Return CType(XMLDoc.CurrentXMLDoc.GraphDoc.LayerManager.GetLayer(name), TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer).Frozen
   End Function
 
   ''' <summary>Job 36: admin login, Datei > Layer settings: new, edit (engine layer), switch off, save; read back, applied, toggled from the viewer's toolbar.</summary>
-  <Fact(Skip:="Fails in the full run; left for the next session")>
+  <Fact>
   Public Sub LayerSettingCreatedEditedSwitchedSavedThenReadBackAndApplied()
     TestEnv.CreateDemoProject("Layers")
     Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    LayerSettingsManager.LayerSettings.Remove("RAEUME")
     PropertyService.Set("ELDATIAView.Security.AdminUser", "admin")
     PropertyService.Set("ELDATIAView.Security.AdminPasswordHash", Security.SecurityProvider.HashPassword("pw"))
     Try
@@ -80,7 +67,7 @@ Public Class DialogTests
       Assert.False(EngineLayerFrozen("Räume"))
       Assert.Equal(LayerSettingStatusEnum.ON, LayerSettingsManager.LayerSettings("RAEUME").Status)
     Finally
-      CloseWithoutSaving(main)
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -116,12 +103,12 @@ Public Class DialogTests
       Assert.False(EngineLayerFrozen("Räume"))
       Assert.Same(pdOn, PlanDarstellungsManager.CurrentPlanDarstellung)
     Finally
-      CloseWithoutSaving(main)
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
   ''' <summary>Job 38: theme report over both plans (FThemeReportFiles), hide empty columns, go to an element of the other plan.</summary>
-  <Fact(Skip:="Fails in the full run; left for the next session")>
+  <Fact>
   Public Sub ThemeReportOverTwoPlansHidesEmptyColumnsAndGoesToElement()
     Dim dir As String = TestEnv.CreateDemoProject("Report")
     For Each plan In {"demo", "second"}
@@ -141,8 +128,12 @@ Public Class DialogTests
       TestEnv.Pump(300)
       Dim grid As DataGridView = Ctl(Of DataVisualizer)(report, "dvReport").MainGrid
       Assert.Equal(4, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+      Dim hide = Ctl(Of ToolStripMenuItem)(report, "mnuHideEmptyColumns")
+      Assert.False(grid.Columns("Notiz").Visible)
+      hide.Checked = False
+      TestEnv.CallPrivate(report, "mnuHideEmptyColumns_Click", Nothing, EventArgs.Empty)
       Assert.True(grid.Columns("Notiz").Visible)
-      Ctl(Of ToolStripMenuItem)(report, "mnuHideEmptyColumns").Checked = True
+      hide.Checked = True
       TestEnv.CallPrivate(report, "mnuHideEmptyColumns_Click", Nothing, EventArgs.Empty)
       Assert.False(grid.Columns("Notiz").Visible)
       Assert.True(grid.Columns("Flaeche").Visible)
@@ -155,7 +146,7 @@ Public Class DialogTests
       Assert.Equal("second.xml", Path.GetFileName(XMLDoc.CurrentXMLDoc.XMLPath))
       Assert.Equal({"G2"}, XMLDoc.CurrentXMLDoc.GraphDoc.SelectedObjects.Cast(Of Object).Select(Function(o) CStr(CallByName(o, "Name", CallType.Get))).ToArray())
     Finally
-      CloseWithoutSaving(main)
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -218,7 +209,7 @@ Public Class DialogTests
       Next
       Assert.Equal(2, New TORTERIOUpdate().ConfigCount)
     Finally
-      CloseWithoutSaving(main)
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 

@@ -10,52 +10,9 @@ Imports WeifenLuo.WinFormsUI.Docking
 ''' <summary>The dock windows as the main window creates and joins them.</summary>
 Public Class DockTests
 
-  ''' <summary>Runs act on the next modal form (input box, message box, file dialog); closes it after a timeout.</summary>
-  Private Shared Sub WhenModal(act As Action(Of Form))
-    Dim until As Date = Now.AddSeconds(15)
-    Dim tm As New Timer With {.Interval = 50}
-    AddHandler tm.Tick, Sub()
-                          Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                          If f Is Nothing AndAlso Now < until Then Return
-                          tm.Stop()
-                          If f IsNot Nothing Then act(f)
-                        End Sub
-    tm.Start()
-  End Sub
-
-  ''' <summary>Closes the main window, answering its questions about unsaved data with No.</summary>
-  Private Shared Sub CloseMain(main As FMainMDI)
-    Dim tm As New Timer With {.Interval = 100}
-    AddHandler tm.Tick, Sub(s, e) AnswerNo()
-    tm.Start()
-    main.Close()
-    TestEnv.Pump(300)
-    tm.Stop()
-  End Sub
-
-  Private Shared Sub AnswerNo()
-    Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-    If f Is Nothing Then Return
-    Dim answers = New String() {"No", "Nein", "OK"}
-    Dim b = Controls(f).OfType(Of Button)().FirstOrDefault(Function(x) answers.Contains(x.Text.Replace("&", "")))
-    If b Is Nothing Then
-      f.Close()
-    Else
-      b.PerformClick()
-    End If
-  End Sub
-
-  Private Shared Function Controls(c As Control) As IEnumerable(Of Control)
-    Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
-  End Function
-
-  Private Shared Sub Press(f As Form, text As String)
-    Controls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = text).PerformClick()
-  End Sub
-
   ''' <summary>Answers an input box (or a file dialog's name box) with text.</summary>
   Private Shared Sub Enter(text As String, Optional button As String = Nothing)
-    WhenModal(Sub(f)
+    WhenShown(Of Form)(Sub(f)
                 Dim box As Control = If(CType(Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown), Control),
                                         Controls(f).OfType(Of TextBox)().First(Function(t) Not t.Multiline))
                 box.Text = text
@@ -152,7 +109,7 @@ Public Class DockTests
       Enter("Delta")
       menuClick("mnuNewProject")
       tree.SelectedNode = tree.Nodes("Tests").Nodes("Beta")
-      WhenModal(Sub(f) Press(f, "Yes"))
+      WhenShown(Of Form)(Sub(f) Press(f, "Yes"))
       menuClick("mnuDeleteProject")
       menuClick("mnuSaveProjects")
       Dim saved = XDocument.Load(Path.Combine(PlugInManager.AppDataPath, "Projects", "Projects.xml")).Root
@@ -187,7 +144,7 @@ Public Class DockTests
                Dim dlg As New ProjectFileTreeDoc With {.ShowAsDialog = True}
                dlg.InitProjectFileTree("*.dwf", "")
                dlg.TreeCheckBoxes = True
-               WhenModal(Sub(f)
+               WhenShown(Of Form)(Sub(f)
                            TestEnv.Pump(500)
                            CType(TestEnv.Member(f, "trvDirTree"), TreeView).Nodes(1).Checked = True
                            CType(TestEnv.Member(f, "cmdOK"), Button).PerformClick()
@@ -216,7 +173,7 @@ Public Class DockTests
   End Sub
 
   ''' <summary>A file dropped on the links list becomes a link of the node and opens in its program; a new appointment of the link is listed in the appointments window.</summary>
-  <Fact(Skip:="Fails in the full run; left for the next session")>
+  <Fact>
   Public Sub AFileLinkIsAddedAndOpenedAndAnAppointmentReachesTheAppointmentsWindow()
     WithMain(Sub(main, dir)
                Dim marker = Path.Combine(dir, "opened.txt")
@@ -238,7 +195,7 @@ Public Class DockTests
                End While
                Assert.True(File.Exists(marker))
 
-               WhenModal(Sub(f)
+               WhenShown(Of Form)(Sub(f)
                            Controls(f).OfType(Of TextBox)().First(Function(t) Not t.Multiline).Text = "Begehung"
                            f.AcceptButton.PerformClick()
                          End Sub)
@@ -247,6 +204,8 @@ Public Class DockTests
                Assert.Equal("G2", CType(links.SelectedGraphNode.FileLinks.Single().Termine(1), TORTERIOTermin).ParObject)
                Menu(main, "mnuTermineDoc")
                Dim termine = CType(TestEnv.Member(TestEnv.Member(main, "TermineDocWnd"), "lstTermine"), ListView)
+               ' A layout saved earlier may have left the window open: its list is read again by its button.
+               Menu(TestEnv.Member(main, "TermineDocWnd"), "tsbRefresh")
                Assert.Equal({"Begehung", "G2"}, {termine.Items(0).SubItems(1).Text, termine.Items(0).SubItems(3).Text})
              End Sub)
   End Sub
@@ -257,7 +216,7 @@ Public Class DockTests
     Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
     IO.File.WriteAllText(file, "pdf")
     Dim shown As String = Nothing
-    WhenModal(Sub(f)
+    WhenShown(Of Form)(Sub(f)
                 shown = f.Text
                 f.Close()
               End Sub)
@@ -372,13 +331,27 @@ Public Class DockTests
              End Sub)
   End Sub
 
+  ''' <summary>The layer window shows the plan's layers from the start; a layer copied under a chosen parent takes copies of its objects.</summary>
+  <Fact>
+  Public Sub TheLayerWindowShowsThePlansLayersAndCopiesALayerWithItsObjects()
+    WithMain(Sub(main, dir)
+               Dim doc As LayerDoc = CType(TestEnv.Member(main, "LayerDocWnd"), LayerDoc)
+               Dim tree = CType(TestEnv.Member(doc, "trvLayer"), TreeView)
+               Assert.Equal("Räume", tree.Nodes(0).Nodes(0).Text)
+               WhenShown(Of Form)(Sub(f) Press(f, "OK"))
+               doc.CopyEbene(XMLDoc.CurrentXMLDoc.GraphDoc.LayerManager.GetLayer("Räume"))
+               Assert.Equal(6, XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects.Count)
+               Assert.Equal({"Räume", "Räume_Kopie"}, tree.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).OrderBy(Function(t) t))
+             End Sub)
+  End Sub
+
   ''' <summary>An exported theme comes back by import after it was deleted (admin window, SOAP file).</summary>
   <Fact>
   Public Sub AThemeIsExportedDeletedAndImportedAgain()
     WithMain(Sub(main, dir)
                PropertyService.Set("ELDATIAView.Security.AdminUser", "admin")
                PropertyService.Set("ELDATIAView.Security.AdminPasswordHash", PlugInLib.Security.SecurityProvider.HashPassword("geheim"))
-               WhenModal(Sub(f)
+               WhenShown(Of Form)(Sub(f)
                            CType(TestEnv.Member(f, "txtUser"), TextBox).Text = "admin"
                            CType(TestEnv.Member(f, "txtPassword"), TextBox).Text = "geheim"
                            CType(TestEnv.Member(f, "cmdOK"), Button).PerformClick()
@@ -392,7 +365,7 @@ Public Class DockTests
                Enter(export, "Save")
                CType(TestEnv.Member(doc, "cmdThemeExport"), Button).PerformClick()
                Assert.True(File.Exists(export))
-               WhenModal(Sub(f) Press(f, "Yes"))
+               WhenShown(Of Form)(Sub(f) Press(f, "Yes"))
                CType(TestEnv.Member(doc, "cmdRemoveTheme"), Button).PerformClick()
                Assert.Null(XMLDoc.MainXMLDoc.Themes("Raum"))
                Enter(export, "Open")

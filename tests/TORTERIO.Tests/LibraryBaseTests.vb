@@ -27,15 +27,22 @@ Public Class LibraryBaseTests
   <Fact>
   Public Sub PropertySavedIsReadBackByANewInitialisationOfItsConfigOnly()
     TestEnv.PrepareLikeMain()
-    PropertyService.Set("ELDATIAView.Quickinfo.Delay", 1200)
-    PropertyService.Set("ELDATIAView.Core.ShowToolbar", False)
-    PropertyService.Save()
-    PropertyService.Set("ELDATIAView.Quickinfo.Delay", 5)
-    TestEnv.CallMainStep("InitializeProperties", "Other")
-    Assert.Equal(7, PropertyService.Get(Of Integer)("ELDATIAView.Quickinfo.Delay", 7))
-    TestEnv.CallMainStep("InitializeProperties", "ELDATIAView")
-    Assert.Equal(1200, PropertyService.Get(Of Integer)("ELDATIAView.Quickinfo.Delay", 0))
-    Assert.False(PropertyService.Get(Of Boolean)("ELDATIAView.Core.ShowToolbar", True))
+    Try
+      PropertyService.Set("ELDATIAView.Quickinfo.Delay", 1200)
+      PropertyService.Set("ELDATIAView.Core.ShowToolbar", False)
+      PropertyService.Save()
+      PropertyService.Set("ELDATIAView.Quickinfo.Delay", 5)
+      TestEnv.CallMainStep("InitializeProperties", "Other")
+      Assert.Equal(7, PropertyService.Get(Of Integer)("ELDATIAView.Quickinfo.Delay", 7))
+      TestEnv.CallMainStep("InitializeProperties", "ELDATIAView")
+      Assert.Equal(1200, PropertyService.Get(Of Integer)("ELDATIAView.Quickinfo.Delay", 0))
+      Assert.False(PropertyService.Get(Of Boolean)("ELDATIAView.Core.ShowToolbar", True))
+    Finally
+      ' The later tests' main windows start with their tool bars.
+      TestEnv.CallMainStep("InitializeProperties", "ELDATIAView")
+      PropertyService.Set("ELDATIAView.Core.ShowToolbar", True)
+      PropertyService.Save()
+    End Try
   End Sub
 
   <Fact>

@@ -96,7 +96,7 @@ Public Class LibraryFormsTests
   End Sub
 
   ''' <summary>Paper chosen in the printer panel reaches the print document (no printer here, so its page settings object is compared), and the plot frame lines take the session values, overridden by the dialog's own.</summary>
-  <Fact(Skip:="Fails in the full run; left for the next session")>
+  <Fact>
   Public Sub PrintSettingsAndPlotValuesAreCarriedIntoThePrint()
     TestEnv.PrepareLikeMain()
     Using frm As New FSimplePrint(Nothing)
@@ -105,11 +105,11 @@ Public Class LibraryFormsTests
       panel.OnPrinterSettingsChanged(Me, EventArgs.Empty)
       Assert.Same(panel.PrinterSettings, frm.Document.PrinterSettings)
       Assert.Same(panel.PrinterSettings.DefaultPageSettings, frm.Document.DefaultPageSettings)
+      FSimplePrint.SessionValues.Clear()
       FSimplePrint.SessionValues("Plan") = "EG"
       FSimplePrint.SessionValues("Masstab") = "1:50"
       frm.PlkProperties("Masstab") = "1:100"
       Assert.Equal({"Masstab: 1:100", "Plan: EG"}, frm.GetPlkLines())
-      FSimplePrint.SessionValues.Clear()
     End Using
   End Sub
 

@@ -30,7 +30,7 @@ Public Class LibraryPlugInTests
       Assert.EndsWith("second.xml", status)
     Finally
       SessionService.Set("UID", 0)
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 

@@ -81,6 +81,27 @@ Public Class LibraryXMLStructureTests
     Next
   End Sub
 
+  ''' <summary>Selecting an element in the viewer (its theme fields shown, one without a value) leaves the plan's data unchanged; an edit in the grid marks it changed.</summary>
+  <Fact>
+  Public Sub SelectingAnElementDoesNotMarkTheDataChangedAnEditDoes()
+    TestEnv.CreateDemoProject("Select")
+    Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    Try
+      Dim doc = XMLDoc.CurrentXMLDoc
+      Dim g2 As ISHGBase = doc.GraphDoc.GraphObjects("G2")
+      g2.SelectMe()
+      TestEnv.Pump(200)
+      Dim shown = TryCast(CType(TestEnv.Member(main, "PlugInDocWnd"), PlugInDoc).PManager.PropertyGrid.SelectedObject, TORTERIOTypeDescriptor)
+      Assert.NotNull(shown)
+      Assert.False(doc.Changed)
+      shown("Flaeche") = 12.5
+      Assert.True(doc.Changed)
+      Assert.Equal(12.5, CType(g2.AttachedObjects, TORTERIOGraphNode).ThemeFieldValColl("Flaeche"))
+    Finally
+      TestEnv.CloseMain(main)
+    End Try
+  End Sub
+
   ''' <summary>A layer setting stored in the LayerSettings folder and read back switches the current plan's engine layers, and its tool strip button switches them back.</summary>
   <Fact>
   Public Sub LayerSettingSwitchesTheEnginesLayers()

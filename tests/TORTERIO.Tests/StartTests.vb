@@ -7,20 +7,6 @@ Imports WeifenLuo.WinFormsUI.Docking
 
 ''' <summary>The start (Sub Main's steps, arguments, second instance, saved state) and the main window's menus.</summary>
 Public Class StartTests
-  Implements IDisposable
-
-  ''' <summary>Closes a modal dialog (message box) that a faulty path would leave open, so a run never hangs.</summary>
-  Private ReadOnly m_DialogCloser As New Timer With {.Interval = 1000}
-
-  Public Sub New()
-    AddHandler m_DialogCloser.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
-    m_DialogCloser.Start()
-  End Sub
-
-  Public Sub Dispose() Implements IDisposable.Dispose
-    m_DialogCloser.Dispose()
-  End Sub
-
   Private Shared Sub SetCommandLine(ParamArray args As String())
     Dim app = GetType(FMainMDI).Assembly.GetType("TORTERIO.My.MyProject").GetProperty("Application", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
     GetType(ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(app, New ReadOnlyCollection(Of String)(args))
@@ -46,7 +32,7 @@ Public Class StartTests
       Assert.Equal(3, XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects.Count)
       Assert.False(XMLDoc.CurrentXMLDoc.GraphDoc.Suspended)
     Finally
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -68,7 +54,7 @@ Public Class StartTests
       Assert.Empty(args)
     Finally
       SetCommandLine()
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -98,9 +84,7 @@ Public Class StartTests
       Assert.Equal(Path.Combine(dir, "second.dwf"), viewer.DWFPath)
     Finally
       PropertyService.Set("StandInPlugIn.DataFile", Nothing)
-      ' Selecting marks the data changed; saved here so closing asks nothing.
-      If XMLDoc.CurrentXMLDoc.Changed Then XMLDoc.CurrentXMLDoc.Save()
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -117,7 +101,7 @@ Public Class StartTests
     CType(TestEnv.Member(viewer, "toolContainer"), ToolStripContainer).RightToolStripPanel.Join(TestEnv.Member(viewer, "toolMeasure"), 0)
     CType(TestEnv.Member(main, "InfoPanelDocWnd"), DockContent).Hide()
     TestEnv.Pump(200)
-    main.Close()
+    TestEnv.CloseMain(main)
     main = TestEnv.ShowMainWindow()
     Try
       viewer = CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc)
@@ -128,7 +112,7 @@ Public Class StartTests
       Assert.Equal(1, backups.Count)
       Assert.StartsWith(Now.ToString("d"), backups(0).Text)
     Finally
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -146,7 +130,7 @@ Public Class StartTests
       Assert.Equal("P-17", FSimplePrint.SessionValues("Plannummer"))
       Assert.True(PlugInManager.Instance.LoadedPlugIns.ContainsKey("FMS Baum"))
     Finally
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -179,7 +163,7 @@ Public Class StartTests
       Menu(main, "VollbildToolStripMenuItem")
       Assert.True(status.Visible)
     Finally
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -203,7 +187,7 @@ Public Class StartTests
       Assert.Equal(Path.Combine(dir, "second.dwf"), CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc).DWFPath)
     Finally
       settings("us_MapAustria") = oldMap
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -220,7 +204,7 @@ Public Class StartTests
       Assert.Contains("support@mail.example", File.ReadAllText(Path.Combine(mail, "message.txt")))
       Assert.False(File.Exists(Path.Combine(PlugInManager.AppDataPath, "Log", "CopyLog.txt")))
     Finally
-      main.Close()
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 

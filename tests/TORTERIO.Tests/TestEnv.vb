@@ -19,11 +19,17 @@ Public Module TestEnv
   Public Sub PrepareLikeMain()
     If m_Prepared Then Return
     m_Prepared = True
-    ' A question box left open by a failing step would hang the run: any modal form still open at a
-    ' tick is closed, so the test fails instead.
-    Dim closer As New Timer With {.Interval = 3000}
-    AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
-    closer.Start()
+    ' A dialog left open by a failing step would hang the run: a modal form still open 20 s after
+    ' it was first seen is closed, so the test fails instead.
+    Dim seen As New Dictionary(Of Form, Date)
+    Dim watchdog As New Timer With {.Interval = 1000}
+    AddHandler watchdog.Tick, Sub()
+                                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                  If Not seen.ContainsKey(f) Then seen(f) = Now
+                                  If Now - seen(f) > TimeSpan.FromSeconds(20) Then f.Close()
+                                Next
+                              End Sub
+    watchdog.Start()
     CallMainStep("InitAppDataTempFolder", PlugInManager.AppDataTemplatePath)
     CallMainStep("SyncAppDataFolder")
     CallMainStep("InitializeProperties", "ELDATIAView")
@@ -74,11 +80,37 @@ Public Module TestEnv
     GetType(FMainMDI).GetField("m_Application", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, app)
     ' New builds the window only for the process's first main window; each test gets a whole one.
     GetType(FMainMDI).GetField("FirstInstance", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, True)
+    ' The plug-ins of an earlier test's window went with it, as with the end of a process.
+    DropHandlersOfClosedWindows()
+    If PlugInManager.Instance IsNot Nothing Then
+      PlugInManager.Instance.LoadedPlugIns.Clear()
+      PlugInManager.Instance.LoadedPlugInContainers.Clear()
+    End If
     Dim main As New FMainMDI()
     main.Show()
     Pump(1500)
     Return main
   End Function
+
+  ''' <summary>Drops the handlers that windows of earlier tests left on shared events, as the end of their process would.</summary>
+  Private Sub DropHandlersOfClosedWindows()
+    Dim types As Type()
+    Try
+      types = GetType(FMainMDI).Assembly.GetTypes()
+    Catch ex As ReflectionTypeLoadException
+      types = ex.Types ' The WPF types can't load under Mono; the rest can.
+    End Try
+    For Each t In types.Where(Function(x) x IsNot Nothing AndAlso Not x.ContainsGenericParameters)
+      For Each f In t.GetFields(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).Where(Function(x) GetType([Delegate]).IsAssignableFrom(x.FieldType))
+        Dim d = CType(f.GetValue(Nothing), [Delegate])
+        If d Is Nothing Then Continue For
+        For Each h In d.GetInvocationList().Where(Function(x) TypeOf x.Target Is Control AndAlso CType(x.Target, Control).IsDisposed)
+          d = [Delegate].Remove(d, h)
+        Next
+        f.SetValue(Nothing, d)
+      Next
+    Next
+  End Sub
 
   ''' <summary>A private member of the main window (its dock windows are private properties).</summary>
   Public Function Member(main As Object, name As String) As Object
@@ -97,27 +129,53 @@ Public Module TestEnv
     End While
   End Sub
 
-  ''' <summary>
-  ''' Runs act once on the first visible form of type T (a modal dialog the code under test opens).
-  ''' Gives up after timeoutMs, then closes every open modal form, so a test never hangs on one.
-  ''' </summary>
-  Public Sub WhenShown(Of T As Form)(act As Action(Of T), Optional timeoutMs As Integer = 20000)
+  ''' <summary>Runs act once on the last visible modal form of type T (a dialog or message box the code under test opens); gives up after timeoutMs.</summary>
+  Public Sub WhenShown(Of T As Form)(act As Action(Of T), Optional timeoutMs As Integer = 15000)
     Dim until As Date = Now.AddMilliseconds(timeoutMs)
     Dim tm As New Timer With {.Interval = 50}
     AddHandler tm.Tick, Sub()
-                          Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                          Dim f As T = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
                           If f Is Nothing AndAlso Now < until Then Return
                           tm.Stop()
                           tm.Dispose()
-                          If f IsNot Nothing Then
-                            act(f)
-                          Else
-                            For Each m As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                              m.Close()
-                            Next
-                          End If
+                          If f IsNot Nothing Then act(f)
                         End Sub
     tm.Start()
+  End Sub
+
+  ''' <summary>Closes the main window, answering its questions about unsaved data with No.</summary>
+  Public Sub CloseMain(main As FMainMDI)
+    Using tm As New Timer With {.Interval = 100}
+      AddHandler tm.Tick, Sub(s, e) AnswerNo()
+      tm.Start()
+      ' Plug-in windows go first, so the layout saved on close brings none back in a later test.
+      For Each f In PlugInManager.Instance.LoadedPlugInContainers.Values.ToList()
+        f.Close()
+      Next
+      main.Close()
+      Pump(300)
+    End Using
+  End Sub
+
+  Private Sub AnswerNo()
+    Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+    If f Is Nothing Then Return
+    Dim answers = New String() {"No", "Nein", "OK"}
+    Dim b = Controls(f).OfType(Of Button)().FirstOrDefault(Function(x) answers.Contains(x.Text.Replace("&", "")))
+    If b Is Nothing Then
+      f.Close()
+    Else
+      b.PerformClick()
+    End If
+  End Sub
+
+  ''' <summary>A control and all controls inside it, at any depth.</summary>
+  Public Function Controls(c As Control) As IEnumerable(Of Control)
+    Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
+  End Function
+
+  Public Sub Press(f As Form, text As String)
+    Controls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = text).PerformClick()
   End Sub
 
   ''' <summary>Calls a private method (an event handler the program joins to a menu item or button).</summary>

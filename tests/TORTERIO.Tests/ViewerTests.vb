@@ -41,11 +41,7 @@ Public Class ViewerTests
     Try
       test(main, CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc))
     Finally
-      Using answer As New Timer With {.Interval = 200}
-        AddHandler answer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
-        answer.Start()
-        main.Close()
-      End Using
+      TestEnv.CloseMain(main)
     End Try
   End Sub
 
@@ -136,9 +132,27 @@ Public Class ViewerTests
                  ClickTool(viewer, "tsbMeaPoly")
                  ClickAt(viewer, 20, 20)
                  ClickAt(viewer, 50, 60)
-                 Assert.StartsWith("Länge: 50", Doc().ActiveText)
+                 ' The clicks land on whole pixels: the length is 50 within a pixel's size.
+                 Assert.InRange(Double.Parse(Doc().ActiveText.Split(" "c)(1)), 49.0, 51.0)
                  Click(viewer, "tsbDrawCommit")
                  Assert.Equal(3, Doc().GraphObjects.Count)
+               End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub ThemeValuesCopiedFromOneElementArePastedIntoAnotherAndSaved()
+    WithViewer(Sub(main, viewer)
+                 ClickAt(viewer, 70, 50)
+                 Click(viewer, "tsbCopyProperties")
+                 ClickAt(viewer, 200, 50)
+                 Click(viewer, "tsbPaste")
+                 CType(TestEnv.Member(main, "mnuSaveXMLDoc"), ToolStripItem).PerformClick()
+                 Dim cur = XMLDoc.CurrentXMLDoc
+                 For Each d In {cur, XMLDoc.LoadFromXML(cur.XMLPath, cur.Compress, False, cur.Binary)}
+                   Dim g2 = d.GraphDoc.GraphObjects.Cast(Of TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase).Single(Function(o) o.Name = "G2")
+                   Dim values = CType(g2.AttachedObjects, XMLStructure.TORTERIOGraphNode).ThemeFieldValColl
+                   Assert.Equal({"1.01", "6000"}, {CStr(values("Nummer")), CStr(values("Flaeche"))})
+                 Next
                End Sub)
   End Sub
 
