@@ -705,7 +705,7 @@ Public Class FMultiThemeReport
         ' setter saves automatically.
         FMultiThemeReportSaving.FMultiThemeReportSaving.SaveSchema(m_ds, cmbTables.SelectedValue.ToString, dvReport, pCurrentUserID, True)
 
-        System.Windows.MessageBox.Show("Die Ansicht wurde gespeichert.", "Themenbericht", System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information)
+        MessageBox.Show("Die Ansicht wurde gespeichert.", "Themenbericht", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub btnResetView_Click(sender As Object, e As EventArgs) Handles btnResetView.Click

@@ -662,7 +662,7 @@ Public Class ProjectDoc : Inherits DockContent
                         ' The project is removed from the model while its node is still selected,
                         ' because both steps read the name from SelectedNode.
                         XMLProject.RemoveProject(trvProjects.SelectedNode.Name)
-                        trvProjects.Nodes.Remove(trvProjects.SelectedNode)
+                        trvProjects.SelectedNode.Remove()
 
                         pDropEvent = False
 

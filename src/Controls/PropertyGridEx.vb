@@ -13,6 +13,7 @@ Namespace PropertyGridEx
         Private ReadOnly m_ToolStrip As ToolStrip
         Private ReadOnly m_Title As Label
         Private ReadOnly m_Description As Label
+        Private ReadOnly m_Added As New List(Of ToolStripItem)
 
         ''' <summary>Kept here because Mono's PropertyGrid has no DisabledItemForeColor.</summary>
         Public Shadows Property DisabledItemForeColor As Color
@@ -20,8 +21,17 @@ Namespace PropertyGridEx
         Public Sub New()
             m_ToolStrip = Controls.OfType(Of ToolStrip)().FirstOrDefault()
             If m_ToolStrip Is Nothing Then m_ToolStrip = New ToolStrip
+            AddHandler m_ToolStrip.ItemAdded, Sub(s, e) If e.Item.GetType().DeclaringType IsNot GetType(PropertyGrid) AndAlso Not m_Added.Contains(e.Item) Then m_Added.Add(e.Item)
             m_Title = If(FindLabel("m_labelTitle", "help_title_label"), New Label)
             m_Description = If(FindLabel("m_labelDesc", "help_description_label"), New Label)
+        End Sub
+
+        ''' <summary>Mono's grid rebuilds its tool strip when the selection changes; the items callers added are put back.</summary>
+        Protected Overrides Sub OnSelectedObjectsChanged(e As EventArgs)
+            MyBase.OnSelectedObjectsChanged(e)
+            For Each item In m_Added.Where(Function(i) Not m_ToolStrip.Items.Contains(i)).ToList()
+                m_ToolStrip.Items.Add(item)
+            Next
         End Sub
 
         Private Function FindLabel(ParamArray names As String()) As Label
