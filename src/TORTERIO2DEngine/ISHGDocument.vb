@@ -112,6 +112,7 @@ Namespace TORTERIO2DEngine.TORTERIODocuments
         Private pMouse As TORTERIOPoint
         Private pResult As ISHGBase, pResultText As String = ""
         Private pHover As ISHGBase
+        Private WithEvents pToolTipTimer As New System.Windows.Forms.Timer
         Private pNameCounter As Integer
         Private pSelTrans As Integer, pSelPending As Boolean
         Private pBound As Control
@@ -417,7 +418,7 @@ Namespace TORTERIO2DEngine.TORTERIODocuments
             Return False
         End Function
 
-        ''' <summary>Mouse position (screen, rotation undone): follows a running command, raises the tool tip request for a newly hovered object.</summary>
+        ''' <summary>Mouse position (screen, rotation undone): follows a running command; the tool tip request for the hovered object follows once the mouse rests there for ELDATIAView.Quickinfo.Delay ms.</summary>
         Public Function MouseMove(p As PointF, e As MouseEventArgs, g As Graphics) As Boolean
             Dim c = TransformPointCAD(p)
             If CMDActive Then
@@ -425,12 +426,19 @@ Namespace TORTERIO2DEngine.TORTERIODocuments
                 UpdateActiveText()
             End If
             Dim hit = HitObjects(c, PickTolerance, True).FirstOrDefault()
-            If hit IsNot pHover Then
-                pHover = hit
-                If hit IsNot Nothing Then pToolTip?.Invoke(hit, EventArgs.Empty)
+            pHover = hit
+            pToolTipTimer.Stop()
+            If hit IsNot Nothing AndAlso pToolTip IsNot Nothing Then
+                pToolTipTimer.Interval = System.Math.Max(1, PropertyService.Get(Of Integer)("ELDATIAView.Quickinfo.Delay", 800))
+                pToolTipTimer.Start()
             End If
             Return hit IsNot Nothing
         End Function
+
+        Private Sub pToolTipTimer_Tick(sender As Object, e As EventArgs) Handles pToolTipTimer.Tick
+            pToolTipTimer.Stop()
+            If pHover IsNot Nothing Then pToolTip?.Invoke(pHover, EventArgs.Empty)
+        End Sub
 
         Private Function Snap(p As TORTERIOPoint) As TORTERIOPoint
             If SnapMode = SnapModeEnum.None Then Return p

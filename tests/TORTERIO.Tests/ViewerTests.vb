@@ -126,6 +126,20 @@ Public Class ViewerTests
                End Sub)
   End Sub
 
+  ''' <summary>Job 14: resting the mouse on an element's outline shows its theme fields that have a value as the quick info.</summary>
+  <Fact>
+  Public Sub HoveringAnElementShowsItsThemeValuesAsQuickInfo()
+    WithViewer(Sub(main, viewer)
+                 Dim s = Doc().TransformPoint(New TORTERIOPoint(20, 50))
+                 Dim ctrl As Control = CType(TestEnv.Member(viewer, "dwfMain"), Control)
+                 GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {New MouseEventArgs(MouseButtons.None, 0, CInt(s.X), CInt(s.Y), 0)})
+                 TestEnv.Pump(1500)
+                 Dim tip = CStr(CType(TestEnv.Member(viewer, "toolTipDWF"), ToolTip).Tag)
+                 Assert.Contains("Raumnummer - {\b 1.01}", tip)
+                 Assert.Contains("Fläche - {\b 6000}", tip)
+               End Sub)
+  End Sub
+
   <Fact>
   Public Sub AMeasuredDistanceIsReported()
     WithViewer(Sub(main, viewer)
