@@ -291,7 +291,6 @@ Partial Public Class ViewerDoc
             GetBitmap(args)
             Dim m_Image As Bitmap = CType(args.Image, Bitmap)
             System.Windows.Forms.Clipboard.SetImage(m_Image)
-            m_Image.Dispose()
         Catch ex As Exception
             LogHandler.ShowError(GetType(ViewerDoc), ResourceManager.Instance.GetResource("TORTERIO.ViewerDoc.MessageTextError$tsbCopyImage_Click"), ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$tsbAdmin_Click_TITLE"), ex)
         End Try

@@ -120,10 +120,10 @@ Partial Public Class ViewerDoc
             Select Case e.ClickedItem.Name
                 Case tsbDrawSymbol.Name
                     Try
-                        ' The stored path is uppercased so the %APPPATH% placeholder matches
-                        ' however it is cased, then doubled backslashes are collapsed. For
-                        ' example, "%AppPath%\\sym.png" becomes AppDataPath & "\SYM.PNG".
-                        Dim img As Image = Image.FromFile(My.Settings.us_StdSymbol.ToUpper.Replace("%APPPATH%", PlugInLib.PlugInManager.AppDataPath).Replace("\\", "\"))
+                        ' The %APPPATH% placeholder matches however it is cased, doubled backslashes
+                        ' are collapsed and backslashes become the platform's separator. For
+                        ' example, "%AppPath%\\sym.png" becomes AppDataPath & "\sym.png".
+                        Dim img As Image = Image.FromFile(Strings.Replace(My.Settings.us_StdSymbol, "%APPPATH%", PlugInLib.PlugInManager.AppDataPath, Compare:=CompareMethod.Text).Replace("\\", "\").Replace("\"c, IO.Path.DirectorySeparatorChar))
                         XMLDoc.CurrentXMLDoc.GraphDoc.ExcecuteCmd(ISHGDocument.DrawCommands.Symbol, img)
                     Catch ex As Exception
                         ' If the symbol image cannot be loaded, an error is shown and no draw

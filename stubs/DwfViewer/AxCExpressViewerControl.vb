@@ -316,11 +316,11 @@ Namespace Global.AxExpressViewerDll
         End Sub
 
         Private Sub Control_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
-            RaiseEvent OnKeyDown(Me, New IAdViewerEvents_OnKeyDownEvent(e.KeyValue))
+            RaiseEvent OnKeyDown(Me, New IAdViewerEvents_OnKeyDownEvent(CInt(e.KeyCode)))
         End Sub
 
         Private Sub Control_KeyUp(sender As Object, e As KeyEventArgs) Handles MyBase.KeyUp
-            RaiseEvent OnKeyUp(Me, New IAdViewerEvents_OnKeyUpEvent(e.KeyValue))
+            RaiseEvent OnKeyUp(Me, New IAdViewerEvents_OnKeyUpEvent(CInt(e.KeyCode)))
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
