@@ -93,12 +93,13 @@ Partial Public Class ViewerDoc
 
         lblProjectError.Location = New Point(toolContainer.ContentPanel.Width / 2 - lblProjectError.Width / 2,
                                              toolContainer.ContentPanel.Height / 2)
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then LayoutToolStripsInRow()
+        LayoutToolStripsInRow()
 
     End Sub
 
     ''' <summary>Mono's ToolStripPanel overlaps the designer's strips and hides a second row: each panel shows its visible strips side by side.</summary>
     Private Sub LayoutToolStripsInRow()
+        If Type.GetType("Mono.Runtime") Is Nothing Then Return
         For Each panel In {toolContainer.TopToolStripPanel, toolContainer.BottomToolStripPanel}
             Dim x = 0
             For Each ts In panel.Controls.OfType(Of ToolStrip)().Where(Function(t) t.Visible).ToList()

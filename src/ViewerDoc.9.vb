@@ -251,7 +251,7 @@ Partial Public Class ViewerDoc
     Public Sub MakeAdmin()
         Me.toolDWFCommands.Visible = True
         ' Mono's strip panel leaves a strip shown later under its neighbours until the next resize.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then LayoutToolStripsInRow()
+        LayoutToolStripsInRow()
     End Sub
 
 #Region "Drucken"

@@ -26,29 +26,6 @@ Public Class DockTests
     End Get
   End Property
 
-  Private Shared Sub Menu(owner As Object, name As String)
-    CType(TestEnv.Member(owner, name), ToolStripItem).PerformClick()
-    TestEnv.Pump(300)
-  End Sub
-
-  Private Shared Sub ClickElement(main As FMainMDI, x As Double, y As Double)
-    Dim ctrl As Control = CType(TestEnv.Member(TestEnv.Member(main, "ViewerDocWnd"), "dwfMain"), Control)
-    Dim s = XMLDoc.CurrentXMLDoc.GraphDoc.TransformPoint(New TORTERIOPoint(x, y))
-    For Each m In {"OnMouseDown", "OnMouseUp"}
-      GetType(Control).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {New MouseEventArgs(MouseButtons.Left, 1, CInt(s.X), CInt(s.Y), 0)})
-    Next
-    TestEnv.Pump(200)
-  End Sub
-
-  Private Shared Sub WithMain(test As Action(Of FMainMDI, String))
-    Dim dir = TestEnv.CreateDemoProject("Dock")
-    Dim main As FMainMDI = TestEnv.ShowMainWindow()
-    Try
-      test(main, dir)
-    Finally
-      CloseMain(main)
-    End Try
-  End Sub
 
   ''' <summary>
   ''' Projects.xml with two projects in group Tests (Alpha active on a.dwf, Beta on b\second.dwf) and
@@ -125,7 +102,7 @@ Public Class DockTests
   ''' <summary>The include/exclude filters from the settings and the name filter; dialog mode lists the checked files.</summary>
   <Fact>
   Public Sub TheExplorerFiltersAndItsDialogModeReturnsTheCheckedFiles()
-    WithMain(Sub(main, dir)
+    WithMain("Dock", Sub(main, dir)
                File.WriteAllText(Path.Combine(dir, "notes.pdf"), "pdf")
                Menu(main, "mnuExplorerDoc")
                Dim explorer As ProjectFileTreeDoc = CType(TestEnv.Member(main, "ProjectFileTreeDocWnd"), ProjectFileTreeDoc)
@@ -156,8 +133,8 @@ Public Class DockTests
 
   <Fact>
   Public Sub APropertyEditedInThePropertyWindowIsPublishedForAnElementWithoutId()
-    WithMain(Sub(main, dir)
-               ClickElement(main, 200, 50)
+    WithMain("Dock", Sub(main, dir)
+               ClickAt(CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc), 200, 50)
                Dim element = CType(XMLDoc.CurrentXMLDoc.GraphDoc.SelectedObjects(0), ISHGBase)
                Assert.Equal("G2", element.Name)
                element.ELDATIAId = ""
@@ -175,12 +152,12 @@ Public Class DockTests
   ''' <summary>A file dropped on the links list becomes a link of the node and opens in its program; a new appointment of the link is listed in the appointments window.</summary>
   <Fact>
   Public Sub AFileLinkIsAddedAndOpenedAndAnAppointmentReachesTheAppointmentsWindow()
-    WithMain(Sub(main, dir)
+    WithMain("Dock", Sub(main, dir)
                Dim marker = Path.Combine(dir, "opened.txt")
                Dim script = Path.Combine(dir, "open.sh")
                File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ok > '" & marker & "'" & vbLf)
                Process.Start("chmod", "+x " & script).WaitForExit()
-               ClickElement(main, 200, 50)
+               ClickAt(CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc), 200, 50)
                Menu(main, "mnuFileLinksDoc")
                Dim links As FileLinksDoc = CType(TestEnv.Member(main, "FileLinksDocWnd"), FileLinksDoc)
                Dim list = CType(TestEnv.Member(links, "lstDocuments"), ListView)
@@ -199,7 +176,7 @@ Public Class DockTests
                            Controls(f).OfType(Of TextBox)().First(Function(t) Not t.Multiline).Text = "Begehung"
                            f.AcceptButton.PerformClick()
                          End Sub)
-               CType(TestEnv.Member(links, "tsbNewTermin"), ToolStripItem).PerformClick()
+               Menu(links, "tsbNewTermin")
                ' The appointment list follows the selected link, so the appointment is the link's.
                Assert.Equal("G2", CType(links.SelectedGraphNode.FileLinks.Single().Termine(1), TORTERIOTermin).ParObject)
                Menu(main, "mnuTermineDoc")
@@ -227,7 +204,7 @@ Public Class DockTests
 
   <Fact>
   Public Sub PlugInTabsShowInTheInfoPanelAndItsMenuArrangesThem()
-    WithMain(Sub(main, dir)
+    WithMain("Dock", Sub(main, dir)
                PlugInManager.Instance.InfoPanel.TabPages.Add(New TabPage("Plug-in"))
                Menu(main, "mnuInfoPanel")
                Dim panel As InfoPanelDoc = CType(TestEnv.Member(main, "InfoPanelDocWnd"), InfoPanelDoc)
@@ -248,7 +225,7 @@ Public Class DockTests
   ''' <summary>The stand-in plug-in is listed, opens from the list, and its "load at start" mark is kept and shown again.</summary>
   <Fact>
   Public Sub APlugInIsFoundAndOpenedFromThePlugInWindowAndMarkedForTheStart()
-    WithMain(Sub(main, dir)
+    WithMain("Dock", Sub(main, dir)
                Dim startup = Settings.ss_PlugInStartUp
                Try
                  Menu(main, "mnuPluginDoc")
@@ -277,7 +254,7 @@ Public Class DockTests
   ''' <summary>A PropertyService value edited in the settings grid is saved to the config file, and saving applies the Explorer filters.</summary>
   <Fact>
   Public Sub ASettingChangedInTheConfigWindowIsSavedAndApplied()
-    WithMain(Sub(main, dir)
+    WithMain("Dock", Sub(main, dir)
                Dim filter = Settings.us_TreeFilter_Pos
                Try
                  Menu(main, "mnuConfigDoc")
@@ -305,7 +282,7 @@ Public Class DockTests
   ''' <summary>A new profile keeps the layout it was saved with and brings it back when made current; a save keeps a backup.</summary>
   <Fact>
   Public Sub AProfileIsSavedAndRestoredWithItsLayout()
-    WithMain(Sub(main, dir)
+    WithMain("Dock", Sub(main, dir)
                Dim current = Settings.ss_CurrentProfile
                Try
                  Menu(main, "mnuExplorerDoc")
@@ -334,7 +311,7 @@ Public Class DockTests
   ''' <summary>The layer window shows the plan's layers from the start; a layer copied under a chosen parent takes copies of its objects.</summary>
   <Fact>
   Public Sub TheLayerWindowShowsThePlansLayersAndCopiesALayerWithItsObjects()
-    WithMain(Sub(main, dir)
+    WithMain("Dock", Sub(main, dir)
                Dim doc As LayerDoc = CType(TestEnv.Member(main, "LayerDocWnd"), LayerDoc)
                Dim tree = CType(TestEnv.Member(doc, "trvLayer"), TreeView)
                Assert.Equal("Räume", tree.Nodes(0).Nodes(0).Text)
@@ -348,7 +325,7 @@ Public Class DockTests
   ''' <summary>An exported theme comes back by import after it was deleted (admin window, SOAP file).</summary>
   <Fact>
   Public Sub AThemeIsExportedDeletedAndImportedAgain()
-    WithMain(Sub(main, dir)
+    WithMain("Dock", Sub(main, dir)
                PropertyService.Set("ELDATIAView.Security.AdminUser", "admin")
                PropertyService.Set("ELDATIAView.Security.AdminPasswordHash", PlugInLib.Security.SecurityProvider.HashPassword("geheim"))
                WhenShown(Of Form)(Sub(f)

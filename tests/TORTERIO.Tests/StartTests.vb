@@ -12,11 +12,6 @@ Public Class StartTests
     GetType(ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(app, New ReadOnlyCollection(Of String)(args))
   End Sub
 
-  Private Shared Sub Menu(main As FMainMDI, name As String)
-    CType(TestEnv.Member(main, name), ToolStripItem).PerformClick()
-    TestEnv.Pump(200)
-  End Sub
-
   Private Shared Sub Invoke(main As FMainMDI, name As String)
     GetType(FMainMDI).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, Type.EmptyTypes, Nothing).Invoke(main, Nothing)
   End Sub

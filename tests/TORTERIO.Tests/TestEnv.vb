@@ -112,6 +112,37 @@ Public Module TestEnv
     Next
   End Sub
 
+  ''' <summary>Writes a demo project, starts the main window on it, runs test with the window and the plan folder, then closes it.</summary>
+  Public Sub WithMain(name As String, test As Action(Of FMainMDI, String))
+    Dim dir = CreateDemoProject(name)
+    Dim main As FMainMDI = ShowMainWindow()
+    Try
+      test(main, dir)
+    Finally
+      CloseMain(main)
+    End Try
+  End Sub
+
+  ''' <summary>Clicks a menu item or tool strip button of a window, then pumps.</summary>
+  Public Sub Menu(owner As Object, name As String)
+    CType(Member(owner, name), ToolStripItem).PerformClick()
+    Pump(300)
+  End Sub
+
+  ''' <summary>Raises a mouse event of the graphics window's viewer control at a screen point.</summary>
+  Public Sub Mouse(viewer As ViewerDoc, name As String, x As Single, y As Single, Optional button As MouseButtons = MouseButtons.Left)
+    Dim ctrl As Control = CType(Member(viewer, "dwfMain"), Control)
+    GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {New MouseEventArgs(button, If(button = MouseButtons.None, 0, 1), CInt(x), CInt(y), 0)})
+  End Sub
+
+  ''' <summary>A left click on the graphics window at a drawing point.</summary>
+  Public Sub ClickAt(viewer As ViewerDoc, x As Double, y As Double)
+    Dim s = XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.TransformPoint(New TORTERIOGeometrics.TORTERIOPoint(x, y))
+    Mouse(viewer, "OnMouseDown", s.X, s.Y)
+    Mouse(viewer, "OnMouseUp", s.X, s.Y)
+    Pump(200)
+  End Sub
+
   ''' <summary>A private member of the main window (its dock windows are private properties).</summary>
   Public Function Member(main As Object, name As String) As Object
     Dim t As Type = main.GetType()

@@ -10,24 +10,6 @@ Public Class ViewerTests
     Return XMLDoc.CurrentXMLDoc.GraphDoc
   End Function
 
-  Private Shared Sub Mouse(viewer As ViewerDoc, name As String, x As Single, y As Single)
-    Dim ctrl As Control = CType(TestEnv.Member(viewer, "dwfMain"), Control)
-    GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {New MouseEventArgs(MouseButtons.Left, 1, CInt(x), CInt(y), 0)})
-  End Sub
-
-  ''' <summary>A left click on the viewer control at a drawing point.</summary>
-  Private Shared Sub ClickAt(viewer As ViewerDoc, x As Double, y As Double)
-    Dim s = Doc().TransformPoint(New TORTERIOPoint(x, y))
-    Mouse(viewer, "OnMouseDown", s.X, s.Y)
-    Mouse(viewer, "OnMouseUp", s.X, s.Y)
-    TestEnv.Pump(100)
-  End Sub
-
-  Private Shared Sub Click(viewer As ViewerDoc, button As String)
-    CType(TestEnv.Member(viewer, button), ToolStripItem).PerformClick()
-    TestEnv.Pump(50)
-  End Sub
-
   ''' <summary>A click on a tool strip button as the strip reports it (Mono's PerformClick raises no ItemClicked).</summary>
   Private Shared Sub ClickTool(viewer As ViewerDoc, button As String)
     Dim item = CType(TestEnv.Member(viewer, button), ToolStripItem)
@@ -36,13 +18,7 @@ Public Class ViewerTests
   End Sub
 
   Private Shared Sub WithViewer(test As Action(Of FMainMDI, ViewerDoc))
-    TestEnv.CreateDemoProject("Viewer")
-    Dim main As FMainMDI = TestEnv.ShowMainWindow()
-    Try
-      test(main, CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc))
-    Finally
-      TestEnv.CloseMain(main)
-    End Try
+    TestEnv.WithMain("Viewer", Sub(main, dir) test(main, CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc)))
   End Sub
 
   <Fact>
@@ -67,10 +43,10 @@ Public Class ViewerTests
                  Dim second As String = Path.Combine(Path.GetDirectoryName(first), "second.dwf")
                  viewer.OpenDrawing(second)
                  TestEnv.Pump(1000)
-                 Click(viewer, "tsbNavBack")
+                 Menu(viewer, "tsbNavBack")
                  TestEnv.Pump(1000)
                  Assert.Equal(first, viewer.DWFPath)
-                 Click(viewer, "tsbNavForward")
+                 Menu(viewer, "tsbNavForward")
                  TestEnv.Pump(1000)
                  Assert.Equal(second, viewer.DWFPath)
                End Sub)
@@ -116,12 +92,12 @@ Public Class ViewerTests
                  ClickTool(viewer, "tsbDrawPoly")
                  ClickAt(viewer, 300, 20)
                  ClickAt(viewer, 350, 60)
-                 Click(viewer, "tsbDrawCommit")
+                 Menu(viewer, "tsbDrawCommit")
                  Assert.Equal(4, Doc().GraphObjects.Count)
                  Assert.False(Doc().CMDActive)
                  ClickTool(viewer, "tsbDrawArea")
                  ClickAt(viewer, 300, 100)
-                 Click(viewer, "tsbDrawAbort")
+                 Menu(viewer, "tsbDrawAbort")
                  Assert.Equal(4, Doc().GraphObjects.Count)
                End Sub)
   End Sub
@@ -131,8 +107,7 @@ Public Class ViewerTests
   Public Sub HoveringAnElementShowsItsThemeValuesAsQuickInfo()
     WithViewer(Sub(main, viewer)
                  Dim s = Doc().TransformPoint(New TORTERIOPoint(20, 50))
-                 Dim ctrl As Control = CType(TestEnv.Member(viewer, "dwfMain"), Control)
-                 GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {New MouseEventArgs(MouseButtons.None, 0, CInt(s.X), CInt(s.Y), 0)})
+                 Mouse(viewer, "OnMouseMove", s.X, s.Y, MouseButtons.None)
                  TestEnv.Pump(1500)
                  Dim tip = CStr(CType(TestEnv.Member(viewer, "toolTipDWF"), ToolTip).Tag)
                  Assert.Contains("Raumnummer - {\b 1.01}", tip)
@@ -148,7 +123,7 @@ Public Class ViewerTests
                  ClickAt(viewer, 50, 60)
                  ' The clicks land on whole pixels: the length is 50 within a pixel's size.
                  Assert.InRange(Double.Parse(Doc().ActiveText.Split(" "c)(1)), 49.0, 51.0)
-                 Click(viewer, "tsbDrawCommit")
+                 Menu(viewer, "tsbDrawCommit")
                  Assert.Equal(3, Doc().GraphObjects.Count)
                End Sub)
   End Sub
@@ -157,10 +132,10 @@ Public Class ViewerTests
   Public Sub ThemeValuesCopiedFromOneElementArePastedIntoAnotherAndSaved()
     WithViewer(Sub(main, viewer)
                  ClickAt(viewer, 70, 50)
-                 Click(viewer, "tsbCopyProperties")
+                 Menu(viewer, "tsbCopyProperties")
                  ClickAt(viewer, 200, 50)
-                 Click(viewer, "tsbPaste")
-                 CType(TestEnv.Member(main, "mnuSaveXMLDoc"), ToolStripItem).PerformClick()
+                 Menu(viewer, "tsbPaste")
+                 Menu(main, "mnuSaveXMLDoc")
                  Dim cur = XMLDoc.CurrentXMLDoc
                  For Each d In {cur, XMLDoc.LoadFromXML(cur.XMLPath, cur.Compress, False, cur.Binary)}
                    Dim g2 = d.GraphDoc.GraphObjects.Cast(Of TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase).Single(Function(o) o.Name = "G2")
