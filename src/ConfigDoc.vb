@@ -40,7 +40,7 @@ Public Class ConfigDoc
 
     ''' <summary>
     ''' Property names are the PropertyService keys with "." written as "__". Values are read once
-    ''' per node click; M_TORTERIOSettings writes a grid edit back to the key of that name.
+    ''' per node click, and grid edits here are not written back by prgConfig_PropertyValueChanged.
     ''' </summary>
     Private Sub AddPropertyServiceSettings(ByVal Settings As TORTERIOTypeDescriptor)
         'Einlesen der Servereinstellungs werte aus der Konfigurationsdatei
@@ -84,7 +84,7 @@ Public Class ConfigDoc
 
     Private Sub cmdProgrammInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProgrammInfo.Click
         Dim frmAbout As New FAbout
-        frmAbout.ShowDialog()
+        FAbout.ShowDialog()
     End Sub
 
     Private Sub cmdUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUpdate.Click

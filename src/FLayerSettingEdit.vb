@@ -144,12 +144,6 @@ Public Class FLayerSettingEdit
         Call txtDummy.Focus()
     End Sub
 
-    Private Sub cmdRefreshRLayers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, Button2.Click
-        lstRLayer.Items.Clear()
-        lstRLayer2.Items.Clear()
-        Call FillRLayerList()
-    End Sub
-
 #End Region
 
 #Region "DWF Layer"

@@ -172,7 +172,6 @@ Partial Public Class FMainMDI
 
         ' The cursor is reset so the modal selector does not show a wait cursor.
         Me.Cursor = Cursors.Default
-        ' Cancel (2) also converts to True, which opened the preselected row instead of the -project/active project.
         If dlg.ShowDialog(Me) = DialogResult.OK Then
           ' A selection from the dialog takes precedence, and any "-project" switch is then
           ' ignored.
@@ -216,8 +215,19 @@ Partial Public Class FMainMDI
     ' relies on RootDWF ending in a three-letter extension.
     xmlFilePath = xmlFilePath.Substring(0, xmlFilePath.Length - 3) + My.Settings.us_XMLDataExt
 
-    XMLStructure.XMLDocument.XMLDoc.MainXMLDoc = LoadXMLData(xmlFilePath)
-    XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc = XMLStructure.XMLDocument.XMLDoc.MainXMLDoc
+    XMLStructure.XMLDocument.XMLDoc.MainXMLDoc = TORTERIO.XMLStructure.XMLDocument.XMLDoc.LoadFromXML(xmlFilePath, My.Settings.us_CompressXML, False, My.Settings.us_BinaryData)
+    If TORTERIO.XMLStructure.XMLDocument.XMLDoc.MainXMLDoc IsNot Nothing Then
+      XMLStructure.XMLDocument.XMLDoc.MainXMLDoc.Compress = My.Settings.us_CompressXML
+      XMLStructure.XMLDocument.XMLDoc.MainXMLDoc.Binary = My.Settings.us_BinaryData
+      XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc = TORTERIO.XMLStructure.XMLDocument.XMLDoc.MainXMLDoc
+      XMLStructure.XMLDocument.XMLDoc.MainXMLDoc.XMLPath = xmlFilePath
+    Else
+      TORTERIO.XMLStructure.XMLDocument.XMLDoc.MainXMLDoc = New TORTERIO.XMLStructure.XMLDocument.XMLDoc
+      TORTERIO.XMLStructure.XMLDocument.XMLDoc.MainXMLDoc.Compress = My.Settings.us_CompressXML
+      TORTERIO.XMLStructure.XMLDocument.XMLDoc.MainXMLDoc.Binary = My.Settings.us_BinaryData
+      TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc = TORTERIO.XMLStructure.XMLDocument.XMLDoc.MainXMLDoc
+      TORTERIO.XMLStructure.XMLDocument.XMLDoc.MainXMLDoc.XMLPath = xmlFilePath
+    End If
 
     ' After loading, each graph element is set back on its attached node. AttachedObjects must
     ' be a TORTERIOGraphNode, otherwise the cast throws.

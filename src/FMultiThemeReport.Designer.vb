@@ -25,7 +25,6 @@ Partial Class FMultiThemeReport
         Me.mnuCurrentPlan = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSelectFiles = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
-        Me.mnuExcelExport = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuClose = New System.Windows.Forms.ToolStripMenuItem()
         Me.ThemenberichtToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsbSaveSchema = New System.Windows.Forms.ToolStripMenuItem()
@@ -34,7 +33,6 @@ Partial Class FMultiThemeReport
         Me.mnuOnTop = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuShowSelected = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHideEmptyColumns = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnuShowSections = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmHelp = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider()
         Me.panDataViz = New System.Windows.Forms.Panel()
@@ -71,7 +69,7 @@ Partial Class FMultiThemeReport
         '
         'mnuFile
         '
-        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuCurrentPlan, Me.mnuSelectFiles, Me.ToolStripSeparator1, Me.mnuExcelExport, Me.mnuClose})
+        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuCurrentPlan, Me.mnuSelectFiles, Me.ToolStripSeparator1, Me.mnuClose})
         Me.mnuFile.Name = "mnuFile"
         Me.mnuFile.Size = New System.Drawing.Size(42, 20)
         Me.mnuFile.Text = "&Plan"
@@ -95,12 +93,6 @@ Partial Class FMultiThemeReport
         '
         Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
         Me.ToolStripSeparator1.Size = New System.Drawing.Size(197, 6)
-        '
-        'mnuExcelExport
-        '
-        Me.mnuExcelExport.Name = "mnuExcelExport"
-        Me.mnuExcelExport.Size = New System.Drawing.Size(200, 22)
-        Me.mnuExcelExport.Text = "Daten in eine Exceldatei exportieren "
         '
         'mnuClose
         '
@@ -131,7 +123,7 @@ Partial Class FMultiThemeReport
         '
         'mnuView
         '
-        Me.mnuView.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuOnTop, Me.mnuShowSelected, Me.mnuHideEmptyColumns, Me.mnuShowSections})
+        Me.mnuView.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuOnTop, Me.mnuShowSelected, Me.mnuHideEmptyColumns})
         Me.mnuView.Name = "mnuView"
         Me.mnuView.Size = New System.Drawing.Size(59, 20)
         Me.mnuView.Text = "&Ansicht"
@@ -160,15 +152,6 @@ Partial Class FMultiThemeReport
         Me.mnuHideEmptyColumns.Name = "mnuHideEmptyColumns"
         Me.mnuHideEmptyColumns.Size = New System.Drawing.Size(213, 22)
         Me.mnuHideEmptyColumns.Text = "leere Spalten ausblenden"
-        '
-        'mnuShowSections
-        '
-        Me.mnuShowSections.Checked = True
-        Me.mnuShowSections.CheckOnClick = True
-        Me.mnuShowSections.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.mnuShowSections.Name = "mnuShowSections"
-        Me.mnuShowSections.Size = New System.Drawing.Size(213, 22)
-        Me.mnuShowSections.Text = "Unterkategorien anzeigen"
         '
         'tsmHelp
         '
@@ -404,8 +387,6 @@ Partial Class FMultiThemeReport
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents mnuCurrentPlan As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHideEmptyColumns As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuExcelExport As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuShowSections As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ThemenberichtToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsbSaveSchema As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsbLoadSchema As System.Windows.Forms.ToolStripMenuItem

@@ -244,40 +244,15 @@ Public Class FMultiThemeReport
         Me.Close()
     End Sub
 
-    Private Sub mnuExcelExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExcelExport.Click
+    Private Sub mnuExcelExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Export2XML()
     End Sub
 
-    ''' <summary>
-    ''' Writes the grid's visible columns in display order and its rows as shown (filtered,
-    ''' grouped) into the Excel XML template, with the column headers as first row.
-    ''' </summary>
     Private Sub Export2XML()
-        Dim fd As New SaveFileDialog
-        fd.Filter = "Excel XML Document |*.xml"
-        fd.CheckPathExists = True
-        If fd.ShowDialog <> DialogResult.OK Then Exit Sub
-        Try
-            Dim cols = dvReport.MainGrid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList
-            Dim dt As New DataTable
-            For Each c In cols
-                dt.Columns.Add()
-            Next
-            dt.Rows.Add(cols.Select(Function(c) CObj(c.HeaderText)).ToArray)
-            For Each r As DataGridViewRow In dvReport.MainGrid.Rows
-                If Not r.IsNewRow Then dt.Rows.Add(cols.Select(Function(c) r.Cells(c.Index).FormattedValue).ToArray)
-            Next
-            Dim excelDoc As New XLMLDocument(IO.Path.Combine(PlugInLib.PlugInManager.AppDataPath, "Templates\Themenreport_template.xml"))
-            excelDoc.FillXML(dt)
-            excelDoc.XMLDoc.Save(fd.FileName)
-        Catch ex As Exception
-            LogHandler.ShowError(GetType(FMultiThemeReport), "Fehler beim exportieren der Daten!", ex)
-        End Try
+
     End Sub
 
-    Private Sub mnuShowSections_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowSections.Click
-        Dim spl = TryCast(dvReport.CategoryTree.Parent?.Parent, SplitContainer)
-        If spl IsNot Nothing Then spl.Panel1Collapsed = Not mnuShowSections.Checked
+    Private Sub mnuShowSections_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
     ''' <summary>

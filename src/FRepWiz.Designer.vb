@@ -84,7 +84,7 @@ Partial Class FRepWiz
         'cmdHelp
         '
         Me.cmdHelp.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.cmdHelp.Enabled = True
+        Me.cmdHelp.Enabled = False
         Me.cmdHelp.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdHelp.Location = New System.Drawing.Point(480, 12)
         Me.cmdHelp.Name = "cmdHelp"

@@ -142,13 +142,9 @@ Public Class FRepWiz
     End Sub
 
 
-    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click, cmdBack.Click
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Me.pDoReport = False
         Me.Close()
-    End Sub
-
-    Private Sub cmdHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdHelp.Click
-        PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm")
     End Sub
 
     Private Sub cmdDotIt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDotIt.Click

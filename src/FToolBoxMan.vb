@@ -45,65 +45,6 @@ Public Class FToolBoxMan
 
     End Sub
 
-    Private Sub RefillToolBoxCombo()
-        pIndexes.Clear()
-        cmbToolBoxes.Items.Clear()
-        For Each tBx As ToolStrip In pToolBoxMan.ToolBoxes.Values
-            pIndexes.Add(cmbToolBoxes.Items.Add(tBx.Text), tBx.Name)
-        Next
-        If cmbToolBoxes.Items.Count > 0 Then cmbToolBoxes.SelectedIndex = 0
-    End Sub
-
-    Private Sub cmdNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNew.Click
-        Dim sName As String = InputBox("Bitte Namen der Symbolleiste eingeben:", "Symbolleiste anlegen...", "")
-        If sName = String.Empty Then Exit Sub
-        If pToolBoxMan.ToolBoxes Is Nothing Then pToolBoxMan.ToolBoxes = New Dictionary(Of String, ToolStrip)
-        If pToolBoxMan.ToolBoxes.ContainsKey(sName) Then
-            MsgBox("Symbolleiste (" & sName & ") bereits vorhanden!", MsgBoxStyle.Exclamation, "Symbolleiste anlegen...")
-            Exit Sub
-        End If
-        Dim tBx As New ToolStrip With {.Name = sName, .Text = sName}
-        If pRafContainer IsNot Nothing Then
-            pRafContainer.TopToolStripPanel.Controls.Add(tBx)
-        ElseIf pMainForm IsNot Nothing Then
-            pMainForm.Controls.Add(tBx)
-        End If
-        pToolBoxMan.ToolBoxes.Add(sName, tBx)
-        trvToolBoxes.Nodes.Add(sName, sName).Checked = True
-        trvCommands.Nodes.Add(sName, sName)
-        RefillToolBoxCombo()
-    End Sub
-
-    Private Sub cmdRename_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If trvToolBoxes.SelectedNode Is Nothing Then Exit Sub
-        Dim tBx As ToolStrip = pToolBoxMan.ToolBoxes(trvToolBoxes.SelectedNode.Name)
-        Dim sText As String = InputBox("Bitte neuen Namen der Symbolleiste eingeben:", "Symbolleiste umbenennen...", tBx.Text)
-        If sText = String.Empty Then Exit Sub
-        tBx.Text = sText
-        trvToolBoxes.SelectedNode.Text = sText
-        trvCommands.Nodes(tBx.Name).Text = sText
-        RefillToolBoxCombo()
-    End Sub
-
-    Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If trvToolBoxes.SelectedNode Is Nothing Then Exit Sub
-        Dim tBx As ToolStrip = pToolBoxMan.ToolBoxes(trvToolBoxes.SelectedNode.Name)
-        If MsgBox("Symbolleiste (" & tBx.Text & ") löschen?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Symbolleiste löschen...") <> MsgBoxResult.Yes Then Exit Sub
-        For Each key As String In pToolBoxMan.HostedBtns.Keys.Cast(Of String).Where(Function(k) k.StartsWith(tBx.Name & "__")).ToList
-            pToolBoxMan.HostedBtns.Remove(key)
-        Next
-        pToolBoxMan.ToolBoxes.Remove(tBx.Name)
-        trvCommands.Nodes.RemoveByKey(tBx.Name)
-        trvToolBoxes.SelectedNode.Remove()
-        If tBx.Parent IsNot Nothing Then tBx.Parent.Controls.Remove(tBx)
-        tBx.Dispose()
-        If pActiveToolBox Is tBx Then
-            pActiveToolBox = Nothing
-            toolDummyPrev.Items.Clear()
-        End If
-        RefillToolBoxCombo()
-    End Sub
-
     Private Sub trvToolBoxes_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles trvToolBoxes.NodeMouseClick
 
     End Sub
@@ -138,7 +79,6 @@ Public Class FToolBoxMan
     End Sub
 
     Private Sub cmbToolBoxes_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbToolBoxes.SelectedIndexChanged
-        If cmbToolBoxes.SelectedIndex < 0 Then Exit Sub
         Dim toolBox As ToolStrip = pToolBoxMan.ToolBoxes(CStr(pIndexes(cmbToolBoxes.SelectedIndex)))
         pActiveToolBox = toolBox
         toolDummyPrev.Items.Clear()

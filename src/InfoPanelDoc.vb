@@ -36,21 +36,4 @@ Public Class InfoPanelDoc
             Me.Hide()
         End If
     End Sub
-
-    Private Sub mnuAppearance_Click(sender As Object, e As EventArgs) Handles mnuAppNormal.Click, mnuAppButtons.Click, mnuAppFlatButtons.Click
-        tabMain.Appearance = If(sender Is mnuAppButtons, TabAppearance.Buttons, If(sender Is mnuAppFlatButtons, TabAppearance.FlatButtons, TabAppearance.Normal))
-        mnuAppNormal.Checked = sender Is mnuAppNormal
-        mnuAppButtons.Checked = sender Is mnuAppButtons
-        mnuAppFlatButtons.Checked = sender Is mnuAppFlatButtons
-    End Sub
-
-    Private Sub mnuAlignment_Click(sender As Object, e As EventArgs) Handles mnuAlignTop.Click, mnuAlignBottom.Click
-        tabMain.Alignment = If(sender Is mnuAlignBottom, TabAlignment.Bottom, TabAlignment.Top)
-        mnuAlignTop.Checked = sender Is mnuAlignTop
-        mnuAlignBottom.Checked = sender Is mnuAlignBottom
-    End Sub
-
-    Private Sub AusblendenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AusblendenToolStripMenuItem.Click
-        Me.Hide()
-    End Sub
 End Class
