@@ -30,8 +30,6 @@ Namespace PlugInLib
         Public Property LazyLoad As Boolean
         ''' <summary>Created when the plug-ins are loaded, never listed or shown.</summary>
         Public Property ServicePlugIn As Boolean
-        ''' <summary>Name of an image embedded in the plug-in's assembly.</summary>
-        Public Property IconResource As String
     End Class
 
     Public Interface IInfoPanel
@@ -55,11 +53,6 @@ Namespace PlugInLib
             PlugInDescription = info.Description
             LazyLoad = info.LazyLoad
             ServicePlugIn = info.ServicePlugIn
-            If Not String.IsNullOrEmpty(info.IconResource) Then
-                Using s = plugInAssembly.GetManifestResourceStream(info.IconResource)
-                    If s IsNot Nothing Then Icon = New Bitmap(s)
-                End Using
-            End If
         End Sub
 
         Public ReadOnly Property AssemblyFile As String

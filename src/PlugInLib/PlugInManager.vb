@@ -173,16 +173,9 @@ Namespace PlugInLib
 #End Region
 
 #Region "Extension points and queries"
-        Public Event ExtensionPointSet(point As ExtensionPoints, target As Object)
-
         Public Sub SetExtensionPoint(point As ExtensionPoints, target As Object)
             m_ExtensionPoints(point) = target
-            RaiseEvent ExtensionPointSet(point, target)
         End Sub
-
-        Public Function GetExtensionPoint(point As ExtensionPoints) As Object
-            Return If(m_ExtensionPoints.ContainsKey(point), m_ExtensionPoints(point), Nothing)
-        End Function
 
         ''' <summary>
         ''' Asks the named plug-in (name, full type name or assembly name; created when needed) and
@@ -197,7 +190,6 @@ Namespace PlugInLib
 #End Region
 
 #Region "Changes in the host"
-        Public Event GraphElementsSelected(elements As TORTERIOCollections.TORTERIOHashArrayList)
         Public Event ElementPropertiesUpgrade(base As ISHGBase, values As Object)
         Public Event ThemeReportValueChanged(sender As Object, e As ThemeReportValueChangedEventArgs)
 
@@ -228,7 +220,6 @@ Namespace PlugInLib
             For Each r In ThemeReports.ToList()
                 r.SelectionChanged()
             Next
-            RaiseEvent GraphElementsSelected(elements)
         End Sub
 
         ''' <summary>The values of an element are being built; plug-ins may add to them.</summary>
@@ -335,18 +326,9 @@ Namespace PlugInLib
             RaiseEvent OpenThemeReportEvent(Me, e)
         End Sub
 
-        ''' <summary>Lets the user choose drawing files; selectedFiles holds the choice afterwards (empty when cancelled).</summary>
-        Public Sub SelectDrawingFiles(selectedFiles As List(Of String), Optional useFmsTree As Boolean? = Nothing, Optional callbackNodesSelected As EventHandler(Of TreeViewEventArgs) = Nothing)
-            RaiseEvent SelectDrawingFilesEvent(selectedFiles, useFmsTree, callbackNodesSelected)
-        End Sub
-
         ''' <summary>The host closes (or a plug-in asks it to); handlers may cancel through e.Cancel.</summary>
         Public Sub RequestApplicationExit(sender As Object, e As FormClosingEventArgs)
             RaiseEvent RequestApplicationExitEvent(sender, e)
-        End Sub
-
-        Public Sub ForceApplicationExit(sender As Object)
-            RaiseEvent ForceApplicationExitEvent(sender, EventArgs.Empty)
         End Sub
 #End Region
 

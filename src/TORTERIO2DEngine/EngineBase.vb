@@ -21,10 +21,6 @@ Namespace TORTERIO2DEngine
             M = New Double(,) {{a, b, c}, {d, e, f}, {0, 0, 1}}
         End Sub
 
-        Public Shared Function Translation(dx As Double, dy As Double) As Matrix3
-            Return New Matrix3(1, 0, dx, 0, 1, dy)
-        End Function
-
         Public Shared Function Rotation(degrees As Double) As Matrix3
             Dim r = degrees * System.Math.PI / 180
             Return New Matrix3(System.Math.Cos(r), -System.Math.Sin(r), 0, System.Math.Sin(r), System.Math.Cos(r), 0)

@@ -67,12 +67,6 @@ Namespace TORTERIO2DEngine.TORTERIOLayers
             If p IsNot Nothing Then p.SubLayers(Name) = Me
         End Sub
 
-        Friend ReadOnly Property ParentName As String
-            Get
-                Return pParentName
-            End Get
-        End Property
-
         Public Overrides Function ToString() As String
             Return Name
         End Function

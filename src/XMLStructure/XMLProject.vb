@@ -394,17 +394,6 @@ Namespace XMLStructure
         <Browsable(False)> Public Property LoadState As ProjectLoadState = ProjectLoadState.Unloaded
         <Browsable(False)> Public Property ErrState As ProjectLoadStateErrDesc = ProjectLoadStateErrDesc.None
 
-        <Category("Projektgruppe"), DisplayName("Status")>
-        Public ReadOnly Property StateText As String
-            Get
-                Select Case ErrState
-                    Case ProjectLoadStateErrDesc.Err_Project_Not_Avail : Return "Projekt nicht verfügbar"
-                    Case ProjectLoadStateErrDesc.Err_MasterPLan_Not_Avail : Return "Projektstammplan nicht gefunden"
-                End Select
-                Return If(LoadState = ProjectLoadState.Loaded, "geladen", "nicht geladen")
-            End Get
-        End Property
-
         Public Overrides Function ToString() As String
             Return pGroupName
         End Function

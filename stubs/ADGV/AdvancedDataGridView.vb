@@ -7,8 +7,6 @@ Namespace Global.ADGV
         Private ReadOnly m_ColumnFilters As New Dictionary(Of String, String)
         Private m_LoadedFilter As String = ""
 
-        Public Event FilterStringChanged As EventHandler
-
         Public ReadOnly Property FilterString As String
             Get
                 Dim parts As New List(Of String)
@@ -33,12 +31,12 @@ Namespace Global.ADGV
             Else
                 m_ColumnFilters.Remove(column.DataPropertyName)
             End If
-            ApplyFilter(fireEvent)
+            ApplyFilter()
         End Sub
 
         Public Sub LoadFilter(filter As String, sort As String)
             m_LoadedFilter = If(filter, "")
-            ApplyFilter(True)
+            ApplyFilter()
             If BoundView() IsNot Nothing Then BoundView().Sort = If(sort, "")
         End Sub
 
@@ -48,7 +46,7 @@ Namespace Global.ADGV
             Else
                 m_ColumnFilters(column.DataPropertyName) = expression
             End If
-            ApplyFilter(True)
+            ApplyFilter()
         End Sub
 
         Private Function BoundView() As System.Data.DataView
@@ -58,9 +56,8 @@ Namespace Global.ADGV
             Return TryCast(src, System.Data.DataView)
         End Function
 
-        Private Sub ApplyFilter(fireEvent As Boolean)
+        Private Sub ApplyFilter()
             If BoundView() IsNot Nothing Then BoundView().RowFilter = FilterString
-            If fireEvent Then RaiseEvent FilterStringChanged(Me, EventArgs.Empty)
         End Sub
 
     End Class

@@ -37,11 +37,11 @@ Namespace TORTERIOPlugIn
     Public Class BaseObjectDataProvider
         Implements IElementsDataProvider
 
-        Public ReadOnly Property Published As New Dictionary(Of String, String())
+        Private ReadOnly m_Published As New Dictionary(Of String, String())
 
         Public Sub PublishData(elements As IList) Implements IElementsDataProvider.PublishData
             For Each element As ISHGBase In elements
-                Published(element.Name) = {element.ELDATIAId, element.Name, element.LayerName}
+                m_Published(element.Name) = {element.ELDATIAId, element.Name, element.LayerName}
             Next
         End Sub
 

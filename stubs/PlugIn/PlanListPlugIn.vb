@@ -29,13 +29,6 @@ Namespace ISHPlugIn.StandIn
             ShowStatus(Nothing)
         End Sub
 
-        ''' <summary>The user (session value "UID") and the data file (setting StandInPlugIn.DataFile) this plug-in works with.</summary>
-        Public ReadOnly Property StatusText As String
-            Get
-                Return m_Status.Text
-            End Get
-        End Property
-
         Private Sub ShowStatus(xmlDoc As XMLDoc)
             m_Status.Text = String.Format("UID {0} | {1} | {2}", TORTERIO.SessionService.Get(Of Integer)("UID", 0), StandInData.DataFile,
                                           If(xmlDoc Is Nothing, "-", IO.Path.GetFileName(xmlDoc.XMLPath)))
