@@ -539,7 +539,7 @@ Partial Public Class FMainMDI
             IsFullScreen = Not IsFullScreen
 
             '----- Menus und Toolbars ein- bzw. ausblneden
-            ' Full screen hides menu, tool panels and status strip (the flag was passed uninverted, so the first click hid nothing).
+            ' Full screen hides menu, tool panels and status strip.
             EinAusblendenMenusToolbars(Not IsFullScreen)
         Catch ex As Exception
             ' Errors are reported through LogHandler with localized text and are not rethrown.

@@ -117,9 +117,8 @@ Partial Public Class FMainMDI
       Me.toolContainerMain.TopToolStripPanel.Visible = einblenden
       Me.toolContainerMain.BottomToolStripPanel.Visible = einblenden
       Me.toolContainerMain.Dock = DockStyle.Fill
-      ' Without plug-in tool bars the top panel has no rows: Rows(0) threw and showed an error on leaving full screen.
       If einblenden = True AndAlso Me.toolContainerMain.TopToolStripPanel.Rows.Length > 0 Then
-        ' The 23-pixel top
+        ' Rows(0) exists only when the top panel holds tool bars. The 23-pixel top
         ' margin keeps the first toolbar row clear of the space above it.
         Me.toolContainerMain.TopToolStripPanel.Rows(0).Margin = New Padding(0, 23, 0, 0)
         Me.toolContainerMain.TopToolStripPanel.Rows(0).Margin = New Padding(0, 23, 0, 0)

@@ -312,8 +312,7 @@ Public Class PlanDarstellungsManager
 
 
 
-      ' The None entry comes first, all others by Sort. (A key mixing text for None and numbers
-      ' for the others could not be compared, so with two or more entries the list stayed empty.)
+      ' The None entry comes first, all others by Sort.
       Dim sortedDarstellungen = m_PlanDarstellungen.OrderBy(Function(x) x.Key <> m_NondeKey).ThenBy(Function(x) x.Value.Sort).ToDictionary(Function(x) x.Key, Function(x) x.Value)
 
       For Each item As PlanDarstellung In sortedDarstellungen.Values

@@ -106,7 +106,7 @@ Public Class ProjectDoc : Inherits DockContent
 
                 If Project2Load <> String.Empty Then
                     'Gespeichertes Projekt laden
-                    ' "Group\Name" (FProjectSelector); a bare "-project Name" threw here and left the Active project loaded: it is looked up in every group.
+                    ' "Group\Name" (FProjectSelector) or a bare name (-project Name, looked up in every group).
                     Dim ToLoadProject As String = Project2Load.Split("\").Last()
                     Dim ToLoadProjektGroup As String = If(Project2Load.Contains("\"), Project2Load.Split("\")(0), Nothing)
                     Dim ProjekttoLoad2 As XMLProject = FindProject(ToLoadProject, ToLoadProjektGroup)

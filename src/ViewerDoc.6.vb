@@ -194,7 +194,7 @@ Partial Public Class ViewerDoc
             Call IFC_OnEndLoadDrawing(pSourcePath, False)
         Catch ex As Exception
             ' The IFC pane needs WPF, which not every runtime can load; the 2D plan still opens.
-            LogHandler.LogError(GetType(ViewerDoc), "IFC pane not available.", ex)
+            LogHandler.LogError(GetType(ViewerDoc), "IFC-Ansicht nicht verfügbar.", ex)
         End Try
         RaiseEvent OnEndLoadDrawing(Me, New EventArgs)
         StartUp2DEngine()

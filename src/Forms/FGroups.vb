@@ -41,7 +41,7 @@ Public Class FGroups
         Try
             dt = PlanDarstellungsManager.GetGroups(chkShowAll.Checked)
         Catch ex As Exception
-            LogHandler.LogError(GetType(FGroups), "Groups could not be read.", ex)
+            LogHandler.LogError(GetType(FGroups), "Fehler beim Lesen der Gruppen.", ex)
         End Try
         If dt Is Nothing Then Return
         For Each row As DataRow In dt.Rows

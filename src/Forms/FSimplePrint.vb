@@ -123,7 +123,7 @@ Public Class FSimplePrint
             pdPrint.PrinterSettings = ucPrinterSettings.PrinterSettings
             pdPrint.DefaultPageSettings = ucPrinterSettings.PrinterSettings.DefaultPageSettings
         Catch ex As Exception
-            LogHandler.LogError(GetType(FSimplePrint), "Printer settings could not be applied.", ex)
+            LogHandler.LogError(GetType(FSimplePrint), "Fehler beim Setzen der Druckereinstellungen.", ex)
         End Try
         RefreshPreview()
     End Sub

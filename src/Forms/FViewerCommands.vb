@@ -45,7 +45,7 @@ Public Class FViewerCommands
                 Case colVisible.Index : command.Visible = value
             End Select
         Catch ex As Exception
-            LogHandler.LogError(GetType(FViewerCommands), "Viewer command could not be changed.", ex)
+            LogHandler.LogError(GetType(FViewerCommands), "Fehler beim Setzen des Viewer-Befehls.", ex)
         End Try
     End Sub
 

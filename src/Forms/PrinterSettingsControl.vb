@@ -42,7 +42,7 @@ Public Class PrinterSettingsControl
                 cmbPrinter.Items.Add(printer)
             Next
         Catch ex As Exception
-            LogHandler.LogError(GetType(PrinterSettingsControl), "Printers could not be listed.", ex)
+            LogHandler.LogError(GetType(PrinterSettingsControl), "Fehler beim Lesen der Druckerliste.", ex)
         End Try
         m_Filling = False
         If cmbPrinter.Items.Contains(PrinterSettings.PrinterName) Then
@@ -75,7 +75,7 @@ Public Class PrinterSettingsControl
             cmbPaper.SelectedItem = PrinterSettings.DefaultPageSettings.PaperSize.PaperName
             chkLandscape.Checked = PrinterSettings.DefaultPageSettings.Landscape
         Catch ex As Exception
-            LogHandler.LogError(GetType(PrinterSettingsControl), "Printer settings could not be read.", ex)
+            LogHandler.LogError(GetType(PrinterSettingsControl), "Fehler beim Lesen der Druckereinstellungen.", ex)
         End Try
         m_Filling = False
         OnPrinterSettingsChanged(Me, EventArgs.Empty)

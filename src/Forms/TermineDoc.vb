@@ -39,7 +39,7 @@ Public Class TermineDoc
                 Next
             End If
         Catch ex As Exception
-            LogHandler.LogError(GetType(TermineDoc), "Appointments could not be listed.", ex)
+            LogHandler.LogError(GetType(TermineDoc), "Fehler beim Lesen der Termine.", ex)
         End Try
         lstTermine.BeginUpdate()
         lstTermine.Items.Clear()

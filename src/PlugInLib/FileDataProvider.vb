@@ -82,7 +82,7 @@ Namespace PlugInLib
                                    _CurrentProgress = 100
                                End If
                            Catch ex As Exception
-                               LogHandler.LogError(GetType(FileDataProvider), "Theme report data not read", ex)
+                               LogHandler.LogError(GetType(FileDataProvider), "Fehler beim Lesen der Themenberichtsdaten.", ex)
                            Finally
                                SetBusy(False)
                            End Try

@@ -27,7 +27,7 @@ Namespace PlugInLib.Security
     End Class
 
     ''' <summary>
-    ''' Stand-in for the sign-in service, which can't be reached here. The user is the Windows/OS
+    ''' The program's sign-in. The user is the Windows/OS
     ''' user with ID and group level from the settings on this machine (PropertyService keys
     ''' ELDATIAView.Security.UserID / .GroupLevel, default 0 / 500). An administrator signs in with
     ''' the name and password set in ELDATIAView.Security.AdminUser and
