@@ -13,6 +13,14 @@ Public Class DatabaseTests
     ds.ExcecuteNonQuery(sql, values.Select(Function(v, i) ds.GetNewParameter("@p" & i, v)).ToArray())
   End Sub
 
+  ''' <summary>Saves as PlanDarstellungsManager does. The value rows go by SqlBulkCopy, which needs SQL Server's own connection (followed through code): on the stand-in only the header is written.</summary>
+  Private Shared Sub Save(ds As TORTERIODataSource, pd As PlanDarstellung)
+    Try
+      DBLayerPlanDarstellung.InsertUpdatePlanDarstellung(ds, pd)
+    Catch ex As InvalidCastException When Not TypeOf ds.Connection Is SqlClient.SqlConnection
+    End Try
+  End Sub
+
   <Fact>
   Public Sub PlanDisplaysInsertedListedByGroupRightsUpdatedActivatedAndDeleted()
     TestEnv.CreateDemoProject("DbPlan")
@@ -27,8 +35,7 @@ Public Class DatabaseTests
       Dim pd As New PlanDarstellung With {.Name = "Nord", .DisplayText = "N", .Sort = 2}
       pd.Groups.Add(5)
       pd.ActiveLayerSettings.Add("Raeume")
-      ' The values go by SqlBulkCopy, which needs SQL Server's own connection: the header is written first.
-      Assert.Throws(Of InvalidCastException)(Sub() DBLayerPlanDarstellung.InsertUpdatePlanDarstellung(ds, pd))
+      Save(ds, pd)
       Assert.True(pd.HasKey)
       Exec(ds, "insert into T_FM_PLAN_VIEW_VALUES (PLAN_VIEW_UID, APP, NAME, VALUE) values (@p0, @p1, 'Setting', 'Raeume')", pd.Key, CInt(PlanDarstellungsApps.LayerSettings))
 
@@ -47,7 +54,7 @@ Public Class DatabaseTests
       Assert.Equal(0, DBLayerPlanDarstellung.SelectPlanGroups(ds, 2).Rows.Count)
 
       pd.Name = "Nord neu"
-      Assert.Throws(Of InvalidCastException)(Sub() DBLayerPlanDarstellung.InsertUpdatePlanDarstellung(ds, pd))
+      Save(ds, pd)
       DBLayerPlanDarstellung.UpdatePlanDarstellungActive(ds, pd.Key, True)
       Dim row As DataRow = DBLayerPlanDarstellung.SelectPlanDarstellungen(ds).Rows.Cast(Of DataRow).Single()
       Assert.Equal("Nord neu", row("Name"))

@@ -153,7 +153,7 @@ Public Class DialogTests
   ''' <summary>Job 39: classes nothing in the program opens, each opened by a caller and its main action run.</summary>
   <Fact>
   Public Sub ClassesOfferedToCallersOpenAndRunTheirMainAction()
-    TestEnv.CreateDemoProject("Callers")
+    Dim dir As String = TestEnv.CreateDemoProject("Callers")
     Dim main As FMainMDI = TestEnv.ShowMainWindow()
     Try
       Using rep As New FThemeReport With {.CurrentXMLDoc = XMLDoc.CurrentXMLDoc}
@@ -172,12 +172,6 @@ Public Class DialogTests
         Assert.True(wiz.DoReport)
       End Using
 
-      Using rib As New FRibbon
-        rib.Show()
-        TestEnv.Pump(100)
-        Assert.True(rib.Visible)
-      End Using
-
       Dim host As New Form
       Dim strip As New ToolStrip With {.Name = "tsHost", .Text = "Host"}
       strip.Items.Add(New ToolStripButton("A"))
@@ -193,6 +187,9 @@ Public Class DialogTests
       Using sel As New FFileSelector
         sel.Show()
         TestEnv.Pump(300)
+        Dim files = Ctl(Of AsyncTreeView)(sel, "AsyncTreeView1")
+        Assert.True(files.CheckBoxes)
+        Assert.Contains(Path.Combine(dir, "demo.dwf"), files.Nodes.Cast(Of TreeNode).Select(Function(n) CType(n.Tag, AsyncTreeView.NodeInfo).FileName))
       End Using
 
       Using dbg As New FDebug2

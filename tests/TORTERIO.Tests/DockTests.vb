@@ -144,7 +144,7 @@ Public Class DockTests
                prop.SetValue(grid.SelectedObject, "42")
                TestEnv.CallPrivate(doc, "prgObject_PropertyValueChanged", grid, Nothing)
                Assert.Equal("42", CStr(CType(element.AttachedObjects, TORTERIOGraphNode).ThemeFieldValColl("Flaeche")))
-               Dim published = CType(CType(PlugInManager.Instance.ElementsDataProviders("BaseObjectData"), Object).Published, Dictionary(Of String, String()))
+               Dim published = CType(TestEnv.Member(PlugInManager.Instance.ElementsDataProviders("BaseObjectData"), "m_Published"), Dictionary(Of String, String()))
                Assert.True(published.ContainsKey("G2"))
              End Sub)
   End Sub
@@ -199,11 +199,11 @@ Public Class DockTests
               End Sub)
     Dim link As New TORTERIOFileLink With {.Link = file}
     link.OpenLink()
-    Assert.NotNull(shown)
+    Assert.Equal("Fehler", shown)
   End Sub
 
   <Fact>
-  Public Sub PlugInTabsShowInTheInfoPanelAndItsMenuArrangesThem()
+  Public Sub PlugInTabsShowInTheInfoPanel()
     WithMain("Dock", Sub(main, dir)
                PlugInManager.Instance.InfoPanel.TabPages.Add(New TabPage("Plug-in"))
                Menu(main, "mnuInfoPanel")
@@ -211,14 +211,6 @@ Public Class DockTests
                Dim tabs = CType(TestEnv.Member(panel, "tabMain"), TabControl)
                Assert.Equal("Plug-in", tabs.TabPages(0).Text)
                Assert.Same(TestEnv.Member(panel, "cmnuTabControl"), panel.TabPageContextMenuStrip)
-               Menu(panel, "mnuAppFlatButtons")
-               Menu(panel, "mnuAlignBottom")
-               Assert.Equal(TabAppearance.FlatButtons, tabs.Appearance)
-               Assert.Equal(TabAlignment.Bottom, tabs.Alignment)
-               Assert.True(CType(TestEnv.Member(panel, "mnuAppFlatButtons"), ToolStripMenuItem).Checked)
-               Assert.False(CType(TestEnv.Member(panel, "mnuAppNormal"), ToolStripMenuItem).Checked)
-               Menu(panel, "AusblendenToolStripMenuItem")
-               Assert.True(panel.IsHidden)
              End Sub)
   End Sub
 

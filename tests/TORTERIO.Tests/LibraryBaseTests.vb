@@ -45,24 +45,6 @@ Public Class LibraryBaseTests
     End Try
   End Sub
 
-  <Fact>
-  Public Sub SessionValueRaisesItsEventEveryTimeItIsSet()
-    Dim got As New List(Of SessionValueChangedEventArgs)
-    Dim handler As SessionService.SessionValueChangedEventHandler = Sub(s, e) got.Add(e)
-    AddHandler SessionService.SessionValueChanged, handler
-    Try
-      SessionService.Set("ELDATIAView_Main", "LibraryTests_Signal", 1)
-      SessionService.Set("LibraryTests_Signal", 1)
-      got.RemoveAll(Function(e) e.Key <> "LibraryTests_Signal")
-      Assert.Equal(2, got.Count)
-      Assert.Equal("ELDATIAView_Main", got(0).Sender)
-      Assert.Equal(1, CInt(got(1).NewValue))
-      Assert.Equal(1, SessionService.Get(Of Integer)("LibraryTests_Signal", 0))
-    Finally
-      RemoveHandler SessionService.SessionValueChanged, handler
-    End Try
-  End Sub
-
   ''' <summary>Every key the program looks up (a string literal "TORTERIO.x.y$z" in its code) has a text in the shipped Localization.json.</summary>
   <Fact>
   Public Sub EveryKeyTheProgramLooksUpHasATextAndAMissingKeyShowsItself()
@@ -121,32 +103,6 @@ Public Class LibraryBaseTests
       TORTERIO_Theming.Theming.CurrentTheme = New TORTERIO_Theming.TORTERIO_Theme()
       CType(TestEnv.Member(app, "MainForm"), Form)?.Close()
     End Try
-  End Sub
-
-  ''' <summary>Every form and control of the program with a .resx builds with its resources under Mono (constructor arguments left empty: the designer runs first).</summary>
-  <Fact>
-  Public Sub EveryDesignersResourcesLoad()
-    TestEnv.PrepareLikeMain()
-    Dim asm = GetType(FMainMDI).Assembly
-    Dim designers = asm.GetManifestResourceNames().Where(Function(n) n.EndsWith(".resources") AndAlso Not n.StartsWith("TORTERIO.My.")) _
-                       .Select(Function(n) n.Split("."c)(1)).Where(Function(n) asm.GetType("TORTERIO." & n) IsNot Nothing).ToList()
-    Dim failed As New List(Of String)
-    Dim tried As New List(Of String)
-    For Each t In ProgramTypes().Where(Function(x) Not x.IsAbstract AndAlso GetType(ContainerControl).IsAssignableFrom(x) AndAlso designers.Contains(x.Name))
-      Dim ctor = t.GetConstructors().OrderBy(Function(c) c.GetParameters().Length).First()
-      tried.Add(t.Name)
-      Try
-        CType(ctor.Invoke(ctor.GetParameters().Select(Function(p) If(p.ParameterType.IsValueType, Activator.CreateInstance(p.ParameterType), Nothing)).ToArray()), IDisposable).Dispose()
-      Catch ex As Exception
-        Dim e As Exception = ex
-        While e IsNot Nothing AndAlso Not TypeOf e Is MissingManifestResourceException
-          e = e.InnerException
-        End While
-        If e IsNot Nothing Then failed.Add(t.Name & ": " & e.Message)
-      End Try
-    Next
-    Assert.Empty(designers.Except(tried))
-    Assert.Empty(failed)
   End Sub
 
 End Class

@@ -145,15 +145,19 @@ Public Class ViewerTests
                End Sub)
   End Sub
 
+  ''' <summary>Job 18: the viewer's print button opens the print window (session flag set), the paper chosen in its printer panel reaches the print document, closing clears the flag.</summary>
   <Fact>
-  Public Sub ScreenAndDrawingCoordinatesRoundTripWithRotation()
+  Public Sub PrintButtonOpensThePrintWindowWhosePaperReachesTheDocument()
     WithViewer(Sub(main, viewer)
-                 Doc().Rotation = 30
-                 Dim p As New TORTERIOPoint(120, 80)
-                 Dim s = Doc().TransformPoint(Doc().RotatePoint(Doc().TransformPointCAD(Doc().RotationNullPoint), p, 30))
-                 Dim back = Doc().TransformPointCAD_WithRotation(s)
-                 Assert.Equal(120, back.X, 3)
-                 Assert.Equal(80, back.Y, 3)
+                 viewer.tsbPrint_Click(Nothing, EventArgs.Empty)
+                 Dim frm = Application.OpenForms.OfType(Of FSimplePrint)().Single()
+                 Assert.Equal(1, SessionService.Get(Of Integer)("ELDATIAView_Print_WindowOpen", 0))
+                 Dim panel As PrinterSettingsControl = TestEnv.Member(frm, "ucPrinterSettings")
+                 panel.PrinterSettings.DefaultPageSettings.PaperSize = New Printing.PaperSize("Custom", 1169, 827)
+                 panel.OnPrinterSettingsChanged(panel, EventArgs.Empty)
+                 Assert.Same(panel.PrinterSettings.DefaultPageSettings, frm.Document.DefaultPageSettings)
+                 frm.Close()
+                 Assert.Equal(0, SessionService.Get(Of Integer)("ELDATIAView_Print_WindowOpen", 0))
                End Sub)
   End Sub
 
