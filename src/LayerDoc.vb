@@ -135,6 +135,7 @@ Public Class LayerDoc
     ''' cancelled.
     ''' </summary>
     Private Sub LayerContextMenuClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+        CType(sender, ToolStripDropDown).Close()
 
         Select Case e.ClickedItem.Name
 

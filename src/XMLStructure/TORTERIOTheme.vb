@@ -138,7 +138,10 @@ Namespace XMLStructure
             End Function
         End Class
 
-        ''' <summary>Edits the field list in a grid; the grid works on a copy that replaces the table on OK.</summary>
+        ''' <summary>
+        ''' Edits the field list: the fields in a list, the chosen one in a property grid, buttons to add and
+        ''' remove fields. It works on a copy that replaces the table on OK.
+        ''' </summary>
         Private Class FieldTableEditor : Inherits UITypeEditor
             Public Overrides Function GetEditStyle(context As ITypeDescriptorContext) As UITypeEditorEditStyle
                 Return UITypeEditorEditStyle.Modal
@@ -146,17 +149,127 @@ Namespace XMLStructure
             Public Overrides Function EditValue(context As ITypeDescriptorContext, provider As IServiceProvider, value As Object) As Object
                 Dim copy As DataTable = If(TryCast(value, DataTable)?.Copy(), NewFieldTable())
                 Using frm As New Form With {.Text = "Felder", .Width = 760, .Height = 420, .StartPosition = FormStartPosition.CenterParent}
-                    Dim grid As New DataGridView With {.Dock = DockStyle.Fill, .DataSource = copy}
-                    Dim ok As New Button With {.Text = "OK", .Dock = DockStyle.Bottom, .DialogResult = DialogResult.OK}
-                    frm.Controls.Add(grid)
-                    frm.Controls.Add(ok)
+                    Dim list As New ListBox With {.Dock = DockStyle.Left, .Width = 220, .IntegralHeight = False}
+                    Dim grid As New PropertyGrid With {.Dock = DockStyle.Fill, .ToolbarVisible = False}
+                    Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
+                    Dim cancel As New Button With {.Text = "Abbrechen", .DialogResult = DialogResult.Cancel}
+                    Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
+                    Dim remove As New Button With {.Text = "Entfernen"}
+                    Dim add As New Button With {.Text = "Neu"}
+                    bar.Controls.AddRange({cancel, ok, remove, add})
+                    frm.Controls.AddRange({grid, list, bar})
                     frm.AcceptButton = ok
-                    If frm.ShowDialog() = DialogResult.OK Then
-                        grid.EndEdit()
-                        Return copy
-                    End If
+                    frm.CancelButton = cancel
+                    For Each r As DataRow In copy.Rows
+                        list.Items.Add(New FieldItem(r))
+                    Next
+                    AddHandler list.SelectedIndexChanged, Sub() grid.SelectedObject = list.SelectedItem
+                    AddHandler grid.PropertyValueChanged, Sub() list.Items(list.SelectedIndex) = list.SelectedItem
+                    AddHandler add.Click, Sub()
+                                              Dim n As Integer = copy.Rows.Count + 1
+                                              Do While FieldItem.NameTaken(copy, "Feld" & n, Nothing)
+                                                  n += 1
+                                              Loop
+                                              Dim r As DataRow = copy.NewRow()
+                                              r(ThemeFieldCols.Name) = "Feld" & n
+                                              copy.Rows.Add(r)
+                                              list.SelectedIndex = list.Items.Add(New FieldItem(r))
+                                          End Sub
+                    AddHandler remove.Click, Sub()
+                                                 If list.SelectedItem Is Nothing Then Return
+                                                 copy.Rows.Remove(DirectCast(list.SelectedItem, FieldItem).Row)
+                                                 list.Items.Remove(list.SelectedItem)
+                                                 grid.SelectedObject = list.SelectedItem
+                                             End Sub
+                    If list.Items.Count > 0 Then list.SelectedIndex = 0
+                    If frm.ShowDialog() = DialogResult.OK Then Return copy
                 End Using
                 Return value
+            End Function
+        End Class
+
+        ''' <summary>One field (a row of the editor's copy) as the editor's property grid shows it.</summary>
+        Private Class FieldItem
+            Friend ReadOnly Row As DataRow
+
+            Public Sub New(row As DataRow)
+                Me.Row = row
+            End Sub
+
+            Friend Shared Function NameTaken(table As DataTable, name As String, except As DataRow) As Boolean
+                Return table.Rows.Cast(Of DataRow)().Any(Function(r) r IsNot except AndAlso String.Equals(Convert.ToString(r(ThemeFieldCols.Name)), name, StringComparison.OrdinalIgnoreCase))
+            End Function
+
+            Public Property Name As String
+                Get
+                    Return Convert.ToString(Row(ThemeFieldCols.Name))
+                End Get
+                Set(value As String)
+                    If Trim(value) = "" OrElse NameTaken(Row.Table, value, Row) Then Throw New ArgumentException("Der Feldname ist leer oder schon vergeben.")
+                    Row(ThemeFieldCols.Name) = value
+                End Set
+            End Property
+
+            <DisplayName("Beschreibung")>
+            Public Property Description As String
+                Get
+                    Return Convert.ToString(Row(ThemeFieldCols.Description))
+                End Get
+                Set(value As String)
+                    Row(ThemeFieldCols.Description) = value
+                End Set
+            End Property
+
+            <DisplayName("Typ")>
+            Public Property Type As ThemeFieldDataTyp
+                Get
+                    Return CType(Row(ThemeFieldCols.TypeInt), ThemeFieldDataTyp)
+                End Get
+                Set(value As ThemeFieldDataTyp)
+                    Row(ThemeFieldCols.TypeInt) = CInt(value)
+                End Set
+            End Property
+
+            <DisplayName("Standardwert"), Description("Bei einer Vorschlagsliste (SuggestionField) die Werte, mit ; getrennt.")>
+            Public Property StdValue As String
+                Get
+                    Return Convert.ToString(Row(ThemeFieldCols.StdValue))
+                End Get
+                Set(value As String)
+                    Row(ThemeFieldCols.StdValue) = value
+                End Set
+            End Property
+
+            Public Property Format As String
+                Get
+                    Return Convert.ToString(Row(ThemeFieldCols.Format))
+                End Get
+                Set(value As String)
+                    Row(ThemeFieldCols.Format) = value
+                End Set
+            End Property
+
+            <DisplayName("Schreibgeschützt")>
+            Public Property ReadOnlyField As Boolean
+                Get
+                    Return True.Equals(Row(ThemeFieldCols.ReadOnlyF))
+                End Get
+                Set(value As Boolean)
+                    Row(ThemeFieldCols.ReadOnlyF) = value
+                End Set
+            End Property
+
+            Public Property ToolTip As Boolean
+                Get
+                    Return True.Equals(Row(ThemeFieldCols.ToolTip))
+                End Get
+                Set(value As Boolean)
+                    Row(ThemeFieldCols.ToolTip) = value
+                End Set
+            End Property
+
+            Public Overrides Function ToString() As String
+                Return Name
             End Function
         End Class
     End Class

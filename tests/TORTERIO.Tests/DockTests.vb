@@ -352,4 +352,37 @@ Public Class DockTests
              End Sub)
   End Sub
 
+  ''' <summary>A field added in a theme's fields editor (admin window) is saved with the plan's data.</summary>
+  <Fact>
+  Public Sub AFieldAddedInTheThemeFieldsEditorIsSavedWithThePlan()
+    WithMain("Dock", Sub(main, dir)
+               PropertyService.Set("ELDATIAView.Security.AdminUser", "admin")
+               PropertyService.Set("ELDATIAView.Security.AdminPasswordHash", PlugInLib.Security.SecurityProvider.HashPassword("geheim"))
+               WhenShown(Of Form)(Sub(f)
+                           CType(TestEnv.Member(f, "txtUser"), TextBox).Text = "admin"
+                           CType(TestEnv.Member(f, "txtPassword"), TextBox).Text = "geheim"
+                           CType(TestEnv.Member(f, "cmdOK"), Button).PerformClick()
+                         End Sub)
+               Menu(main, "mnuAdmin")
+               Menu(main, "mnuThemeConfigDoc")
+               Dim doc As ThemeConfigDoc = CType(TestEnv.Member(main, "ThemeConfigDocWnd"), ThemeConfigDoc)
+               CType(TestEnv.Member(doc, "lstThemes"), ListView).Items("Raum").Selected = True
+               Dim theme = CType(CType(TestEnv.Member(doc, "prgThemes"), PropertyGrid).SelectedObject, TORTERIOTheme)
+               Dim fields = ComponentModel.TypeDescriptor.GetProperties(theme)("FieldTable")
+               WhenShown(Of Form)(Sub(f)
+                           Press(f, "Neu")
+                           Dim field = Controls(f).OfType(Of PropertyGrid)().First().SelectedObject
+                           ComponentModel.TypeDescriptor.GetProperties(field)("Name").SetValue(field, "Nutzung")
+                           ComponentModel.TypeDescriptor.GetProperties(field)("Type").SetValue(field, TORTERIOTheme.ThemeFieldDataTyp.SuggestionField)
+                           ComponentModel.TypeDescriptor.GetProperties(field)("StdValue").SetValue(field, "Buero;Lager")
+                           Press(f, "OK")
+                         End Sub)
+               fields.SetValue(theme, CType(fields.GetEditor(GetType(Drawing.Design.UITypeEditor)), Drawing.Design.UITypeEditor).EditValue(Nothing, Nothing, theme.FieldTable))
+               Menu(main, "mnuSaveXMLDoc")
+               Dim saved = XMLDoc.LoadFromXML(Path.Combine(dir, "demo.xml"), XMLDoc.CurrentXMLDoc.Compress, False, XMLDoc.CurrentXMLDoc.Binary)
+               Dim row = CType(saved.Themes("Raum"), TORTERIOTheme).GetField("Nutzung")
+               Assert.Equal({"5", "Buero;Lager"}, {row(TORTERIOTheme.ThemeFieldCols.TypeInt).ToString(), row(TORTERIOTheme.ThemeFieldCols.StdValue).ToString()})
+             End Sub)
+  End Sub
+
 End Class

@@ -374,7 +374,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Sucht eine lokalisierte Zeichenfolge, die Take the current theme colors and fonts and apply them to the Ribbon Button Control wird angezeigt.
+        '''  Sucht eine lokalisierte Zeichenfolge, die Sollen die Themenwerte aller Elemente mit den Themen synchronisiert und der Plan anschließend gespeichert werden? wird angezeigt.
         '''</summary>
         Friend ReadOnly Property msg_SyncThemes() As String
             Get
