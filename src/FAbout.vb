@@ -43,7 +43,7 @@ Public Class FAbout
         textinboard = textinboard & Me.lblXML.Text & Chr(9) & Me.lblVerXMLStruc.Text & vbCrLf
         textinboard = textinboard & Me.lblObjLib.Text & Chr(9) & Me.lblVerObjLib.Text & vbCrLf
         textinboard = textinboard & Me.lblCurrentUserLabel.Text & Chr(9) & Me.lblCurrentUser.Text & vbCrLf
-        Clipboard.SetText(textinboard)
+        Utilites.Clipboard.SetText(textinboard)
 
     End Sub
 

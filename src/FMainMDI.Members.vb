@@ -32,6 +32,7 @@ Partial Public Class FMainMDI
         Initialze2DEngineEvents()
         PropertyDocWnd.DrawingChanged()
         LayerDocWnd.LoadLayers()
+        If pTermineDocWnd IsNot Nothing Then pTermineDocWnd.LoadTermine()
         If PlugInDocWnd.PManager IsNot Nothing Then PlugInDocWnd.DrawingChanged()
     End Sub
 
@@ -58,7 +59,7 @@ Partial Public Class FMainMDI
 
     Private Sub mnuLoadMapAustria_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuLoadMapAustria.Click
         CheckXMLDocChanged()
-        OpenDrawing(My.Settings.us_MapAustria, True)
+        OpenDrawing(Path.Combine(Application.StartupPath, My.Settings.us_MapAustria), True)
     End Sub
 
     ''' <summary>

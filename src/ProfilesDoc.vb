@@ -519,7 +519,7 @@ Public Class ProfilesDoc
                 .FileName = m_UserProfilePath
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
                     'Wenn ein Dateiname ausgewählt wurde
-                    Dim UProfile As UserProfile = m_UserProfiles(My.Settings.ss_CurrentProfile)
+                    Dim UProfile As UserProfile = m_UserProfiles(If(My.Settings.ss_CurrentProfile = String.Empty, "$$STD$$", My.Settings.ss_CurrentProfile))
                     ' The copy gets the standard name and key, so wherever it is loaded it takes
                     ' the place of the standard profile.
                     Dim TmpProfile As New UserProfile("Standard", "$$STD$$")

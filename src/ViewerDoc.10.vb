@@ -274,7 +274,11 @@ Partial Public Class ViewerDoc
     End Sub
 
     Private Sub tsbPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbPaste.Click
-        RaiseEvent PastProperties()
+        Try
+            RaiseEvent PastProperties()
+        Catch ex As Runtime.Serialization.SerializationException
+            LogHandler.ShowError(GetType(ViewerDoc), ResourceManager.Instance.GetResource("TORTERIO.ViewerDoc.MessageTextError$tsbPaste_Click"), ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$PastProperties_TITLE"), ex)
+        End Try
     End Sub
 
     Private Sub tsbThemeReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbThemeReport.Click

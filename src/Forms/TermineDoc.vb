@@ -5,7 +5,7 @@ Imports TORTERIO.XMLStructure.XMLDocument
 ''' <summary>
 ''' Dock window listing the appointments of the current XML document: those of each element's
 ''' node and those of the node's file links. The list is read again whenever the window is shown
-''' or refreshed. Closing by the user only hides it, like the other dock windows.
+''' or refreshed, and when another plan's data becomes current. Closing by the user only hides it, like the other dock windows.
 ''' </summary>
 Public Class TermineDoc
     Inherits DockContent

@@ -43,7 +43,11 @@ Namespace Utilites
         Public Shared Sub SetText(text As String)
             If String.IsNullOrEmpty(text) Then Return
             RunSta(Function()
-                       System.Windows.Forms.Clipboard.SetText(text)
+                       ' Text only: with the autoconverted "System.String" format Mono later reads other programs'
+                       ' text in that format as serialized data.
+                       Dim data As New System.Windows.Forms.DataObject()
+                       data.SetData(System.Windows.Forms.DataFormats.Text, False, text)
+                       System.Windows.Forms.Clipboard.SetDataObject(data, True)
                        Return True
                    End Function)
         End Sub

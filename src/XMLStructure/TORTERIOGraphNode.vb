@@ -18,6 +18,7 @@ Namespace XMLStructure
         Private pThemeStr As String = ""
         Private ReadOnly pValues As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         Private ReadOnly pLinks As New List(Of TORTERIOFileLink)
+        Private ReadOnly pAutoLinks As New Dictionary(Of String, TORTERIOFileLink)(StringComparer.OrdinalIgnoreCase)
         Private pAutoLinkDir As String = ""
         Private pTermine As Collection
 
@@ -151,14 +152,16 @@ Namespace XMLStructure
         End Sub
 
 #Region "File links and appointments"
-        ''' <summary>The node's links followed by one link per file in AutoLinkDir.</summary>
+        ''' <summary>The node's links followed by one link per file in AutoLinkDir (the same object for a file on every read).</summary>
         <Browsable(False)>
         Public ReadOnly Property FileLinks As List(Of TORTERIOFileLink)
             Get
                 Dim all As New List(Of TORTERIOFileLink)(pLinks)
                 If pAutoLinkDir <> "" AndAlso Directory.Exists(pAutoLinkDir) Then
                     For Each f As String In Directory.GetFiles(pAutoLinkDir)
-                        If Not all.Any(Function(l) String.Equals(l.Link, f, StringComparison.OrdinalIgnoreCase)) Then all.Add(New TORTERIOFileLink With {.Link = f, .IsAutoLink = True})
+                        If all.Any(Function(l) String.Equals(l.Link, f, StringComparison.OrdinalIgnoreCase)) Then Continue For
+                        If Not pAutoLinks.ContainsKey(f) Then pAutoLinks(f) = New TORTERIOFileLink With {.Link = f, .IsAutoLink = True}
+                        all.Add(pAutoLinks(f))
                     Next
                 End If
                 Return all

@@ -346,7 +346,7 @@ Namespace XMLStructure.XMLDocument
             For Each kv In n.ThemeFieldValColl
                 e.Add(New XElement("Value", New XAttribute("Name", kv.Key), Convert.ToString(kv.Value, Inv)))
             Next
-            For Each l As TORTERIOFileLink In n.FileLinks.Where(Function(x) Not x.IsAutoLink)
+            For Each l As TORTERIOFileLink In n.FileLinks.Where(Function(x) Not x.IsAutoLink OrElse x.Name <> "" OrElse x.Comment <> "" OrElse (x.Termine IsNot Nothing AndAlso x.Termine.Count > 0))
                 e.Add(New XElement("FileLink", New XAttribute("Link", l.Link), New XAttribute("Name", If(l.Name, "")), New XAttribute("Comment", If(l.Comment, "")),
                                    New XAttribute("IsForwardLink", l.IsForwardLink), TermineToXml(l.Termine)))
             Next

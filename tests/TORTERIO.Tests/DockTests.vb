@@ -352,4 +352,29 @@ Public Class DockTests
              End Sub)
   End Sub
 
+  ''' <summary>An appointment given to a file of the node's auto-link folder is saved with the plan's data and read back.</summary>
+  <Fact>
+  Public Sub AnAppointmentOfAnAutoLinkedFileSurvivesSaveAndReload()
+    WithMain("Dock", Sub(main, dir)
+               Dim file = Path.Combine(Directory.CreateDirectory(Path.Combine(dir, "auto")).FullName, "bericht.txt")
+               IO.File.WriteAllText(file, "Bericht")
+               Dim g2 = XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects.Cast(Of ISHGBase).Single(Function(o) o.Name = "G2")
+               CType(g2.AttachedObjects, TORTERIOGraphNode).AutoLinkDir = Path.GetDirectoryName(file)
+               ClickAt(CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc), 200, 50)
+               Menu(main, "mnuFileLinksDoc")
+               Dim links As FileLinksDoc = CType(TestEnv.Member(main, "FileLinksDocWnd"), FileLinksDoc)
+               CType(TestEnv.Member(links, "lstDocuments"), ListView).Items(0).Selected = True
+               WhenShown(Of Form)(Sub(f)
+                           Controls(f).OfType(Of TextBox)().First(Function(t) Not t.Multiline).Text = "Wartung"
+                           f.AcceptButton.PerformClick()
+                         End Sub)
+               Menu(links, "tsbNewTermin")
+               Menu(main, "mnuSaveXMLDoc")
+               Dim cur = XMLDoc.CurrentXMLDoc
+               Dim loaded = XMLDoc.LoadFromXML(cur.XMLPath, cur.Compress, False, cur.Binary).GraphDoc.GraphObjects.Cast(Of ISHGBase).Single(Function(o) o.Name = "G2")
+               Dim link = CType(loaded.AttachedObjects, TORTERIOGraphNode).GetFileLinkP(file)
+               Assert.Equal("G2", CType(link.Termine("Wartung"), TORTERIOTermin).ParObject)
+             End Sub)
+  End Sub
+
 End Class

@@ -157,4 +157,68 @@ Public Class ViewerTests
                End Sub)
   End Sub
 
+  ''' <summary>Name/value lines copied in another program are pasted onto the selected element, also after the program has copied something itself.</summary>
+  <Fact>
+  Public Sub ThemeValuesCopiedInAnotherProgramArePastedOntoTheSelectedElement()
+    WithViewer(Sub(main, viewer)
+                 ClickAt(viewer, 70, 50)
+                 Menu(viewer, "tsbCopyProperties")
+                 ClickAt(viewer, 200, 50)
+                 Dim other = OtherProgramCopies("Nummer" & vbTab & "7.77" & vbLf & "Flaeche" & vbTab & "42" & vbLf)
+                 Try
+                   Menu(viewer, "tsbPaste")
+                 Finally
+                   other.Set()
+                 End Try
+                 Dim g2 = Doc().GraphObjects.Cast(Of TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase).Single(Function(o) o.Name = "G2")
+                 Dim values = CType(g2.AttachedObjects, XMLStructure.TORTERIOGraphNode).ThemeFieldValColl
+                 Assert.Equal({"7.77", "42"}, {CStr(values("Nummer")), CStr(values("Flaeche"))})
+               End Sub)
+  End Sub
+
+  Private Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
+  Private Declare Function XDefaultRootWindow Lib "libX11.so.6" (d As IntPtr) As IntPtr
+  Private Declare Function XCreateSimpleWindow Lib "libX11.so.6" (d As IntPtr, parent As IntPtr, x As Integer, y As Integer, w As UInteger, h As UInteger, bw As UInteger, border As IntPtr, bg As IntPtr) As IntPtr
+  Private Declare Function XInternAtom Lib "libX11.so.6" (d As IntPtr, name As String, onlyIfExists As Boolean) As IntPtr
+  Private Declare Function XSetSelectionOwner Lib "libX11.so.6" (d As IntPtr, selection As IntPtr, w As IntPtr, time As IntPtr) As Integer
+  Private Declare Function XPending Lib "libX11.so.6" (d As IntPtr) As Integer
+  Private Declare Function XNextEvent Lib "libX11.so.6" (d As IntPtr, ev As IntPtr) As Integer
+  Private Declare Function XChangeProperty Lib "libX11.so.6" (d As IntPtr, w As IntPtr, prop As IntPtr, type As IntPtr, format As Integer, mode As Integer, data As Byte(), n As Integer) As Integer
+  Private Declare Function XSendEvent Lib "libX11.so.6" (d As IntPtr, w As IntPtr, propagate As Boolean, mask As IntPtr, ev As IntPtr) As Integer
+  Private Declare Function XFlush Lib "libX11.so.6" (d As IntPtr) As Integer
+  Private Declare Function XCloseDisplay Lib "libX11.so.6" (d As IntPtr) As Integer
+
+  ''' <summary>Another X client owning the clipboard that answers every requested format with the text, as xclip does; setting the returned event ends it.</summary>
+  Private Shared Function OtherProgramCopies(text As String) As Threading.ManualResetEvent
+    Dim d = XOpenDisplay(IntPtr.Zero)
+    Dim w = XCreateSimpleWindow(d, XDefaultRootWindow(d), 0, 0, 1, 1, 0, IntPtr.Zero, IntPtr.Zero)
+    XSetSelectionOwner(d, XInternAtom(d, "CLIPBOARD", False), w, IntPtr.Zero)
+    XFlush(d)
+    Dim stopped As New Threading.ManualResetEvent(False)
+    Dim data = System.Text.Encoding.UTF8.GetBytes(text)
+    Dim ev = Runtime.InteropServices.Marshal.AllocHGlobal(192)
+    Dim answer As New Threading.Thread(
+      Sub()
+        While Not stopped.WaitOne(5)
+          While XPending(d) > 0
+            XNextEvent(d, ev)
+            If Runtime.InteropServices.Marshal.ReadInt32(ev) <> 30 Then Continue While ' SelectionRequest
+            ' Its requestor, selection, target and property (offsets 40-64) become those of the SelectionNotify (32-56).
+            Dim fields = Enumerable.Range(0, 4).Select(Function(i) Runtime.InteropServices.Marshal.ReadIntPtr(ev, 40 + 8 * i)).ToArray()
+            XChangeProperty(d, fields(0), fields(3), fields(2), 8, 0, data, data.Length)
+            Runtime.InteropServices.Marshal.WriteInt32(ev, 0, 31)
+            For i = 0 To 3
+              Runtime.InteropServices.Marshal.WriteIntPtr(ev, 32 + 8 * i, fields(i))
+            Next
+            XSendEvent(d, fields(0), False, IntPtr.Zero, ev)
+            XFlush(d)
+          End While
+        End While
+        XCloseDisplay(d)
+        Runtime.InteropServices.Marshal.FreeHGlobal(ev)
+      End Sub) With {.IsBackground = True}
+    answer.Start()
+    Return stopped
+  End Function
+
 End Class
