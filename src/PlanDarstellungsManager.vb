@@ -378,6 +378,7 @@ Public Class PlanDarstellungsManager
     End If
 
     If darstellung IsNot Nothing Then
+      RefreshToolBar(darstellung)
       ApplyDarstellung(darstellung)
     End If
 

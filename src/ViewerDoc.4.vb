@@ -109,6 +109,12 @@ Partial Public Class ViewerDoc
         Next
     End Sub
 
+    ''' <summary>A strip shown after the last layout: it gets its own width back (Mono squeezes a hidden strip) and the row is laid out again.</summary>
+    Private Sub tsLayersetting_VisibleChanged(sender As Object, e As EventArgs) Handles tsLayersetting.VisibleChanged
+        tsLayersetting.Size = tsLayersetting.PreferredSize
+        LayoutToolStripsInRow()
+    End Sub
+
     Private Sub ViewerDoc_ResizeBegin(sender As Object, e As EventArgs) _
         Handles Me.ResizeBegin
         If Not XMLDocument.XMLDoc.CurrentXMLDoc Is Nothing Then

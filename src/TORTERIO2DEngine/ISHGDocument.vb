@@ -642,6 +642,8 @@ Namespace TORTERIO2DEngine.TORTERIODocuments
             Dim viaBuffer = g Is Nothing AndAlso BufGfx IsNot Nothing
             If viaBuffer Then g = BufGfx.Graphics
             If g Is Nothing Then Return
+            ' A forced redraw is done with this draw: the next request repaints the viewer under the overlay again.
+            If BufferImageState = BufferImageStateEnum.ForcedRedraw Then BufferImageState = BufferImageStateEnum.AktKoord_outdated_BufferImage_correct
             Dim st = g.Save()
             Try
                 If ClipRect IsNot Nothing AndAlso ClipRect.Length = 2 AndAlso ClipRect(0) IsNot Nothing AndAlso ClipRect(1) IsNot Nothing Then

@@ -223,6 +223,11 @@ Namespace Global.AxExpressViewerDll
             End Select
         End Sub
 
+        ''' <summary>A new size shows another part of the sheet: the viewer reports it as a view change.</summary>
+        Private Sub Control_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
+            ViewChanged()
+        End Sub
+
         Friend Sub ViewChanged()
             m_ViewChanged = True
             Invalidate()

@@ -157,4 +157,27 @@ Public Class ViewerTests
                End Sub)
   End Sub
 
+  ''' <summary>After the Redraw button, an element selected and deleted with Entf leaves the viewer's screen image (the sheet is repainted under the overlay).</summary>
+  <Fact>
+  Public Sub ADeletedElementsPixelsAreGoneFromTheViewersImage()
+    WithViewer(Sub(main, viewer)
+                 Dim ctrl = CType(TestEnv.Member(viewer, "dwfMain"), Control)
+                 Dim pixel = Function()
+                               Dim s = Doc().TransformPoint(New TORTERIOPoint(200, 50))
+                               Using bmp As New Bitmap(ctrl.Width, ctrl.Height), g = Graphics.FromImage(bmp)
+                                 g.CopyFromScreen(ctrl.PointToScreen(Point.Empty), Point.Empty, bmp.Size)
+                                 Return bmp.GetPixel(CInt(s.X), CInt(s.Y)).ToArgb()
+                               End Using
+                             End Function
+                 ClickTool(viewer, "tsbRedraw")
+                 ClickAt(viewer, 200, 50)
+                 TestEnv.Pump(300)
+                 Assert.NotEqual(Color.White.ToArgb(), pixel())
+                 ctrl.GetType().GetMethod("Control_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {ctrl, New KeyEventArgs(Keys.Delete)})
+                 TestEnv.Pump(300)
+                 Assert.Equal(2, Doc().GraphObjects.Count)
+                 Assert.Equal(Color.White.ToArgb(), pixel())
+               End Sub)
+  End Sub
+
 End Class
