@@ -377,6 +377,7 @@ Public Class PlanDarstellungsManager
     End If
 
     If darstellung IsNot Nothing Then
+      RefreshToolBar(darstellung)
       ApplyDarstellung(darstellung)
     End If
 
