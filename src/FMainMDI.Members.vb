@@ -16,7 +16,8 @@ Partial Public Class FMainMDI
     ''' <summary>
     ''' After the viewer loaded a plan: its XML data file (plan path with us_XMLDataExt) becomes
     ''' the current document, so the viewer can start the 2D engine on it. The project's start
-    ''' plan uses the document loaded with the project. The layer window then shows its layers.
+    ''' plan uses the document loaded with the project. The layer windows then show its layers
+    ''' and DWF layers.
     ''' </summary>
     Private Sub EndLoadDrawingHanlder()
         Dim dwfPath As String = ViewerDocWnd.DWFPath
@@ -32,6 +33,7 @@ Partial Public Class FMainMDI
         Initialze2DEngineEvents()
         PropertyDocWnd.DrawingChanged()
         LayerDocWnd.LoadLayers()
+        DWFLayerDocWnd.FillDWFLayerList(ViewerDocWnd.DWFLayers)
         If PlugInDocWnd.PManager IsNot Nothing Then PlugInDocWnd.DrawingChanged()
     End Sub
 

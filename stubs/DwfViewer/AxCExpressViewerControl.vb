@@ -199,6 +199,7 @@ Namespace Global.AxExpressViewerDll
             m_PendingLoad = False
             Dim sheet = Path.GetFileNameWithoutExtension(m_SourcePath)
             RaiseEvent OnBeginLoadItem(Me, New IAdViewerEvents_OnBeginLoadItemEvent("DOCUMENT", m_SourcePath))
+            m_Doc.ReadLayers(m_SourcePath)
             RaiseEvent OnEndLoadItem(Me, New IAdViewerEvents_OnEndLoadItemEvent("DOCUMENT", m_SourcePath))
             RaiseEvent OnBeginLoadItem(Me, New IAdViewerEvents_OnBeginLoadItemEvent("SHEET", sheet))
             m_Loaded = True
@@ -236,6 +237,7 @@ Namespace Global.AxExpressViewerDll
             Dim r = RectangleF.FromLTRB(a.X, a.Y, b.X, b.Y)
             g.FillRectangle(Brushes.White, r)
             If m_Doc.PaperVisible Then g.DrawRectangle(Pens.Black, r.X, r.Y, r.Width, r.Height)
+            m_Doc.DrawLayers(g, w, h)
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)

@@ -1,5 +1,10 @@
 ' Stand-in for the Autodesk DWF Viewer's object model behind the ActiveX control (document handler, page, paper,
-' view, command collection). A blank sheet of fixed paper size; the view maps linearly onto the control.
+' view, command collection, layers). A blank sheet of fixed paper size; the view maps linearly onto the control.
+' Layers come from the loaded file in a plain text format of this stand-in (UTF-8, one entry a line, fields split
+' by ';'; other lines, and so any real DWF file, give no layers):
+'   LAYER;<name>[;OFF]          a layer, shown unless OFF
+'   LINE;<x1>;<y1>;<x2>;<y2>    a line of the last layer, in paper millimetres (invariant culture)
+' The lines of the shown layers are drawn on the sheet.
 Imports System.Reflection
 Imports System.Reflection.Emit
 Imports System.Runtime.InteropServices
@@ -24,6 +29,26 @@ Namespace Global.AxExpressViewerDll
         Public Property Right As Double Implements EPlotRenderer.IAdPageView.Right
         Public Property Top As Double Implements EPlotRenderer.IAdPageView.Top
         Public Property Name As String = "" Implements EPlotRenderer.IAdPageView.Name
+    End Class
+
+    ''' <summary>One layer of the loaded drawing; switching Visible redraws the control.</summary>
+    Public Class AdLayer
+        Private ReadOnly m_Control As Control
+        Private m_Visible As Boolean
+        Friend ReadOnly Lines As New List(Of Double())
+        Public ReadOnly Property Name As String
+        Friend Sub New(control As Control, name As String, visible As Boolean)
+            m_Control = control : Me.Name = name : m_Visible = visible
+        End Sub
+        Public Property Visible As Boolean
+            Get
+                Return m_Visible
+            End Get
+            Set(value As Boolean)
+                m_Visible = value
+                m_Control.Invalidate()
+            End Set
+        End Property
     End Class
 
     Public Class AdCommand
@@ -97,6 +122,29 @@ Namespace Global.AxExpressViewerDll
 
         Public ReadOnly Property Page As Object = New AdPage Implements EPlotViewer.IAdPageViewer2.Page
         Public ReadOnly Property Layers As New List(Of Object)
+
+        ''' <summary>Reads the layers of the file (format at the top of this file).</summary>
+        Friend Sub ReadLayers(path As String)
+            Layers.Clear()
+            Dim layer As AdLayer = Nothing
+            For Each line In IO.File.ReadLines(path)
+                Dim f = line.Trim().Split(";"c)
+                If f(0) = "LAYER" AndAlso f.Length > 1 Then
+                    layer = New AdLayer(m_Control, f(1), Not (f.Length > 2 AndAlso f(2) = "OFF"))
+                    Layers.Add(layer)
+                ElseIf f(0) = "LINE" AndAlso f.Length = 5 AndAlso layer IsNot Nothing Then
+                    layer.Lines.Add(f.Skip(1).Select(Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)).ToArray())
+                End If
+            Next
+        End Sub
+
+        Friend Sub DrawLayers(g As Graphics, w As Double, h As Double)
+            For Each layer As AdLayer In Layers.Where(Function(l) CType(l, AdLayer).Visible)
+                For Each l In layer.Lines
+                    g.DrawLine(Pens.Black, ToScreen(l(0), l(1), w, h), ToScreen(l(2), l(3), w, h))
+                Next
+            Next
+        End Sub
         Public Property PaperVisible As Boolean = True Implements ECompositeViewer.IAdECompositeViewer.PaperVisible, EPlotViewer.IAdPageViewer2.PaperVisible
         Public Property UserInterfaceEnabled As Boolean = True Implements ECompositeViewer.IAdECompositeViewer.UserInterfaceEnabled
         Public Property HyperlinksEnabled As Boolean = True Implements ECompositeViewer.IAdECompositeViewer.HyperlinksEnabled
