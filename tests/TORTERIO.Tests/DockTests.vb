@@ -209,7 +209,7 @@ Public Class DockTests
                Menu(main, "mnuInfoPanel")
                Dim panel As InfoPanelDoc = CType(TestEnv.Member(main, "InfoPanelDocWnd"), InfoPanelDoc)
                Dim tabs = CType(TestEnv.Member(panel, "tabMain"), TabControl)
-               Assert.Equal("Plug-in", tabs.TabPages(0).Text)
+               Assert.Equal("Plug-in", tabs.TabPages(tabs.TabPages.Count - 1).Text)
                Assert.Same(TestEnv.Member(panel, "cmnuTabControl"), panel.TabPageContextMenuStrip)
                Menu(panel, "mnuAppFlatButtons")
                Menu(panel, "mnuAlignBottom")
@@ -349,6 +349,25 @@ Public Class DockTests
                CType(TestEnv.Member(doc, "cmdThemeImport"), Button).PerformClick()
                Assert.Equal(2, CType(XMLDoc.MainXMLDoc.Themes("Raum"), TORTERIOTheme).FieldTable.Rows.Count)
                Assert.Contains("Raum", list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+             End Sub)
+  End Sub
+
+  ''' <summary>The DWF layer window lists the layers the viewer reports for an opened plan; switching one off reaches the viewer.</summary>
+  <Fact>
+  Public Sub TheDWFLayerWindowListsThePlansLayersAndSwitchesThemInTheViewer()
+    WithMain("Dock", Sub(main, dir)
+               Dim plan = Path.Combine(dir, "second.dwf")
+               IO.File.WriteAllText(plan, "LAYER;Wände" & vbLf & "LINE;0;0;100;100" & vbLf & "LAYER;Möbel;OFF" & vbLf)
+               Menu(main, "mnuDWFLayer")
+               TestEnv.CallPrivate(main, "OpenDrawing", plan, True)
+               TestEnv.Pump(1500)
+               Dim doc As DWFLayerDoc = CType(TestEnv.Member(main, "DWFLayerDocWnd"), DWFLayerDoc)
+               Dim list = CType(TestEnv.Member(doc, "lstDWFLayers"), ListView)
+               Assert.Equal({"Möbel Aus", "Wände Ein"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.SubItems(1).Text))
+               list.Items("Wände").Selected = True
+               TestEnv.CallPrivate(doc, "lstDWFLayers_ItemActivate", list, EventArgs.Empty)
+               Dim viewer As ViewerDoc = CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc)
+               Assert.False(CType(viewer.DWFLayers, IEnumerable).Cast(Of Object)().Single(Function(l) l.Name = "Wände").Visible)
              End Sub)
   End Sub
 
