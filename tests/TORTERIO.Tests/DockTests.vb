@@ -314,20 +314,25 @@ Public Class DockTests
              End Sub)
   End Sub
 
+  ''' <summary>Signs in as admin (? > Administrator) and shows Ansicht > Themenverwaltung.</summary>
+  Private Shared Function ThemeConfigAsAdmin(main As FMainMDI) As ThemeConfigDoc
+    PropertyService.Set("ELDATIAView.Security.AdminUser", "admin")
+    PropertyService.Set("ELDATIAView.Security.AdminPasswordHash", PlugInLib.Security.SecurityProvider.HashPassword("geheim"))
+    WhenShown(Of Form)(Sub(f)
+                         CType(TestEnv.Member(f, "txtUser"), TextBox).Text = "admin"
+                         CType(TestEnv.Member(f, "txtPassword"), TextBox).Text = "geheim"
+                         CType(TestEnv.Member(f, "cmdOK"), Button).PerformClick()
+                       End Sub)
+    Menu(main, "mnuAdmin")
+    Menu(main, "mnuThemeConfigDoc")
+    Return CType(TestEnv.Member(main, "ThemeConfigDocWnd"), ThemeConfigDoc)
+  End Function
+
   ''' <summary>An exported theme comes back by import after it was deleted (admin window, SOAP file).</summary>
   <Fact>
   Public Sub AThemeIsExportedDeletedAndImportedAgain()
     WithMain("Dock", Sub(main, dir)
-               PropertyService.Set("ELDATIAView.Security.AdminUser", "admin")
-               PropertyService.Set("ELDATIAView.Security.AdminPasswordHash", PlugInLib.Security.SecurityProvider.HashPassword("geheim"))
-               WhenShown(Of Form)(Sub(f)
-                           CType(TestEnv.Member(f, "txtUser"), TextBox).Text = "admin"
-                           CType(TestEnv.Member(f, "txtPassword"), TextBox).Text = "geheim"
-                           CType(TestEnv.Member(f, "cmdOK"), Button).PerformClick()
-                         End Sub)
-               Menu(main, "mnuAdmin")
-               Menu(main, "mnuThemeConfigDoc")
-               Dim doc As ThemeConfigDoc = CType(TestEnv.Member(main, "ThemeConfigDocWnd"), ThemeConfigDoc)
+               Dim doc As ThemeConfigDoc = ThemeConfigAsAdmin(main)
                Dim list = CType(TestEnv.Member(doc, "lstThemes"), ListView)
                Dim export = Path.Combine(dir, "themes.xml")
                list.Items("Raum").Selected = True
@@ -348,16 +353,7 @@ Public Class DockTests
   <Fact>
   Public Sub AFieldAddedInTheThemeFieldsEditorIsSavedWithThePlan()
     WithMain("Dock", Sub(main, dir)
-               PropertyService.Set("ELDATIAView.Security.AdminUser", "admin")
-               PropertyService.Set("ELDATIAView.Security.AdminPasswordHash", PlugInLib.Security.SecurityProvider.HashPassword("geheim"))
-               WhenShown(Of Form)(Sub(f)
-                           CType(TestEnv.Member(f, "txtUser"), TextBox).Text = "admin"
-                           CType(TestEnv.Member(f, "txtPassword"), TextBox).Text = "geheim"
-                           CType(TestEnv.Member(f, "cmdOK"), Button).PerformClick()
-                         End Sub)
-               Menu(main, "mnuAdmin")
-               Menu(main, "mnuThemeConfigDoc")
-               Dim doc As ThemeConfigDoc = CType(TestEnv.Member(main, "ThemeConfigDocWnd"), ThemeConfigDoc)
+               Dim doc As ThemeConfigDoc = ThemeConfigAsAdmin(main)
                CType(TestEnv.Member(doc, "lstThemes"), ListView).Items("Raum").Selected = True
                Dim theme = CType(CType(TestEnv.Member(doc, "prgThemes"), PropertyGrid).SelectedObject, TORTERIOTheme)
                Dim fields = ComponentModel.TypeDescriptor.GetProperties(theme)("FieldTable")
