@@ -30,7 +30,7 @@ Partial Public Class ViewerDoc
         Public Property ShowSpaces As Boolean Implements TORTERIOIfc.IIfcViewer.ShowSpaces
             Get
                 Dim spaceType As Type = GetType(Xbim.Ifc4.ProductExtension.IfcSpace)
-                Return Not m_Viewer.DrawingControl3DInstance.ExcludedTypes.Contains(spaceType)
+                Return m_Viewer.DrawingControl3DInstance.ExcludedTypes.Contains(spaceType)
             End Get
             Set(value As Boolean)
                 ' Both schema variants are listed because a loaded model can be IFC4 or IFC2x3.

@@ -78,7 +78,7 @@ Public Class LogHandler
     Public Shared Sub DestroyPerfCounter(name As String)
         Dim counter As PerfCounter = Nothing
         If PerfCounters.TryRemove(name, counter) Then
-            LogDebug(GetType(LogHandler), String.Format("Perf [{0}] total: {1} ms", name, counter.Watch.ElapsedMilliseconds))
+            LogDebug(GetType(LogHandler), String.Format("Perf [{0}] gesamt: {1} ms", name, counter.Watch.ElapsedMilliseconds))
         End If
     End Sub
 
@@ -102,7 +102,7 @@ Public Class LogHandler
             action()
             LogDebug(src, String.Format("Perf [{0}] {1}: {2} ms", counterName, sectionName, watch.ElapsedMilliseconds))
         Catch ex As Exception
-            LogError(src, String.Format("Perf [{0}] {1} failed after {2} ms", counterName, sectionName, watch.ElapsedMilliseconds), ex)
+            LogError(src, String.Format("Perf [{0}] {1} fehlgeschlagen nach {2} ms", counterName, sectionName, watch.ElapsedMilliseconds), ex)
             If rethrow Then Throw
         End Try
     End Sub

@@ -29,7 +29,7 @@ Public Class FLoginForm
                 _Authenticated = provider.Authenticate(user, password)
             End If
         Catch ex As Exception
-            LogHandler.LogError(GetType(FLoginForm), "Login failed.", ex)
+            LogHandler.LogError(GetType(FLoginForm), "Fehler bei der Anmeldung.", ex)
         End Try
         Return _Authenticated
     End Function

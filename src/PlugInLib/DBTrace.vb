@@ -24,7 +24,7 @@ Namespace PlugInLib
                              Try
                                  ds.ExcecuteNonQuery(InsertSql, params)
                              Catch ex As Exception
-                                 LogHandler.LogDebug(GetType(DBTrace), "Trace row not written: " & ex.Message)
+                                 LogHandler.LogDebug(GetType(DBTrace), "Trace-Zeile konnte nicht geschrieben werden: " & ex.Message)
                              End Try
                          End Sub)
             Else

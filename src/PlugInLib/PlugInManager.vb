@@ -57,7 +57,7 @@ Namespace PlugInLib
                     Process.Start(OnlineHelpURL)
                 End If
             Catch ex As Exception
-                LogHandler.LogError(GetType(PlugInManager), "Help not shown: " & topic, ex)
+                LogHandler.LogError(GetType(PlugInManager), "Hilfe konnte nicht angezeigt werden: " & topic, ex)
             End Try
         End Sub
 #End Region
@@ -109,14 +109,14 @@ Namespace PlugInLib
                         PlugIns.Add(t.FullName, New PlugInContainer(file, asm, t, info))
                     Next
                 Catch ex As Exception
-                    LogHandler.LogDebug(GetType(PlugInManager), "No plug-in assembly: " & file & " (" & ex.Message & ")")
+                    LogHandler.LogDebug(GetType(PlugInManager), "Keine Plug-in-Assembly: " & file & " (" & ex.Message & ")")
                 End Try
             Next
             For Each cont In PlugIns.Values.Where(Function(c) c.ServicePlugIn)
                 Try
                     cont.CreatePlugIn()
                 Catch ex As Exception
-                    LogHandler.LogError(GetType(PlugInManager), "Service plug-in not created: " & cont.PlugInName, ex)
+                    LogHandler.LogError(GetType(PlugInManager), "Service-Plug-in konnte nicht erstellt werden: " & cont.PlugInName, ex)
                 End Try
             Next
         End Sub
@@ -211,7 +211,7 @@ Namespace PlugInLib
                 Try
                     p.InitializePlugIn(graphDoc, XMLDoc.CurrentXMLDoc)
                 Catch ex As Exception
-                    LogHandler.LogError(GetType(PlugInManager), "InitializePlugIn failed: " & p.GetType().FullName, ex)
+                    LogHandler.LogError(GetType(PlugInManager), "Fehler bei InitializePlugIn: " & p.GetType().FullName, ex)
                 End Try
             Next
         End Sub

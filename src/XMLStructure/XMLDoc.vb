@@ -66,12 +66,6 @@ Namespace XMLStructure.XMLDocument
             End Get
         End Property
 
-        <Category("Zeichnung"), DisplayName("Elemente")> Public ReadOnly Property ElementCount As Integer
-            Get
-                Return If(GraphDoc?.GraphObjects?.Count, 0)
-            End Get
-        End Property
-
         ''' <summary>True when the content differs from what was last loaded or saved.</summary>
         <Browsable(False)> Public ReadOnly Property Changed As Boolean
             Get
