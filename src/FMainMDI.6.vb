@@ -89,7 +89,7 @@ Partial Public Class FMainMDI
 
                 If ListOfFieldNotParsable.Length > 0 Then
                     ListOfFieldNotParsable = ListOfFieldNotParsable.TrimEnd(","c)
-                    LogHandler.ShowError(GetType(FMainMDI), CStr(TORTERIO.Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$PastProperties")), CStr(TORTERIO.Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$PastProperties_TITLE")), Nothing)
+                    LogHandler.ShowError(GetType(FMainMDI), CStr(TORTERIO.Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$PastProperties")) & vbCrLf & ListOfFieldNotParsable, CStr(TORTERIO.Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$PastProperties_TITLE")), Nothing)
                 End If
             End If
         End If

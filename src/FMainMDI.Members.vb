@@ -31,10 +31,12 @@ Partial Public Class FMainMDI
             pXMLDocWithEvents = XMLDoc.CurrentXMLDoc
         End If
         Initialze2DEngineEvents()
+        SelectionChanged(Me, New UICuesEventArgs(UICues.None))
         PropertyDocWnd.DrawingChanged()
         LayerDocWnd.LoadLayers()
         If pTermineDocWnd IsNot Nothing Then pTermineDocWnd.LoadTermine()
         DWFLayerDocWnd.FillDWFLayerList(ViewerDocWnd.DWFLayers)
+        LayerSettingsManager.ApplyLayerSettings(False)
         If PlugInDocWnd.PManager IsNot Nothing Then PlugInDocWnd.DrawingChanged()
     End Sub
 

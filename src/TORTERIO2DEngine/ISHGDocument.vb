@@ -308,8 +308,12 @@ Namespace TORTERIO2DEngine.TORTERIODocuments
         End Sub
 
         Public Sub DeselectObjects()
+            Dim hadResult As Boolean = pResult IsNot Nothing
             pResult = Nothing
-            If SelectedObjects.Count = 0 Then Return
+            If SelectedObjects.Count = 0 Then
+                If hadResult Then RequestRedraw()
+                Return
+            End If
             For Each o As ISHGBase In SelectedObjects
                 o.pSelected = False
             Next
@@ -725,8 +729,9 @@ Namespace TORTERIO2DEngine.TORTERIODocuments
             If pBound Is Nothing OrElse pBound.IsDisposed Then Return res
             Dim area = pBound.RectangleToScreen(pBound.ClientRectangle)
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If f.Visible AndAlso f.IsHandleCreated AndAlso f.Handle <> mainWindowHandle AndAlso Not f.Contains(pBound) AndAlso f.Bounds.IntersectsWith(area) Then
-                    res.Add(String.Format("{0} '{1}' {2}", f.Name, f.Text, f.Bounds))
+                Dim r As Rectangle = If(f.Parent Is Nothing, f.Bounds, f.Parent.RectangleToScreen(f.Bounds))
+                If f.Visible AndAlso f.IsHandleCreated AndAlso f.Handle <> mainWindowHandle AndAlso Not f.Contains(pBound) AndAlso r.IntersectsWith(area) Then
+                    res.Add(String.Format("{0} '{1}' {2}", f.Name, f.Text, r))
                 End If
             Next
             Return res

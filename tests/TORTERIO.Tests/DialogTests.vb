@@ -67,6 +67,9 @@ Public Class DialogTests
       Assert.False(EngineLayerFrozen("Räume"))
       Assert.Equal(LayerSettingStatusEnum.ON, LayerSettingsManager.LayerSettings("RAEUME").Status)
     Finally
+      ' The saved setting would switch the layer off in every later window's plan.
+      LayerSettingsManager.LayerSettings.Remove("RAEUME")
+      LayerSettingsManager.SaveSettings()
       TestEnv.CloseMain(main)
     End Try
   End Sub

@@ -417,4 +417,41 @@ Public Class DockTests
              End Sub)
   End Sub
 
+  ''' <summary>After another plan is loaded the property window shows that plan's document, not the element selected before.</summary>
+  <Fact>
+  Public Sub AfterAnotherPlanIsLoadedThePropertyWindowShowsThatPlansDocument()
+    WithMain("Dock", Sub(main, dir)
+               ClickAt(CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc), 200, 50)
+               Dim grid = CType(TestEnv.Member(main, "PlugInDocWnd"), PlugInDoc).PManager.PropertyGrid
+               Assert.IsType(Of TORTERIOTypeDescriptor)(grid.SelectedObject)
+               TestEnv.CallPrivate(main, "OpenDrawing", Path.Combine(dir, "second.dwf"), True)
+               TestEnv.Pump(1500)
+               Assert.Equal("second.xml", Path.GetFileName(XMLDoc.CurrentXMLDoc.XMLPath))
+               Assert.Same(XMLDoc.CurrentXMLDoc, grid.SelectedObject)
+             End Sub)
+  End Sub
+
+  ''' <summary>A layer setting that is off stays off on the next plan: its DWF layer is hidden there and listed as Aus.</summary>
+  <Fact>
+  Public Sub ALayerSettingThatIsOffStaysOffOnTheNextPlan()
+    WithMain("Dock", Sub(main, dir)
+               Dim s As LayerSetting = LayerSettingsManager.AddSetting("Waende")
+               Try
+                 s.DWFLayerNames.Add("Wände")
+                 s.Status = LayerSettingStatusEnum.OFF
+                 LayerSettingsManager.ApplyLayerSettings(True)
+                 Dim plan = Path.Combine(dir, "second.dwf")
+                 IO.File.WriteAllText(plan, "LAYER;Wände" & vbLf & "LINE;0;0;100;100" & vbLf)
+                 TestEnv.CallPrivate(main, "OpenDrawing", plan, True)
+                 TestEnv.Pump(1500)
+                 Dim viewer As ViewerDoc = CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc)
+                 Assert.False(CType(viewer.DWFLayers, IEnumerable).Cast(Of Object)().Single(Function(l) l.Name = "Wände").Visible)
+                 Dim list = CType(TestEnv.Member(TestEnv.Member(main, "DWFLayerDocWnd"), "lstDWFLayers"), ListView)
+                 Assert.Equal("Aus", list.Items("Wände").SubItems(1).Text)
+               Finally
+                 LayerSettingsManager.RemoveSetting(s)
+               End Try
+             End Sub)
+  End Sub
+
 End Class
