@@ -220,6 +220,7 @@ Public Class FLayerSettingEdit
     End Sub
 
     Private Sub cmnuDLayerAdd_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles cmnuDLayerAdd.ItemClicked
+        CType(sender, ToolStripDropDown).Close()
         Dim sName As String = e.ClickedItem.Name
 
         If sName = mnuDLDelete.Name Then

@@ -60,6 +60,7 @@ Public Class FileLinksDoc
     ''' Menu items are told apart by their lowercase Name.
     ''' </summary>
     Private Sub cmnuDocumentList_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles cmnuDocumentList.ItemClicked
+        CType(sender, ToolStripDropDown).Close()
         Dim LStrItemName As String = e.ClickedItem.Name.ToLower()
         If LStrItemName = mnuDelete1.Name.ToLower Then
             ' The path comes from the right-click in MouseDown. The list entry removed is the

@@ -540,6 +540,7 @@ Public Class ProjectDoc : Inherits DockContent
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub cmnuProjectTree_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles cmnuProjectTree.ItemClicked
+        CType(sender, ToolStripDropDown).Close()
         ' The clicked entry is identified by comparing its Name with the menu item names.
         Dim sDevice As String = e.ClickedItem.Name
         If sDevice = Me.mnuNewProjectGroup.Name Then 'neue Projektgruppe

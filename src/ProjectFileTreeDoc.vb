@@ -171,6 +171,7 @@ Public Class ProjectFileTreeDoc : Inherits DockContent
   End Sub
 
   Private Sub cmnuFileTree_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles cmnuFileTree.ItemClicked
+    CType(sender, ToolStripDropDown).Close()
     Dim FileName As String = e.ClickedItem.Tag
     ' The Tag may hold a file or a folder path, so both are accepted.
     If (FileName <> String.Empty AndAlso File.Exists(FileName)) OrElse (Directory.Exists(FileName)) Then
