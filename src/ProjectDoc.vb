@@ -494,10 +494,11 @@ Public Class ProjectDoc : Inherits DockContent
     End Function
 
     ''' <summary>
-    ''' Loads a project by name. The project's RootDWF file must exist. On success, the project is
-    ''' set Active, LoadActiveProject is raised, and the group that is active at call time is marked
-    ''' Loaded. On failure, the group gets Unloaded, an ErrState and an error message, and the
-    ''' method returns False.
+    ''' Loads a project by name. The project's RootDWF file must exist. On success, UnloadProject is
+    ''' raised (the main window offers to save changed data), the project is set Active,
+    ''' LoadActiveProject is raised, and the group that is active at call time is marked Loaded.
+    ''' On failure, the group gets Unloaded, an ErrState and an error message, and the method
+    ''' returns False.
     ''' </summary>
     Private Function LoadProject(ByVal Name As String) As Boolean
         Dim Project As XMLProject = DirectCast(XMLProject.XMLProjects(Name), XMLProject)
@@ -505,6 +506,7 @@ Public Class ProjectDoc : Inherits DockContent
 
         If Project IsNot Nothing Then
             If File.Exists(Project.RootDWF) Then
+                UnloadProjectfunc()
                 DirectCast(XMLProject.XMLProjects(Name), XMLProject).Active = True
 
                 ' Raised after Active is set, so listeners see the new active project.

@@ -71,6 +71,31 @@ Public Class DockTests
     End Try
   End Sub
 
+  ''' <summary>Switching project asks about the changed plan first; Ja saves it.</summary>
+  <Fact>
+  Public Sub AProjectSwitchAsksToSaveTheChangedPlan()
+    WriteProjects()
+    Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    Try
+      Dim doc = XMLDoc.CurrentXMLDoc
+      doc.GraphDoc.GraphObjects.Cast(Of ISHGBase).First().Name = "Umbenannt"
+      Dim question As String = Nothing
+      WhenShown(Of Form)(Sub(f)
+                           question = f.Text
+                           Press(f, "Yes")
+                         End Sub)
+      Dim projects = CType(TestEnv.Member(TestEnv.Member(main, "ProjectDocWnd"), "cmbProjects"), ComboBox)
+      projects.SelectedIndex = projects.Items.IndexOf("Beta")
+      TestEnv.Pump(1500)
+      Assert.Equal("Plan speichern", question)
+      Assert.Equal("Beta", XMLProject.ActiveProject.Name)
+      Assert.False(doc.Changed)
+      Assert.Contains("Umbenannt", XMLDoc.LoadFromXML(doc.XMLPath, doc.Compress, False, doc.Binary).ToXml().ToString())
+    Finally
+      CloseMain(main)
+    End Try
+  End Sub
+
   ''' <summary>A new group and project are saved to Projects.xml; deleting a project that is not active keeps the active one.</summary>
   <Fact>
   Public Sub NewGroupAndProjectAreSavedAndAnInactiveProjectIsDeleted()

@@ -183,6 +183,8 @@ Public Module TestEnv
       For Each f In PlugInManager.Instance.LoadedPlugInContainers.Values.ToList()
         f.Close()
       Next
+      ' A document window a test opened (settings, profiles, themes) would stay in front of the graphics window in that layout.
+      CType(Member(main, "ViewerDocWnd"), WeifenLuo.WinFormsUI.Docking.DockContent).Activate()
       main.Close()
       Pump(300)
     End Using
