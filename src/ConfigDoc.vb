@@ -10,7 +10,7 @@ Public Class ConfigDoc
         InitializeComponent()
         ' Replaces the designer icon loaded from the form resources with one built from the
         ' Einstellungen_32 bitmap.
-        Me.Icon = System.Drawing.Icon.FromHandle(TORTERIOResources.My.Resources.Resources.Einstellungen_32.GetHicon)
+        Me.Icon = Win32.Win32API.IconFromBitmap(TORTERIOResources.My.Resources.Resources.Einstellungen_32)
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
 
@@ -67,7 +67,7 @@ Public Class ConfigDoc
         Settings.AddProperty("ELDATIAView__Quickinfo__Delay", "Zeit bis zur Anzeige", GetType(Integer), "", PropertyService.Get(Of Integer)("ELDATIAView.Quickinfo.Delay", 800), "Quick Info")
 
         Settings.AddProperty("ELDATIAView__Core__DBLog", "Datenbankprotokollierung", GetType(Boolean), "", PropertyService.Get(Of Boolean)("ELDATIAView.Core.DBLog", False), "Logging", New TypeConverters.BooleanConverter())
-        Settings.AddProperty("ELDATIAView__Core__DBLogThresold", "Datenbankprotokollierung Schwellwert", GetType(Double), "", PropertyService.Get(Of Integer)("ELDATIAView.Core.DBLogThresold", 0), "Logging")
+        Settings.AddProperty("ELDATIAView__Core__DBLogThresold", "Datenbankprotokollierung Schwellwert", GetType(Double), "", PropertyService.Get(Of Double)("ELDATIAView.Core.DBLogThresold", 0.0), "Logging")
 
     End Sub
 
@@ -83,8 +83,9 @@ Public Class ConfigDoc
     End Sub
 
     Private Sub cmdProgrammInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProgrammInfo.Click
-        Dim frmAbout As New FAbout
-        FAbout.ShowDialog()
+        Using frmAbout As New FAbout
+            frmAbout.ShowDialog()
+        End Using
     End Sub
 
     Private Sub cmdUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUpdate.Click
@@ -98,7 +99,7 @@ Public Class ConfigDoc
                 ' identical options. A null or empty result ends the click silently.
                 Dim sUpd As String() = RegUpdate.Update.Update.CheckIfUpdatesAvailable(System.AppDomain.CurrentDomain.BaseDirectory, GetUpdateConfig)
                 If sUpd IsNot Nothing AndAlso sUpd.Length > 0 Then
-                    MsgBox(sUpd.ToString)
+                    MsgBox(String.Join(vbCrLf, sUpd))
                     If MsgBox(sQuest, MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation, "Programmaktualisierung...") = MsgBoxResult.Yes Then
                         ' End quits at once without raising FormClosing, so the updater can run.
                         ' It is set to wait for the main exe to close.

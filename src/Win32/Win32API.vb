@@ -4,6 +4,18 @@ Namespace Win32
 
     Public Class Win32API
 
+        ''' <summary>An icon copied from a bitmap; the bitmap's native icon handle is destroyed where the system has such a call.</summary>
+        Public Shared Function IconFromBitmap(bitmap As Bitmap) As Icon
+            Dim hIcon As IntPtr = bitmap.GetHicon
+            Dim copy As Icon = CType(Icon.FromHandle(hIcon).Clone, Icon)
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then NativeDestroyIcon(hIcon)
+            Return copy
+        End Function
+
+        <DllImport("user32.dll", EntryPoint:="DestroyIcon")>
+        Private Shared Function NativeDestroyIcon(hIcon As IntPtr) As Boolean
+        End Function
+
         ''' <summary>Process DPI awareness; where the system has no such call nothing is done.</summary>
         Public Class DPIAware
 
