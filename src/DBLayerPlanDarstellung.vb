@@ -202,8 +202,9 @@ Public Class DBLayerPlanDarstellung
                 ' SqlBulkCopy needs ds.Connection to be an open SqlConnection. TableLock holds a
                 ' bulk update lock on the table during the copy. No transaction is passed, so
                 ' these rows commit separately from the header statements above.
-                Dim bulkCopy As New SqlClient.SqlBulkCopy(ds.Connection, SqlClient.SqlBulkCopyOptions.TableLock, Nothing) With {.DestinationTableName = "T_FM_PLAN_VIEW_VALUES"}
-                bulkCopy.WriteToServer(saveTable)
+                Using bulkCopy As New SqlClient.SqlBulkCopy(ds.Connection, SqlClient.SqlBulkCopyOptions.TableLock, Nothing) With {.DestinationTableName = "T_FM_PLAN_VIEW_VALUES"}
+                    bulkCopy.WriteToServer(saveTable)
+                End Using
             End If
 
             ret = True
