@@ -36,12 +36,14 @@ Public Class DBLayerThemeReport
         Using stream As MemoryStream = New MemoryStream()
             ' Width and height are halved. The Double result is rounded to even, so 801 becomes
             ' 400 and 803 becomes 402.
-            Dim SmallImage As Bitmap = New Bitmap(Bitmap, New Size(Bitmap.Width / 2, Bitmap.Height / 2))
-            ' Only the top half of the halved image is kept. For example, 800×600 becomes 400×300,
-            ' then 400×150.
-            SmallImage = SmallImage.Clone(New Rectangle(0, 0, SmallImage.Width, SmallImage.Height / 2), Imaging.PixelFormat.DontCare)
-            ' Stored as JPEG at quality 80.
-            SmallImage.Save(stream, GetEncoder(ImageFormat.Jpeg), New EncoderParameters(1) With {.Param = New EncoderParameter() {New EncoderParameter(System.Drawing.Imaging.Encoder.Quality, 80L)}})
+            Using SmallImage As Bitmap = New Bitmap(Bitmap, New Size(Bitmap.Width / 2, Bitmap.Height / 2))
+                ' Only the top half of the halved image is kept. For example, 800×600 becomes 400×300,
+                ' then 400×150.
+                Using TopHalf As Bitmap = SmallImage.Clone(New Rectangle(0, 0, SmallImage.Width, SmallImage.Height / 2), Imaging.PixelFormat.DontCare)
+                    ' Stored as JPEG at quality 80.
+                    TopHalf.Save(stream, GetEncoder(ImageFormat.Jpeg), New EncoderParameters(1) With {.Param = New EncoderParameter() {New EncoderParameter(System.Drawing.Imaging.Encoder.Quality, 80L)}})
+                End Using
+            End Using
 
             BufferFromBitmap = stream.ToArray
             stream.Close()
