@@ -15,7 +15,7 @@ Public Class DWFLayerDoc
         InitializeComponent()
 
         HelpProvider1.HelpNamespace = PlugInLib.PlugInManager.OnlineHelpURL & "dwf-layer/dwf-layer"
-        Me.Icon = System.Drawing.Icon.FromHandle(TORTERIOResources.My.Resources.DWFLayer_32.GetHicon)
+        Me.Icon = Win32.Win32API.IconFromBitmap(TORTERIOResources.My.Resources.DWFLayer_32)
     End Sub
 
 #Region " Properties "
@@ -58,7 +58,7 @@ Public Class DWFLayerDoc
                 Me.lstDWFLayers.Sorting = SortOrder.Ascending
                 For Each Layer In Layers
                     ' Rows are keyed by layer name, so a layer whose name already has a row
-                    ' updates that row, yet its name is still added to m_DWFLayer.
+                    ' updates that row, and its name is added to m_DWFLayer only once.
                     If Me.lstDWFLayers.Items.ContainsKey(Layer.name) Then
                         item = Me.lstDWFLayers.Items.Item(Layer.name)
                         item.SubItems(1).Text = IIf(Layer.Visible, "Ein", "Aus")
@@ -69,7 +69,7 @@ Public Class DWFLayerDoc
                     ' Tag holds the layer object itself; the toggle handlers set its Visible
                     ' property through it.
                     item.Tag = Layer
-                    Me.m_DWFLayer.Add(Layer.name)
+                    If Not Me.m_DWFLayer.Contains(Layer.name) Then Me.m_DWFLayer.Add(Layer.name)
                 Next Layer
             End If
         End If
