@@ -36,14 +36,17 @@ Public Class DocumentPrinter
                     frm.ucPrinterSettings.OnPrinterSettingsChanged(Me, EventArgs.Empty)
                     'Skalierung auf mm umstellen
                     Dim lastScale As Double = xdoc.GraphDoc.DisplayScale
-                    xdoc.GraphDoc.DisplayScale = vp.ScalingX
-                    frm.PrintOrgin = New TORTERIO.TORTERIOGeometrics.TORTERIOPoint(0, 0)
-                    ' ScalingX 10 gives "1:100" and 0.5 gives "0.5:1", with the decimal separator
-                    ' of the current culture. Exactly 1 gives "1:1".
-                    frm.PlkProperties("Masstab") = If(vp.ScalingX > 1, "1:" & Math.Round(1000 / vp.ScalingX, 3), Math.Round(vp.ScalingX, 3) & ":1")
-                    Application.DoEvents()
-                    frm.tsbPrint.PerformClick()
-                    xdoc.GraphDoc.DisplayScale = lastScale
+                    Try
+                        xdoc.GraphDoc.DisplayScale = vp.ScalingX
+                        frm.PrintOrgin = New TORTERIO.TORTERIOGeometrics.TORTERIOPoint(0, 0)
+                        ' ScalingX 10 gives "1:100" and 0.5 gives "0.5:1", with the decimal separator
+                        ' of the current culture. Exactly 1 gives "1:1".
+                        frm.PlkProperties("Masstab") = If(vp.ScalingX > 1, "1:" & Math.Round(1000 / vp.ScalingX, 3), Math.Round(vp.ScalingX, 3) & ":1")
+                        Application.DoEvents()
+                        frm.tsbPrint.PerformClick()
+                    Finally
+                        xdoc.GraphDoc.DisplayScale = lastScale
+                    End Try
                 Else
                     LogHandler.ShowInfo(GetType(DocumentPrinter), "Der aktuelle Plan unterstützt leider keinen Maßstabsgetreuen Ausdruck (fehlende CAD Informationen).")
                 End If
