@@ -77,7 +77,7 @@ Public Class FLayerSettingEdit
             ' data source built there.
             cmbGroup.SelectedValue = m_LS.Group
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(FLayerSettingEdit), "Fehler beim Laden der Layereinstellung!", ex)
         End Try
     End Sub
 
@@ -248,6 +248,7 @@ Public Class FLayerSettingEdit
             End If
         ElseIf sName = mnuDLNew.Name Then
             Dim sAnswer As String = InputBox("Bitte Layernamen eingeben:", "Layer hinzufügen...", "")
+            If sAnswer = String.Empty Then Exit Sub
             If Not lstDLayerOff.Items.ContainsKey(sAnswer) Then
                 lstDLayerOff.Items.Add(sAnswer, sAnswer, "")
             Else
@@ -267,7 +268,7 @@ Public Class FLayerSettingEdit
         For Each item As ListViewItem In m_DWFLayerList
             ' Each source item must have at least two subitems. Subitem 1 is read as the layer's
             ' state and compared lower-cased against "aus".
-            If item.SubItems.Item(1).Text.ToString.ToLower = "aus" Then
+            If item.SubItems.Item(1).Text.ToString.ToLower = "aus" AndAlso Not lstDLayerOff.Items.ContainsKey(item.Name) Then
                 Call lstDLayerOff.Items.Add(item.Name, item.Name, "")
             End If
         Next
@@ -389,6 +390,7 @@ Public Class FLayerSettingEdit
             End If
         ElseIf sName = mnuRLNew.Name Then
             Dim sAnswer As String = InputBox("Bitte Ebenenamen eingeben:", "Ebene hinzufügen...", "")
+            If sAnswer = String.Empty Then Exit Sub
             If Not lstRLayerOff.Items.ContainsKey(sAnswer) Then
                 lstRLayerOff.Items.Add(sAnswer, sAnswer, "")
             Else
