@@ -27,7 +27,7 @@ Public Class FLayerSettings
         ' This list is kept only so it can be passed on to the edit dialog.
         m_DWFLayerList = DWFLayerList
 
-        Me.Icon = Icon.FromHandle((My.Resources.Resources.Layerschaltung_32).GetHicon)
+        Me.Icon = Win32.Win32API.IconFromBitmap(My.Resources.Resources.Layerschaltung_32)
 
     End Sub
 
@@ -226,6 +226,7 @@ Public Class FLayerSettings
                     ' no item is changed.
                     If img.Size.Width <> 16 OrElse img.Height <> 16 Then
                         LogHandler.ShowError(GetType(FLayerSettings), Localization.ResourceManager.Instance.GetResource("TORTERIO.FLayerSettings.MessageTextError$cmdIcon_Click"), Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$cmdIcon_Click_TITLE"), Nothing)
+                        img.Dispose()
                     Else
                         For Each itm As System.Windows.Forms.ListViewItem In lstLayerSettings.SelectedItems
                             Dim tempLayerSetting As LayerSetting = CType(itm.Tag, LayerSetting)
@@ -248,9 +249,11 @@ Public Class FLayerSettings
         For Each itm As System.Windows.Forms.ListViewItem In lstLayerSettings.SelectedItems
             Dim tempLayerSetting As LayerSetting = CType(itm.Tag, LayerSetting)
             If Not tempLayerSetting.Icon Is Nothing Then
-                ' Dispose acts on the instance itself, so it affects every item that was given the
-                ' same image in one icon assignment.
-                tempLayerSetting.Icon.Dispose()
+                ' One icon assignment gives every selected item the same image, so it is disposed
+                ' only when no other setting still holds it.
+                Dim oldIcon As Image = tempLayerSetting.Icon
+                tempLayerSetting.Icon = Nothing
+                If Not LayerSettingsManager.LayerSettings.Values.Any(Function(s) s.Icon Is oldIcon) Then oldIcon.Dispose()
             End If
             tempLayerSetting.Icon = Nothing
         Next
@@ -480,9 +483,11 @@ Public Class FLayerSettings
         For Each itm As System.Windows.Forms.ListViewItem In lstGroups.SelectedItems
             Dim tempLayerSettingGroup As LayerSettingGroup = CType(itm.Tag, LayerSettingGroup)
             If Not (tempLayerSettingGroup.Icon Is Nothing) Then
-                ' Dispose acts on the instance itself, so it affects every group that was given
-                ' the same image in one icon assignment.
-                tempLayerSettingGroup.Icon.Dispose()
+                ' One icon assignment gives every selected group the same image, so it is disposed
+                ' only when no other group still holds it.
+                Dim oldIcon As Image = tempLayerSettingGroup.Icon
+                tempLayerSettingGroup.Icon = Nothing
+                If Not LayerSettingsManager.LayerSettingGroups.Values.Any(Function(g) g.Icon Is oldIcon) Then oldIcon.Dispose()
             End If
             tempLayerSettingGroup.Icon = Nothing
         Next
