@@ -144,12 +144,13 @@ Partial Public Class FMainMDI
     Try
       RegUpdate.ErrorReporting.ErrorReporting.SendErrorMessage(True, e.Exception, PropertyService.Get("ELDATIAView.Costumer", ""), Nothing, "", True)
     Catch ex As Exception
-      ' The error dialog appears only when both the report and the clipboard copy fail.
+      ' The error dialog appears whenever the report fails, after the error text is put on the clipboard.
       Try
         Utilites.Clipboard.SetText(e.Exception.ToString())
       Catch ex2 As Exception
-        LogHandler.ShowError(GetType(FMainMDI), ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$ApplicationThreadException_1"), ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$ERROR_TITLE_1"), ex)
+        LogHandler.LogError(GetType(FMainMDI), "ApplicationThreadException", ex2)
       End Try
+      LogHandler.ShowError(GetType(FMainMDI), ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$ApplicationThreadException_1"), ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$ERROR_TITLE_1"), ex)
 
     End Try
   End Sub
