@@ -54,7 +54,7 @@ Partial Public Class FMainMDI
                     .Display(False)
                 End With
             Else
-                MsgBox(MessageText)
+                MsgBox(CStr(Localization.ResourceManager.Instance.GetResource(MessageText)))
             End If
 
             ' Also runs when no log exists. File.Delete does not throw for a missing file. The zip
