@@ -63,6 +63,7 @@ Public Class FMultiThemeReport
         End Get
         Set(value As Boolean)
             ' Setting Checked in code does not raise Click, so this does not reload the report.
+            m_ShowOnlySelected = value
             chkShowSelected.Checked = value
             mnuShowSelected.Checked = value
         End Set
@@ -89,7 +90,7 @@ Public Class FMultiThemeReport
 
         ' Registered so the host can forward drawing and selection changes. FormClosing removes it
         ' again.
-        PlugInManager.Instance.ThemeReports.Add(Me)
+        If PlugInManager.Instance IsNot Nothing Then PlugInManager.Instance.ThemeReports.Add(Me)
     End Sub
 
     Private m_DataChanging As Boolean = False  'gibt an, ob gerade Daten verändert werden
@@ -99,13 +100,14 @@ Public Class FMultiThemeReport
     ''' Reset. m_Provider is cleared last, which ends the polling loop in mnuSelectFiles_Click.
     ''' </summary>
     Private Sub FMultiThemeReport_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        m_SelectionChangedTimer.Stop()
         If m_Provider IsNot Nothing Then
             m_Provider.Cancel()
             Application.DoEvents()
             m_Provider.Reset()
         End If
         m_Provider = Nothing
-        PlugInManager.Instance.ThemeReports.Remove(Me)
+        If PlugInManager.Instance IsNot Nothing Then PlugInManager.Instance.ThemeReports.Remove(Me)
     End Sub
 
     ''' <summary>
@@ -315,6 +317,7 @@ Public Class FMultiThemeReport
                     End If
                 Next
             End If
+            f.Dispose()
             Panel1.Enabled = False
             Dim now1 = Now
             m_Provider.ReadData()
@@ -346,6 +349,8 @@ Public Class FMultiThemeReport
 
             Panel1.Enabled = True
             FillThemeCombo()
+        Else
+            f.Dispose()
         End If
     End Sub
 
@@ -638,18 +643,21 @@ Public Class FMultiThemeReport
         If TypeOf DataSource Is DataTable Then
             Dim dt As DataTable = DataSource
             m_DataChanging = True
-            For Each row In e.Rows
-                ' Rows are matched by op_elementname, and only when both tables share a name and
-                ' have that column. Only the first matching row is updated.
-                If row.Table.TableName = dt.TableName AndAlso row.Table.Columns.Contains("op_elementname") AndAlso dt.Columns.Contains("op_elementname") Then
-                    Dim objName = row("op_elementname").ToString
-                    Dim filteredRows = (From r In dt.Rows.Cast(Of DataRow) Where r("op_elementname") = objName)
-                    If filteredRows.Count > 0 Then
-                        filteredRows(0)(e.Name) = row(e.Name)
+            Try
+                For Each row In e.Rows
+                    ' Rows are matched by op_elementname, and only when both tables share a name and
+                    ' have that column. Only the first matching row is updated.
+                    If row.Table.TableName = dt.TableName AndAlso row.Table.Columns.Contains("op_elementname") AndAlso dt.Columns.Contains("op_elementname") Then
+                        Dim objName = row("op_elementname").ToString
+                        Dim filteredRows = (From r In dt.Rows.Cast(Of DataRow) Where r("op_elementname") = objName)
+                        If filteredRows.Count > 0 Then
+                            filteredRows(0)(e.Name) = row(e.Name)
+                        End If
                     End If
-                End If
-            Next
-            m_DataChanging = False
+                Next
+            Finally
+                m_DataChanging = False
+            End Try
         End If
     End Sub
 
@@ -678,6 +686,7 @@ Public Class FMultiThemeReport
     Private Sub btnSaveView_Click(sender As Object, e As EventArgs) Handles btnSaveView.Click
         ' Saved as the temporary schema of the shown theme (True), the same kind the DataSource
         ' setter saves automatically.
+        If cmbTables.SelectedValue Is Nothing Then Exit Sub
         FMultiThemeReportSaving.FMultiThemeReportSaving.SaveSchema(m_ds, cmbTables.SelectedValue.ToString, dvReport, pCurrentUserID, True)
 
         MessageBox.Show("Die Ansicht wurde gespeichert.", "Themenbericht", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -712,7 +721,7 @@ Public Class FMultiThemeReport
 
     Private Sub tsbSaveSchema_Click(sender As Object, e As EventArgs) Handles tsbSaveSchema.Click
         ' -- user eingabe des schema namen abfragen
-        Dim Name As String = InputBox("Geben Sie bitte einen Namen für das Schema ein.", "Speichern...", cmbTables.SelectedValue.ToString)
+        Dim Name As String = InputBox("Geben Sie bitte einen Namen für das Schema ein.", "Speichern...", Convert.ToString(cmbTables.SelectedValue))
         ' InputBox returns an empty string on Cancel, so nothing is saved then.
         If Name <> String.Empty Then
             ' Named schemas are saved with False, unlike the automatic ones.
