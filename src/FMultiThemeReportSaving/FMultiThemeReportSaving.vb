@@ -9,7 +9,7 @@ Namespace FMultiThemeReportSaving
                 ' Items must be KeyValuePair(Of String, DataTable). The combo is changed only when
                 ' the matching item is not already selected, so an unchanged theme is not selected
                 ' again.
-                If item.Key = schema.Thema AndAlso cmb.SelectedItem.ToString <> item.ToString Then
+                If item.Key = schema.Thema AndAlso (cmb.SelectedItem Is Nothing OrElse cmb.SelectedItem.ToString <> item.ToString) Then
                     cmb.SelectedItem = item
                     Exit For
                 End If
@@ -39,10 +39,11 @@ Namespace FMultiThemeReportSaving
 
             ' The preview is the control at its current size. A zero width or height makes the
             ' Bitmap constructor throw.
-            Dim layoutImage As Bitmap = New Bitmap(visualizer.Width, visualizer.Height)
-            visualizer.DrawToBitmap(layoutImage, New Rectangle(0, 0, visualizer.Width, visualizer.Height))
-            Dim schemaNr As Integer = DBLayerThemeReport.InsertSchema(ds, userid, "Themenbericht", jsonschema, layoutName, layoutImage, isTemp, True)
-            Return schemaNr
+            Using layoutImage As Bitmap = New Bitmap(visualizer.Width, visualizer.Height)
+                visualizer.DrawToBitmap(layoutImage, New Rectangle(0, 0, visualizer.Width, visualizer.Height))
+                Dim schemaNr As Integer = DBLayerThemeReport.InsertSchema(ds, userid, "Themenbericht", jsonschema, layoutName, layoutImage, isTemp, True)
+                Return schemaNr
+            End Using
         End Function
 
     End Module
