@@ -23,6 +23,11 @@ Public Class FOverlappingWindows
         Close()
     End Sub
 
+    Private Sub FOverlappingWindows_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        m_Timer.Stop()
+        m_Timer.Dispose()
+    End Sub
+
     Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
         FillList()
     End Sub
