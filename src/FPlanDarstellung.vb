@@ -9,7 +9,7 @@ Public Class FPlanDarstellung
         InitializeComponent()
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
-        Me.Icon = Icon.FromHandle(TORTERIOResources.My.Resources.Resources.Plandarstellung_32.GetHicon)
+        Me.Icon = Win32.Win32API.IconFromBitmap(TORTERIOResources.My.Resources.Resources.Plandarstellung_32)
     End Sub
 
     ''' <summary>
@@ -52,10 +52,11 @@ Public Class FPlanDarstellung
     End Sub
 
     Private Sub cmdNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNew.Click
-        Dim frm As New FPlanDarstellungsEdit(New PlanDarstellung)
-        If frm.ShowDialog(Me) = DialogResult.OK Then
-            Me.RefreshDarstellungsList()
-        End If
+        Using frm As New FPlanDarstellungsEdit(New PlanDarstellung)
+            If frm.ShowDialog(Me) = DialogResult.OK Then
+                Me.RefreshDarstellungsList()
+            End If
+        End Using
     End Sub
 
     Private Sub cmdEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEdit.Click
@@ -65,10 +66,11 @@ Public Class FPlanDarstellung
         End If
         ' MultiSelect is off, so SelectedItems(0) is the only selected entry. Its Tag holds the
         ' PlanDarstellung set when the row was added.
-        Dim frm As New FPlanDarstellungsEdit(DirectCast(Me.lstPlanDarstellung.SelectedItems(0).Tag, PlanDarstellung))
-        If frm.ShowDialog(Me) = DialogResult.OK Then
-            Me.RefreshDarstellungsList()
-        End If
+        Using frm As New FPlanDarstellungsEdit(DirectCast(Me.lstPlanDarstellung.SelectedItems(0).Tag, PlanDarstellung))
+            If frm.ShowDialog(Me) = DialogResult.OK Then
+                Me.RefreshDarstellungsList()
+            End If
+        End Using
     End Sub
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
@@ -78,11 +80,14 @@ Public Class FPlanDarstellung
                 Return
             End If
             If MsgBox("Sind Sie sicher das Sie die Plandarstellung löschen möchten?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Plandarstellung löschen...") = MsgBoxResult.Yes Then
-                PlanDarstellungsManager.RemoveDarstellung(Me.lstPlanDarstellung.SelectedItems(0).Tag)
+                ' RemoveDarstellung catches a failure itself and returns False.
+                If Not PlanDarstellungsManager.RemoveDarstellung(Me.lstPlanDarstellung.SelectedItems(0).Tag) Then
+                    LogHandler.ShowError(GetType(FPlanDarstellung), "Fehler beim Löschen der Plandarstellung")
+                End If
                 Me.RefreshDarstellungsList()
             End If
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(FPlanDarstellung), "Fehler beim Löschen der Plandarstellung " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
@@ -95,12 +100,17 @@ Public Class FPlanDarstellung
                 For Each item In Me.lstPlanDarstellung.SelectedItems
                     Dim planD As PlanDarstellung = item.Tag
                     planD.Active = Not planD.Active
-                    PlanDarstellungsManager.SetActive(planD)
+                    Try
+                        PlanDarstellungsManager.SetActive(planD)
+                    Catch
+                        planD.Active = Not planD.Active
+                        Throw
+                    End Try
                 Next
                 Me.RefreshDarstellungsList()
             End If
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(FPlanDarstellung), "Fehler beim Umschalten der Plandarstellung " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
@@ -126,6 +136,9 @@ Public Class FPlanDarstellung
                         Me.cmdDelete.Enabled = False
                         Me.cmdEdit.Enabled = False
                     End If
+                Case Else
+                    Me.cmdDelete.Enabled = False
+                    Me.cmdEdit.Enabled = False
             End Select
         Catch ex As Exception
             LogHandler.ShowError(GetType(FPlanDarstellung), "Fehler " & vbNewLine & ex.Message, ex)
@@ -138,7 +151,10 @@ Public Class FPlanDarstellung
     ''' </summary>
     Private Sub RefreshDarstellungsList()
         Try
-            PlanDarstellungsManager.LoadDarstellung()
+            ' LoadDarstellung catches a failure itself and returns False.
+            If Not PlanDarstellungsManager.LoadDarstellung() Then
+                LogHandler.ShowError(GetType(FPlanDarstellung), "Fehler beim Laden der Plandarstellungen")
+            End If
             If Not PlanDarstellungsManager.PlanDarstellungen Is Nothing Then
                 For Each darst As PlanDarstellung In PlanDarstellungsManager.PlanDarstellungen.Values
                     ' System entries are never listed, so they cannot be edited, deleted or
@@ -185,7 +201,7 @@ Public Class FPlanDarstellung
 
             Me.lstPlanDarstellung.Sort()
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(FPlanDarstellung), "Fehler beim Laden der Plandarstellungen " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
