@@ -341,10 +341,11 @@ Public Class FPlanDarstellungsEdit
     End Sub
 
     Private Sub bGroups_Click(sender As Object, e As EventArgs) Handles bGroups.Click
-        Dim fGroups As New FGroups(txtGroup.Text)
-        ' txtGroup can only be changed here, and only when the dialog returns OK.
-        If fGroups.ShowDialog() = DialogResult.OK Then
-            txtGroup.Text = fGroups.SelectedGroups
-        End If
+        Using fGroups As New FGroups(txtGroup.Text)
+            ' txtGroup can only be changed here, and only when the dialog returns OK.
+            If fGroups.ShowDialog() = DialogResult.OK Then
+                txtGroup.Text = fGroups.SelectedGroups
+            End If
+        End Using
     End Sub
 End Class
