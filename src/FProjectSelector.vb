@@ -62,6 +62,7 @@ Public Class FProjectSelector
 
             lstProjects.Focus()
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
