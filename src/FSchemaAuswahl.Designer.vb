@@ -77,6 +77,7 @@ Partial Class FSchemaAuswahl
         Me.dgSchemas.AllowUserToDeleteRows = False
         Me.dgSchemas.AllowUserToOrderColumns = True
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.FromArgb(CType(CType(253, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(223, Byte), Integer))
+        Me.dgSchemas.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgSchemas.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -89,6 +90,7 @@ Partial Class FSchemaAuswahl
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgSchemas.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgSchemas.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgSchemas.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colName1, Me.colThema1, Me.colDelete})
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -98,6 +100,7 @@ Partial Class FSchemaAuswahl
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgSchemas.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgSchemas.EnableHeadersVisualStyles = False
         Me.dgSchemas.Location = New System.Drawing.Point(12, 3)
         Me.dgSchemas.MultiSelect = False
@@ -110,6 +113,7 @@ Partial Class FSchemaAuswahl
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgSchemas.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgSchemas.RowHeadersWidth = 25
         Me.dgSchemas.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgSchemas.Size = New System.Drawing.Size(522, 200)
