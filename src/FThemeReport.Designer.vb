@@ -79,6 +79,7 @@ Partial Class FThemeReport
         Me.dgTheme.AllowUserToResizeRows = False
         DataGridViewCellStyle5.BackColor = System.Drawing.Color.FromArgb(CType(CType(225, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(253, Byte), Integer))
         DataGridViewCellStyle5.FormatProvider = New System.Globalization.CultureInfo("de-AT")
+        Me.dgTheme.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle5
         Me.dgTheme.BackgroundColor = System.Drawing.Color.White
         Me.dgTheme.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -89,6 +90,7 @@ Partial Class FThemeReport
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgTheme.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle1
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle2.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -97,6 +99,7 @@ Partial Class FThemeReport
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgTheme.DefaultCellStyle = DataGridViewCellStyle2
         Me.dgTheme.Dock = System.Windows.Forms.DockStyle.Fill
         Me.HelpProvider1.SetHelpKeyword(Me.dgTheme, "themerep_desc")
         Me.HelpProvider1.SetHelpNavigator(Me.dgTheme, System.Windows.Forms.HelpNavigator.Topic)
@@ -110,6 +113,7 @@ Partial Class FThemeReport
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgTheme.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgTheme.RowHeadersWidth = 25
         Me.dgTheme.RowTemplate.DefaultCellStyle.Format = "N2"
         Me.dgTheme.RowTemplate.DefaultCellStyle.FormatProvider = New System.Globalization.CultureInfo("de-AT")
