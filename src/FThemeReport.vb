@@ -21,6 +21,7 @@ Public Class FThemeReport
     Dim pDropEvent As Boolean = False
     Dim pCurrData As DataTable
     Dim pFilter As String = ""
+    Dim pFilterRow As Integer = -1
     ''' <summary>
     ''' Columns that carry a filter condition. Their cells are highlighted yellow.
     ''' </summary>
@@ -420,6 +421,7 @@ Public Class FThemeReport
         ' Tag holds the clicked column index, or -1 on the row header. cmnuFilter_ItemClicked uses
         ' it in place of the selected cell's column.
         cmnuFilter.Tag = e.ColumnIndex
+        pFilterRow = e.RowIndex
         e.ContextMenuStrip = cmnuFilter
 
     End Sub
@@ -565,6 +567,7 @@ Public Class FThemeReport
 
     Private Sub chkShowSelected_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowSelected.Click
         Dim tm As TORTERIOTheme = XMLDoc.MainXMLDoc.Themes.Item(cmbThemes.Text)
+        If tm Is Nothing Then Exit Sub
         Dim CNode As TORTERIOCategory = XMLDoc.MainXMLDoc.Themes.Item(tm.ThemeName).Categories.Item(cmbCategories.Text)
         ' Same category lookup as in cmbCategories_SelectedIndexChanged, so toggling the selection
         ' filter reloads with the current theme and category.
@@ -657,12 +660,19 @@ Public Class FThemeReport
         Dim myname As String = ""
         Dim myvalue As String = ""
         Dim filter As String = ""
+        Dim oldFilter As String = pFilter
         GetSelectCell_ValueAndColName(myname, myvalue)
-        ' The column comes from the clicked cell, but the value still comes from the first
-        ' selected cell.
+        ' The column comes from the clicked cell, and the value from the same column in the
+        ' clicked row (or the selected cell's row when a header was clicked).
         If cmnuFilter.Tag >= 0 Then
             myname = dgTheme.Columns(cmnuFilter.Tag).name
+            Dim filterRow As Integer = pFilterRow
+            If filterRow < 0 AndAlso dgTheme.SelectedCells.Count > 0 Then filterRow = dgTheme.SelectedCells(0).RowIndex
+            If filterRow >= 0 AndAlso filterRow < dgTheme.Rows.Count Then myvalue = Convert.ToString(dgTheme.Rows(filterRow).Cells(cmnuFilter.Tag).Value)
         End If
+        ' An empty cell may hold DBNull, which no text equals; IsNull lets it match ''.
+        Dim column As String = FilterColumn(myname)
+        If myvalue.Length = 0 Then column = "IsNull(" & column & ", '')"
 
 
         Select Case e.ClickedItem.Name
@@ -670,11 +680,11 @@ Public Class FThemeReport
                 If myname.Length > 0 Then
                     ' Single quotes are doubled for the RowFilter string literal. Example: a'b
                     ' becomes 'a''b'.
-                    filter = myname & " = '" & Replace(myvalue, "'", "''") & "'"
+                    filter = column & " = '" & Replace(myvalue, "'", "''") & "'"
                 End If
             Case tscDisSelectFilter.Name
                 If myname.Length > 0 Then
-                    filter = myname & " <> '" & Replace(myvalue, "'", "''") & "'"
+                    filter = column & " <> '" & Replace(myvalue, "'", "''") & "'"
                 End If
             Case tstxtFilter.Name
                 If myname.Length > 0 AndAlso tstxtFilter.Text.Length > 0 Then
@@ -687,7 +697,7 @@ Public Class FThemeReport
                     ' Example: Holz* gives "<column> Like 'Holz*'".
                     Search = " Like '" & Search & "'"
 
-                    filter = myname & Search
+                    filter = FilterColumn(myname) & Search
                 End If
             Case tsbRemoveFilter.Name
                 dgTheme.DataSource = pCurrData
@@ -723,6 +733,8 @@ Public Class FThemeReport
                     Next
                 Next
             Catch ex As Exception
+                pFilter = oldFilter
+                pFilterCols.Remove(myname)
 
             End Try
 
@@ -732,10 +744,14 @@ Public Class FThemeReport
     Private Sub GetSelectCell_ValueAndColName(ByRef Name As String, ByRef Value As String)
         If dgTheme.SelectedCells.Count > 0 Then
             Dim C As DataGridViewCell = dgTheme.SelectedCells(0)
-            Value = C.Value
+            Value = Convert.ToString(C.Value)
             Name = C.OwningColumn.Name
         End If
     End Sub
+
+    Private Function FilterColumn(ByVal name As String) As String
+        Return "[" & name.Replace("\", "\\").Replace("]", "\]") & "]"
+    End Function
 
 
     Private Sub DrawFilterText()
@@ -824,9 +840,9 @@ Public Class FThemeReport
                 For Each colNr As Integer In RowList(RowNr).Keys
                     res &= RowList(RowNr)(colNr) & vbTab
                 Next
-                res = res.Trim(vbTab)
-                ' A row whose selected cells are all hidden gives an empty line, which is dropped.
-                If res.Length > 0 Then
+                res = res.TrimEnd(vbTab)
+                ' A row whose selected cells are all hidden is dropped.
+                If RowList(RowNr).Count > 0 Then
                     theColList.Add(res)
                 End If
                 res = ""
