@@ -41,7 +41,9 @@ Public Class FToolBoxMan
             Next
         End If
         ' This raises SelectedIndexChanged, which fills the preview with the first toolbox.
-        cmbToolBoxes.SelectedIndex = 0
+        If cmbToolBoxes.Items.Count > 0 Then
+            cmbToolBoxes.SelectedIndex = 0
+        End If
 
     End Sub
 
