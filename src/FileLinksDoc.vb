@@ -259,6 +259,11 @@ Public Class FileLinksDoc
                     cmnuDocumentList.Items(mnuLinkOpen.Name).Enabled = True
                     ' Delete later looks the link up by this captured path.
                     cmnuDocumentList.Tag = lstDocuments.SelectedItems(0).Tag
+                Else
+                    cmnuDocumentList.Items(mnuDelete1.Name).Enabled = False
+                    cmnuDocumentList.Items(mnuLinkProperties.Name).Enabled = False
+                    cmnuDocumentList.Items(mnuLinkOpen.Name).Enabled = False
+                    cmnuDocumentList.Tag = Nothing
                 End If
             End If
         End If
@@ -309,6 +314,7 @@ Public Class FileLinksDoc
         ElseIf TypeOf lstTermine.Tag Is TORTERIOFileLink Then
             lList = CType(lstTermine.Tag, TORTERIOFileLink).Termine
         End If
+        If pSelectedGraphNode Is Nothing Then Return
         Dim lTermin As New TORTERIOTermin(lList)
         If lTermin.CreateDialogResult = Windows.Forms.DialogResult.OK Then
             If Me.SelectedGraphNode.GElement IsNot Nothing Then
@@ -445,8 +451,8 @@ Public Class FileLinksDoc
     Private Sub OpenNodeLinks(ByVal Node As XMLStructure.TORTERIOGraphNode)
         lstDocuments.Items.Clear()
         lstTermine.Items.Clear()
+        ClearNodeLinkPreviewPreviews()
         If Node.FileLinks IsNot Nothing AndAlso Node.FileLinks.Count > 0 Then
-            ClearNodeLinkPreviewPreviews()
 
             For Each Link As TORTERIOFileLink In Node.FileLinks
                 Dim ListEntry As ListViewItem = lstDocuments.Items.Add(Link.FileName)
@@ -495,7 +501,12 @@ Public Class FileLinksDoc
     Private Sub ClearNodeLinkPreviewPreviews()
         Me.SuspendLayout()
 
+        Dim lOldControls(fpanItemContent.Controls.Count - 1) As Control
+        fpanItemContent.Controls.CopyTo(lOldControls, 0)
         fpanItemContent.Controls.Clear()
+        For Each lOldControl As Control In lOldControls
+            lOldControl.Dispose()
+        Next
 
         Me.ResumeLayout()
 
