@@ -23,7 +23,7 @@ Public Class InfoPanelDoc
 
         ' Eigentlich ist diese Zeile nur nötig, weil das DockContent eine Vorschau der Grösse und des Fokus-
         ' Verhaltens macht während de Initialisierungszeit. Es holt das Icon vom Owner nicht
-        Me.Icon = Icon.FromHandle(Info_32.GetHicon)
+        Me.Icon = Win32.Win32API.IconFromBitmap(Info_32)
 
     End Sub
 
