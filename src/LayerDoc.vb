@@ -124,6 +124,7 @@ Public Class LayerDoc
             ' A new menu is built on every right click, and the handler is attached to that
             ' instance.
             AddHandler oCtxMenu.ItemClicked, AddressOf LayerContextMenuClicked
+            AddHandler oCtxMenu.Closed, Sub(s, ev) Me.BeginInvoke(New MethodInvoker(AddressOf oCtxMenu.Dispose))
 
             oCtxMenu.Show(Me.trvLayer, New Drawing.Point(e.X, e.Y))
         End If
@@ -323,6 +324,8 @@ Public Class LayerDoc
 
                 End If
             End If
+        ElseIf e.Label IsNot Nothing Then
+            e.CancelEdit = True
         End If
     End Sub
 
@@ -611,7 +614,7 @@ Public Class LayerDoc
             If Not layer Is Nothing Then
                 Dim parent As TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer = layer.ParentLayer
 
-                Dim frm As New FSelectParentLayer(parent, Me.m_Layers)
+                Using frm As New FSelectParentLayer(parent, Me.m_Layers)
                 If frm.ShowDialog = DialogResult.OK Then
                     parent = frm.ParentLayer
                     If parent Is Nothing AndAlso Not layer.LayerManager Is Nothing AndAlso layer.LayerManager.AllLayers.ContainsKey("TORTERIO") Then
@@ -637,6 +640,7 @@ Public Class LayerDoc
 
                     Me.LoadLayers()
                 End If
+                End Using
             End If
         Catch ex As Exception
             MsgBox("Fehler beim Kopieren der Ebenen!" & vbNewLine & ex.Message, vbCritical, "Fehler...")
@@ -663,7 +667,7 @@ Public Class LayerDoc
                 Next
                 themas.Sort()
 
-                Dim AFChangeThema As New FChangeThema(dic, themas)
+                Using AFChangeThema As New FChangeThema(dic, themas)
                 If AFChangeThema.ShowDialog() = DialogResult.OK Then
                     If Not AFChangeThema.ChangedLayers Is Nothing Then
                         For Each item As KeyValuePair(Of TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer, Dictionary(Of String, String)) In AFChangeThema.ChangedLayers
@@ -677,6 +681,7 @@ Public Class LayerDoc
                     Me.LoadLayers()
 
                 End If
+                End Using
             End If
         Catch ex As Exception
             MsgBox("Fehler beim Ändern des Themas!" & vbNewLine & ex.Message, vbCritical, "Fehler...")
@@ -888,8 +893,8 @@ Public Class LayerDoc
 
         If layer.ContainsGraphElements Then
             If MsgBox("Auf diesem Layer befinden sich graphische Elemente!" & vbNewLine _
-                          & "Wollen Sie diesen Layer wirklich löschen?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical +
-                           MsgBoxStyle.Question, "Layer löschen?") = MsgBoxResult.Yes Then
+                          & "Wollen Sie diesen Layer wirklich löschen?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical,
+                           "Layer löschen?") = MsgBoxResult.Yes Then
                 XMLDoc.CurrentXMLDoc.GraphDoc.LayerManager.RemoveLayer(layer.Name, True)
                 Me.LoadLayers()
             End If
@@ -910,7 +915,10 @@ Public Class LayerDoc
     End Sub
 
     Private Sub trvLayer_AfterCheck(sender As Object, e As System.Windows.Forms.TreeViewEventArgs) Handles trvLayer.AfterCheck
-
+        If e.Action = TreeViewAction.ByKeyboard Then
+            CType(e.Node.Tag, TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer).Frozen = Not e.Node.Checked
+            RaiseEvent RequestRedraw(Me, New System.EventArgs)
+        End If
     End Sub
 
     Private Sub cmdReload_Click(sender As Object, e As EventArgs) Handles cmdReload.Click
