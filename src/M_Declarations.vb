@@ -54,6 +54,7 @@ Module M_Declarations
 
         For X As Integer = 0 To Pos
 
+            EarliestPos = &H98967F
             'Find the first occurrence of a digit in the KeyString
             For i As Long = 0 To 9
                 ' InStr is 1-based and returns 0 when nothing is found. Str adds a leading sign
@@ -88,6 +89,7 @@ Module M_Declarations
                         MyVal = Val(ValStr.Substring(EarliestPos, Y))
                         Exit For
                     End If
+                    Z = CInt(EarliestPos + Y) + 1
                 End If
 
                 'No digit found
