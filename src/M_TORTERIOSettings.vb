@@ -41,6 +41,9 @@ Module M_TORTERIOSettings
                 DisplayText = ""
                 AssemblyName = ""
                 TypeString = ""
+                AssemblyObject = Nothing
+                Converter = Nothing
+                UITtypeEditor = Nothing
 
                 If Not (Setting Is Nothing) AndAlso Setting.Contains(";"c) Then ' Description ; DisplayText ; AssemblyName ; TypeName
 
@@ -64,9 +67,9 @@ Module M_TORTERIOSettings
                 End If
 
                 If TypeString.Length > 0 AndAlso Not (AssemblyObject Is Nothing) Then
-                    ' throwOnError is True, so an unknown type name raises here, outside the Try
-                    ' below.
-                    TypeObject = AssemblyObject.GetType(TypeString, True, True)
+                    ' throwOnError is False, so an unknown type name gives Nothing here and the
+                    ' setting is skipped.
+                    TypeObject = AssemblyObject.GetType(TypeString, False, True)
                     If Not (TypeObject Is Nothing) Then
                         Try
                             ' Only a direct subclass of UITypeEditor counts as an editor. Any
@@ -104,6 +107,7 @@ Module M_TORTERIOSettings
         ' Two-way sync: edits in the editor write to My.Settings, and changes in My.Settings are
         ' pushed into the descriptor.
         AddHandler TypeDescriptor.PropertyValueChanged, AddressOf PropertyValueChangedHandler
+        RemoveHandler My.Settings.PropertyChanged, AddressOf SettingChanged
         AddHandler My.Settings.PropertyChanged, AddressOf SettingChanged
 
         ' The handlers below work on this last built descriptor.
