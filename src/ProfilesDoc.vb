@@ -66,7 +66,7 @@ Public Class ProfilesDoc
             End If
             If Not TmpProfile Is Nothing Then
                 ' A fixed profile can never be deleted, whatever the result of the check above.
-                cmdDelete.Enabled = Not TmpProfile.Fixed
+                cmdDelete.Enabled = cmdDelete.Enabled AndAlso Not TmpProfile.Fixed
             End If
         Else
             cmdSetCurrent.Enabled = False
@@ -115,7 +115,7 @@ Public Class ProfilesDoc
     End Sub
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
-        If MsgBox("Wollen Sie das Profil wirklich löschen?", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "Profil löschen...") = MsgBoxResult.Yes Then
+        If lstProfilesNew.SelectedItems.Count > 0 AndAlso MsgBox("Wollen Sie das Profil wirklich löschen?", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "Profil löschen...") = MsgBoxResult.Yes Then
             Dim UserProf As UserProfile = CType(lstProfilesNew.SelectedItems(0).Tag, UserProfile)
             Try
                 Dim ProfFilePath As String = Path.Combine(m_UserProfilePath, UserProf.Name & UserProfileExtension)
@@ -220,12 +220,13 @@ Public Class ProfilesDoc
                         RaiseEvent CloseAllWindows(Me, EventArgs.Empty)
 
                         ' The fallback reads the template copy of the standard profile and
-                        ' replaces only the in-memory entry under the same key. The user's file
+                        ' copies its layout and plugins into the in-memory entry only. The user's file
                         ' stays unchanged until the next save.
                         Dim StdProfilePath = Path.Combine(PlugInLib.PlugInManager.AppDataTemplatePath, "Profile\ishstd.profile")
                         If File.Exists(StdProfilePath) Then
-                            m_UserProfiles(RLoadProfile.Key) = LoadProfileFromFile(StdProfilePath)
-                            RLoadProfile = m_UserProfiles(RLoadProfile.Key)
+                            Dim TemplateProfile As UserProfile = LoadProfileFromFile(StdProfilePath)
+                            RLoadProfile.WindowPositions = TemplateProfile.WindowPositions
+                            RLoadProfile.LoadedPlugins = TemplateProfile.LoadedPlugins
                             RestoreProfile(RLoadProfile, DeserDockContect)
                         Else
                             TORTERIO.LogHandler.LogError(GetType(ProfilesDoc), "Vorlagenstandardprofil kann nicht gefunden werden (" & StdProfilePath & ").")
@@ -331,9 +332,9 @@ Public Class ProfilesDoc
                     Dim maxBackupFiles As Integer = 20
 
                     Dim backupFiles As List(Of String) = IO.Directory.GetFiles(IO.Path.GetDirectoryName(FullFileName), "*.bak_????????????????").ToList()
-                    ' The timestamp suffix is fixed width (16 digits), so plain string order is
-                    ' also age order for backups of the same file.
-                    backupFiles.Sort()
+                    ' The timestamp suffix is fixed width (16 digits), so ordering by the suffix
+                    ' alone is age order across the backups of all files.
+                    backupFiles.Sort(Function(a, b) String.CompareOrdinal(a.Substring(a.LastIndexOf(".bak_") + 5), b.Substring(b.LastIndexOf(".bak_") + 5)))
 
                     If backupFiles.Count >= maxBackupFiles Then
                         ' Deletes indices 0 through Count - 20, so the oldest Count - 19 backups
@@ -414,6 +415,7 @@ Public Class ProfilesDoc
                     ' shows in the list. If two files share a key, both are listed but only the
                     ' first is kept in the dictionary.
                     If Path.GetFileNameWithoutExtension(ProfFile).ToLower <> "ishstd" Then
+                        Try
                         Dim TmpProfile As UserProfile = LoadProfileFromFile(ProfFile)
                         Dim newListViewItem As ListViewItem = lstProfilesNew.Items.Add(TmpProfile.Name)
                         ' Das komplette Objekt als Tag eintragen
@@ -422,6 +424,9 @@ Public Class ProfilesDoc
                         newListViewItem.ImageIndex = 0
                         'Tmp Profil dem Profile Dictioniary hinzufügen.
                         If Not m_UserProfiles.ContainsKey(TmpProfile.Key) Then m_UserProfiles.Add(TmpProfile.Key, TmpProfile)
+                        Catch ex As Exception
+                            TORTERIO.LogHandler.LogError(GetType(ProfilesDoc), "Fehler beim Laden des Profils (" & ProfFile & ").", ex)
+                        End Try
                     End If
 
 
@@ -506,8 +511,11 @@ Public Class ProfilesDoc
         ' m_DropEvents suppresses chkFixed_CheckedChanged completely, including
         ' CurrentProfileChanged. The unlike Tag marker does not.
         m_DropEvents = True
-        chkFixed.Checked = m_UserProfiles(My.Settings.ss_CurrentProfile).Fixed
-        m_DropEvents = False
+        Try
+            chkFixed.Checked = m_UserProfiles(My.Settings.ss_CurrentProfile).Fixed
+        Finally
+            m_DropEvents = False
+        End Try
     End Sub
 
     Private Sub cmdSaveAsStd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveAsStd.Click
