@@ -14,7 +14,7 @@ Public Class ProjectFileTreeDoc : Inherits DockContent
     ' Dokumentationsbereich lokalisieren
     Me.ApplyLocalization()
 
-    Me.Icon = System.Drawing.Icon.FromHandle(Global.TORTERIO.My.Resources.Resources.Explorer_32.GetHicon)
+    Me.Icon = Win32.Win32API.IconFromBitmap(Global.TORTERIO.My.Resources.Resources.Explorer_32)
 
   End Sub
 
@@ -138,6 +138,7 @@ Public Class ProjectFileTreeDoc : Inherits DockContent
         ' Double-click lowercases the extension first.
         If Path.GetExtension(FileName) = ".dwf" Then
           mnuFileLoadInternal.Visible = True
+          mnuFileLoadExternal.Visible = True
           mnuFileLoadInternal.Tag = FileName
           mnuFileLoadExternal.Tag = FileName
         Else
