@@ -165,9 +165,10 @@ Public Class PropertyDoc
             ' settings.
             Dim l_Dlg As New FSnapPointMode(XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc)
             l_Dlg.SnapMode = XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.SnapMode
-            If l_Dlg.ShowDialog Then
+            If l_Dlg.ShowDialog = DialogResult.OK Then
                 XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.SnapMode = l_Dlg.SnapMode
             End If
+            l_Dlg.Dispose()
         End If
     End Sub
 
