@@ -108,11 +108,13 @@ Public Class TORTERIOUpdate
     Public Sub New()
         pUpdatePath = Windows.Forms.Application.StartupPath & "\TORTERIOUpdate\"
         pConfigFilename = "*_TORTERIOUpdateParam.txt"
-        ' GetFiles throws if the update folder is missing, so construction fails too. Changing
+        ' A missing update folder leaves no configurations. Changing
         ' Updatepath or ConfigFilename later needs another scan.
         read_UpdateConfigs()
     End Sub
     Public Sub read_UpdateConfigs()
+        ReDim pConfigs(0)
+        If Not System.IO.Directory.Exists(pUpdatePath) Then Exit Sub
         Dim Files = System.IO.Directory.GetFiles(pUpdatePath)
         Dim Config As String
         For Each File In Files
@@ -121,7 +123,7 @@ Public Class TORTERIOUpdate
             ' "C:\App\TORTERIOUpdate\abc_torterioupdateparam.txt" matches.
             If UCase(Config) Like UCase(pConfigFilename) Then
                 ' The first match fills the initial slot. Each later match grows the array by one.
-                ' A second scan appends the same files again.
+                ' Each scan starts again from a single empty slot.
                 If pConfigs(pConfigs.Length - 1) IsNot Nothing Then
                     ReDim Preserve pConfigs(pConfigs.Length)
                 End If
@@ -151,14 +153,15 @@ Public Class TORTERIOUpdate
         ' Without the updater executable, this does nothing and shows no message.
         If IO.File.Exists(IO.Path.Combine(pUpdatePath, "TORTERIO_Update.exe")) Then
             Dim batch() As String = System.IO.File.ReadAllLines(ParameterFile)
-            Dim batch_path As String = IO.Path.Combine(pUpdatePath, "Update.bat")
+            Dim batch_path As String = IO.Path.Combine(pUpdatePath, "Update_" & IO.Path.GetFileNameWithoutExtension(ParameterFile) & ".bat")
             Dim updater_path As String = IO.Path.Combine(pUpdatePath, "TORTERIO_Update.exe")
             Dim Batchscript As String = ""
             For Each Line As String In batch
                 ' Each parameter line becomes one updater call, e.g. "%APPNAME% %VERSION%" with
-                ' Appname "X" and version "2" gives "...\TORTERIO_Update.exe X 2".
-                Batchscript = Batchscript & updater_path & " " & ReplacePlaceHolder(Line) & vbNewLine
+                ' Appname "X" and version "2" gives """...\TORTERIO_Update.exe"" X 2".
+                Batchscript = Batchscript & """" & updater_path & """ " & ReplacePlaceHolder(Line) & vbNewLine
             Next
+            Batchscript = Batchscript & "(goto) 2>nul & del ""%~f0""" & vbNewLine
             If IO.File.Exists(batch_path) Then IO.File.Delete(batch_path)
             IO.File.WriteAllText(batch_path, Batchscript)
             ' Process.Start does not wait for the script to finish.
@@ -224,6 +227,7 @@ Public Class TORTERIOUpdate
             End If
         Next
 
+        myForm.Dispose()
         Return ReturnList.ToArray
 
     End Function
