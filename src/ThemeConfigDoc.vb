@@ -40,6 +40,9 @@ Public Class ThemeConfigDoc
 #Region "New/remove themes"
     Private Sub cmdAddNewTheme_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddNewTheme.Click
         If (txtNewThemeName.Text.Length > 0 AndAlso TORTERIO.Utilites.M_Utilities.CheckString(txtNewThemeName.Text)) Then
+            If (XMLDoc.MainXMLDoc.Themes Is Nothing) Then
+                XMLDoc.MainXMLDoc.Themes = New TORTERIOCollections.TORTERIOHashArrayList
+            End If
             If (XMLDoc.MainXMLDoc.Themes(txtNewThemeName.Text) Is Nothing) Then
                 Dim oTheme As New XMLStructure.TORTERIOTheme(txtNewThemeName.Text)
                 Dim li As Windows.Forms.ListViewItem = lstThemes.Items.Add(txtNewThemeName.Text)
@@ -76,7 +79,7 @@ Public Class ThemeConfigDoc
     End Sub
 
     Private Sub SyncThemes()
-        If (MsgBox(My.Resources.Resources.msg_SyncThemes, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, "Themen synchronisieren...") <> MsgBoxResult.Yes) Then Exit Sub
+        If (MsgBox(My.Resources.Resources.msg_SyncThemes, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Themen synchronisieren...") <> MsgBoxResult.Yes) Then Exit Sub
 
         Dim oProgress As New FProgress
         With oProgress
@@ -93,9 +96,10 @@ Public Class ThemeConfigDoc
                 System.Windows.Forms.Application.DoEvents()
             Loop
         Catch ex As Exception
+            MsgBox("Fehler beim Synchronisieren der Themen!" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Themen synchronisieren...")
         Finally
             Me.Enabled = True
-            oProgress.Hide()
+            oProgress.Close()
             oProgress = Nothing
         End Try
     End Sub
@@ -141,27 +145,27 @@ Public Class ThemeConfigDoc
             ofile.CheckFileExists = True
             If (ofile.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso System.IO.File.Exists(ofile.FileName)) Then
                 Dim myFormatter As New System.Runtime.Serialization.Formatters.Soap.SoapFormatter
-                Dim myStream As New System.IO.FileStream(ofile.FileName, IO.FileMode.Open)
-                Dim thms As TORTERIOCollections.TORTERIOHashArrayList = myFormatter.Deserialize(myStream)
+                Using myStream As New System.IO.FileStream(ofile.FileName, IO.FileMode.Open)
+                    Dim thms As TORTERIOCollections.TORTERIOHashArrayList = myFormatter.Deserialize(myStream)
 
-                If (XMLDoc.MainXMLDoc.Themes Is Nothing) Then
-                    XMLDoc.MainXMLDoc.Themes = New TORTERIOCollections.TORTERIOHashArrayList
-                End If
-
-                For i = 0 To thms.Count - 1
-                    If (Not XMLDoc.MainXMLDoc.Themes.Item(thms.Item(i).ThemeName) Is Nothing) Then
-                        MsgBox("Thema " & thms.Item(i).ThemeName & " schon vorhanden! Löschen Sie bitte zuerst das bestehende Thema.", MsgBoxStyle.OkOnly, "Thema schon vorhanden")
-                        Continue For
+                    If (XMLDoc.MainXMLDoc.Themes Is Nothing) Then
+                        XMLDoc.MainXMLDoc.Themes = New TORTERIOCollections.TORTERIOHashArrayList
                     End If
 
-                    XMLDoc.MainXMLDoc.Themes.Add(thms.Item(i), thms.Item(i).ThemeName)
-                    With CType(lstThemes.Items.Add(thms.Item(i).ThemeName), Windows.Forms.ListViewItem)
-                        .Tag = thms.Item(i)
-                        .ImageKey = "Theme"
-                        .Name = CStr(CType(thms.Item(i), XMLStructure.TORTERIOTheme).GetKey)
-                    End With
-                Next
-                myStream.Close()
+                    For i = 0 To thms.Count - 1
+                        If (Not XMLDoc.MainXMLDoc.Themes.Item(thms.Item(i).ThemeName) Is Nothing) Then
+                            MsgBox("Thema " & thms.Item(i).ThemeName & " schon vorhanden! Löschen Sie bitte zuerst das bestehende Thema.", MsgBoxStyle.OkOnly, "Thema schon vorhanden")
+                            Continue For
+                        End If
+
+                        XMLDoc.MainXMLDoc.Themes.Add(thms.Item(i), thms.Item(i).ThemeName)
+                        With CType(lstThemes.Items.Add(thms.Item(i).ThemeName), Windows.Forms.ListViewItem)
+                            .Tag = thms.Item(i)
+                            .ImageKey = "Theme"
+                            .Name = CStr(CType(thms.Item(i), XMLStructure.TORTERIOTheme).GetKey)
+                        End With
+                    Next
+                End Using
 
             End If
             XMLDoc.CurrentXMLDoc.Save(False)
@@ -179,6 +183,7 @@ Public Class ThemeConfigDoc
                 lstThemes.Items.Remove(lstThemes.SelectedItems(0))
             End If
         Catch ex As Exception
+            MsgBox("Fehler beim Löschen eines Themas!" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Löschen...")
         End Try
     End Sub
 #End Region
