@@ -68,9 +68,20 @@ Public Class ToolBoxManager
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub SaveState()
-        ' The saved positions are the rows from the last EnumToolBars or RestoreState; they are
-        ' not read again here.
+        ' The saved positions are read again here from the toolstrips listed in ToolBoxes.
         If ToolBoxes IsNot Nothing Then
+            dtTools.Rows.Clear()
+            For Each ts As ToolStrip In ToolBoxes.Values
+                ' A toolstrip taken off its form has no place to save.
+                If ts.Parent Is Nothing Then Continue For
+                Dim tr As DataRow = dtTools.NewRow
+                tr("Name") = ts.Name
+                tr("LocX") = ts.Location.X
+                tr("LocY") = ts.Location.Y
+                tr("Visible") = ts.Visible
+                tr("Parent") = ts.Parent.Name
+                dtTools.Rows.Add(tr)
+            Next
             dtHBtns.Columns.Clear()
             dtHBtns.Columns.Add("Name")
             dtHBtns.Columns.Add("Parent")
@@ -119,7 +130,8 @@ Public Class ToolBoxManager
 
                     For Each ro As DataRow In dtTools.Rows
                         'do the wholestuff...
-                        Dim tstrip As ToolStrip = ToolBoxes(ro("Name"))
+                        Dim tstrip As ToolStrip = Nothing
+                        ToolBoxes.TryGetValue(CStr(ro("Name")), tstrip)
                         If tstrip IsNot Nothing Then
                             ' Searches nested controls too; the first control with that name
                             ' becomes the parent.
