@@ -362,7 +362,9 @@ Partial Public Class ViewerDoc
                 m_Viewer.SetValue(XbimViewer.SelectedItemProperty, Nothing)
             Else
                 m_Viewer.SetValue(XbimViewer.SelectedItemProperty, element.IfcXBimElement)
-                m_Viewer.DrawingControl3DInstance.ZoomSelected()
+                If zoomOnElement Then
+                    m_Viewer.DrawingControl3DInstance.ZoomSelected()
+                End If
             End If
 
             ' This is raised both when an element is selected and when the selection is cleared.
