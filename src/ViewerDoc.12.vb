@@ -216,7 +216,7 @@ Partial Public Class ViewerDoc
         Public Sub DyeElement(IFCElement As Xbim.Ifc4.Interfaces.IIfcProduct, color As Drawing.Color) Implements TORTERIOIfc.IIfcViewer.DyeElement
 
             ' Only R, G and B are passed, so the alpha of color has no effect.
-            Dim blueWpf = New WpfMaterial(New Xbim.Ifc.XbimColour(color.R, color.G, color.B))
+            Dim blueWpf = New WpfMaterial(New Xbim.Ifc.XbimColour(color.R / 255.0F, color.G / 255.0F, color.B / 255.0F))
 
             ' This is the same placement transform SetCameraPosition uses, so the mesh lines up
             ' with the loaded model.
