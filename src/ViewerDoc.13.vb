@@ -136,9 +136,10 @@ Partial Public Class ViewerDoc
 
                 trans.Commit()
             Catch ex As Exception
+                If trans IsNot Nothing Then trans.RollBack()
+                Throw
             Finally
-                trans.RollBack()
-                trans.Dispose()
+                trans?.Dispose()
 
             End Try
 
