@@ -54,6 +54,9 @@ Partial Public Class ViewerDoc
                     Me.dwfMain.SourcePath = Path
                     pSourcePath = Path
                 End If
+            Else
+                StartUp2DEngine()
+                Exit Sub
             End If
             ' --------------------------------------------------------------------------------------
             ' Viewer STATUS
@@ -310,7 +313,7 @@ Partial Public Class ViewerDoc
 
         Dim isSingleSelected As Boolean? = XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc?.GraphDoc?.SelectedObjects?.Count = 1
 
-        If Not isSingleSelected.HasValue OrElse isSingleSelected = True Then
+        If isSingleSelected.HasValue AndAlso isSingleSelected.Value = True Then
             If TypeOf XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.SelectedObjects(0) Is TORTERIO2DEngine.TORTERIOGraphObjects.ISHGPolyLine AndAlso isSingleSelected.HasValue Then
                 pMainMenu.DropDownItems.Add("Benachbarte Elemente wählen").Tag = DWFMenuItem.SelectAllNeighbors
             End If
@@ -463,7 +466,6 @@ Partial Public Class ViewerDoc
             CType(Me.dwfMain.DocumentHandler, EPlotViewer.IAdPageViewer2).PaperVisible = False
         Else
             CType(Me.dwfMain.DocumentHandler, EPlotViewer.IAdPageViewer2).PaperVisible = True
-            CType(Me.dwfMain.DocumentHandler, EPlotViewer.IAdPageViewer2).PaperVisible = False
         End If
     End Sub
 End Class
