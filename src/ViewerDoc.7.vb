@@ -28,7 +28,7 @@ Partial Public Class ViewerDoc
         Dim gbase As IEnumerable(Of ISHGBase) = gDoc.SelectedObjects.Cast(Of Object).Select(Function(base) DirectCast(base, ISHGBase))
         ' Groups the selection by theme so each menu entry can show its theme and object count,
         ' sorted alphabetically.
-        Dim selectionThemes = gbase.GroupBy(Function(base) DirectCast(base.AttachedObjects, TORTERIOGraphNode).ThemeStr, Function(ThemeStr, d) New With {.ThemeStr = ThemeStr, .Group = d}).Select(Function(d) New With {Key .Group = d.Group, Key .ThemeStr = d.ThemeStr}).OrderBy(Function(d) d.ThemeStr)
+        Dim selectionThemes = gbase.Where(Function(base) Not base.AttachedObjects Is Nothing).GroupBy(Function(base) DirectCast(base.AttachedObjects, TORTERIOGraphNode).ThemeStr, Function(ThemeStr, d) New With {.ThemeStr = ThemeStr, .Group = d}).Select(Function(d) New With {Key .Group = d.Group, Key .ThemeStr = d.ThemeStr}).OrderBy(Function(d) d.ThemeStr)
 
         Dim selectionLayers = gbase.GroupBy(Function(base) base.LayerName, Function(LayerName, d) New With {.LayerName = LayerName, .Group = d}).Select(Function(d) New With {Key .Group = d.Group, Key .LayerName = d.LayerName}).OrderBy(Function(d) d.LayerName)
 
@@ -64,6 +64,7 @@ Partial Public Class ViewerDoc
                 End If
 
                 cms.Tag = mode
+                AddHandler cms.Closed, Sub(s, ev) Me.BeginInvoke(New MethodInvoker(AddressOf cms.Dispose))
                 cms.Show(dwfMain, x, y)
             End If
         End If
@@ -76,7 +77,7 @@ Partial Public Class ViewerDoc
             ' narrowing.
             Dim oldMode = XMLDoc.CurrentXMLDoc.GraphDoc.SelectionMode
             XMLDoc.CurrentXMLDoc.GraphDoc.BeginSelectTransaction()
-            XMLDoc.CurrentXMLDoc.GraphDoc.SelectionMode = e.ClickedItem.GetCurrentParent.Tag
+            XMLDoc.CurrentXMLDoc.GraphDoc.SelectionMode = e.ClickedItem.OwnerItem.Owner.Tag
             ' Objects are collected first and deselected afterwards, so SelectedObjects is not
             ' changed while it is being enumerated.
             Dim toDeselect As New List(Of ISHGBase)
