@@ -199,6 +199,7 @@ Partial Public Class ViewerDoc
             ' The HDC must be released before gr is used again, because a Graphics cannot draw
             ' while its HDC is held.
             gr.ReleaseHdc(dc)
+            dc = IntPtr.Zero
 
             If args.DrawEngineElements Then
                 ' The engine is pointed at this bitmap with buffering off, so its elements draw
@@ -217,6 +218,9 @@ Partial Public Class ViewerDoc
 
         Catch ex As Exception
             args.Image = Nothing
+        Finally
+            If dc <> IntPtr.Zero Then gr.ReleaseHdc(dc)
+            gr.Dispose()
         End Try
 
     End Sub
@@ -307,8 +311,12 @@ Partial Public Class ViewerDoc
             dc = g3.GetHdc()
             ' The viewer's HDC serves only as the reference device for the metafile and is
             ' released right after. The file is complete once mFile is disposed.
-            mFile = New Metafile(tmpFile, dc, EmfType.EmfOnly)
-            g3.ReleaseHdc(dc)
+            Try
+                mFile = New Metafile(tmpFile, dc, EmfType.EmfOnly)
+            Finally
+                g3.ReleaseHdc(dc)
+                If mFile Is Nothing Then g3.Dispose()
+            End Try
             Using g3
                 Using mFile
                     Using gr As Graphics = Graphics.FromImage(mFile)
