@@ -86,7 +86,7 @@ Partial Public Class ViewerDoc
                 ElseIf vp1.X > vp2.X AndAlso vp1.Y < vp2.Y Then
                     SetView(vp2.X, vp1.Y, vp1.X, vp2.Y, 0)
                 ElseIf vp1.X < vp2.X AndAlso vp1.Y > vp2.Y Then
-                    SetView(vp2.X, vp2.Y, vp2.X, vp1.Y, 0)
+                    SetView(vp1.X, vp2.Y, vp2.X, vp1.Y, 0)
                 ElseIf vp1.X > vp2.X AndAlso vp1.Y > vp2.Y Then
                     SetView(vp2.X, vp2.Y, vp1.X, vp1.Y, 0)
                 End If
@@ -136,7 +136,7 @@ Partial Public Class ViewerDoc
                 ElseIf vp1.X > vp2.X AndAlso vp1.Y < vp2.Y Then
                     SetView(vp2.X, vp1.Y, vp1.X, vp2.Y, 0)
                 ElseIf vp1.X < vp2.X AndAlso vp1.Y > vp2.Y Then
-                    SetView(vp2.X, vp2.Y, vp2.X, vp1.Y, 0)
+                    SetView(vp1.X, vp2.Y, vp2.X, vp1.Y, 0)
                 ElseIf vp1.X > vp2.X AndAlso vp1.Y > vp2.Y Then
                     SetView(vp2.X, vp2.Y, vp1.X, vp1.Y, 0)
                 End If
@@ -189,6 +189,7 @@ Partial Public Class ViewerDoc
         ' The gradient runs diagonally from the top-left to the bottom-right of the tooltip.
         Dim gradBrush As New LinearGradientBrush(pointOne, pointTwo, Color.FromArgb(&HFFEAF0F9), Color.FromArgb(&HFFC0D3EC))
         e.Graphics.FillRectangle(gradBrush, e.Bounds)
+        gradBrush.Dispose()
 
         e.DrawBorder()
 
@@ -203,7 +204,8 @@ Partial Public Class ViewerDoc
         Using gp As Graphics = Graphics.FromImage(sourceImage)
 
             Dim tempRich As New RTFRenderer()
-            tempRich.Font = New Font("Arial", 8)
+            Dim rtfFont As New Font("Arial", 8)
+            tempRich.Font = rtfFont
             ' ToolTipText is loaded as RTF, so tooltips for this control must be set as RTF
             ' text.
             tempRich.Rtf = e.ToolTipText
@@ -212,12 +214,14 @@ Partial Public Class ViewerDoc
 
             tempRich.Draw(tempRect, gp)
             tempRich.Dispose()
+            rtfFont.Dispose()
 
         End Using
         ' The white background is painted and then keyed out, so the gradient shows through.
         ' White pixels in the text also become transparent.
         sourceImage.MakeTransparent(Color.White)
         e.Graphics.DrawImage(sourceImage, offset, offEnd)
+        sourceImage.Dispose()
 
     End Sub
 
@@ -462,7 +466,11 @@ Partial Public Class ViewerDoc
             ' The scale is the right part divided by the left part. "1:100" gives 100 and
             ' "2:1" gives 0.5, the same direction OnDisplayScaleChanged uses when it shows the
             ' scale.
-            SetViewFromDisplayScale(scaleSfix(1) / scaleSfix(0))
+            If scaleSfix.Length = 1 Then
+                SetViewFromDisplayScale(CDbl(scaleSfix(0)))
+            Else
+                SetViewFromDisplayScale(scaleSfix(1) / scaleSfix(0))
+            End If
         End If
     End Sub
     ''' <summary>
