@@ -57,7 +57,7 @@ Public Class ucSplash
         ' when it runs.
         m_InfoText = InfoText
         m_InfoProgress = Progress
-        If Dispatcher.CheckAccess = True Then
+        If Dispatcher.CheckAccess = False Then
             Dispatcher.Invoke(m_InfoUpdate)
         Else
             m_InfoUpdate.Invoke()
