@@ -71,7 +71,7 @@ Public Class FMultiThemeReport
 
     Public Sub New()
         InitializeComponent()
-        MyBase.Icon = Icon.FromHandle(TORTERIOResources.My.Resources.Resources._plugin_Erweiterung_Standard.GetHicon)
+        MyBase.Icon = Win32.Win32API.IconFromBitmap(TORTERIOResources.My.Resources.Resources._plugin_Erweiterung_Standard)
         Me.HelpProvider1.HelpNamespace = PlugInManager.OnlineHelpURL + "Themenbericht/Themenbericht"
         Me.TabText = "Themenbericht"
         ' Matches the checked default of mnuHideEmptyColumns.

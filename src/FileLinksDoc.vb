@@ -17,7 +17,7 @@ Public Class FileLinksDoc
         InitializeComponent()
 
         ' This replaces the icon set by the designer.
-        Icon = Icon.FromHandle(Global.TORTERIO.My.Resources.Resources.Dateiverknuepfung_32.GetHicon())
+        Icon = Win32.Win32API.IconFromBitmap(Global.TORTERIO.My.Resources.Resources.Dateiverknuepfung_32)
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
 
     End Sub

@@ -28,7 +28,7 @@ Public Class LayerDoc
     Public Sub New()
         InitializeComponent()
         Me.HelpProvider1.HelpNamespace = OnlineHelpURL & "Ebenen/Ebenen"
-        Me.Icon = System.Drawing.Icon.FromHandle(TORTERIOResources.My.Resources.Ebenen_32.GetHicon())
+        Me.Icon = Win32.Win32API.IconFromBitmap(TORTERIOResources.My.Resources.Ebenen_32)
     End Sub
 
     ''' <summary>

@@ -59,7 +59,7 @@ Public Class PlugInDoc
         ' With AutoSize off, the search box keeps its designer height instead of taking one from
         ' its font.
         tbSearch.AutoSize = False
-        Icon = System.Drawing.Icon.FromHandle(Global.TORTERIO.My.Resources.Resources.Erweiterung_32.GetHicon)
+        Icon = Win32.Win32API.IconFromBitmap(Global.TORTERIO.My.Resources.Resources.Erweiterung_32)
     End Sub
 
     Public Sub InitializePlugIns(ByVal MainDockPanel As WeifenLuo.WinFormsUI.Docking.DockPanel, ByVal InfoPanel As TORTERIO.PlugInLib.IInfoPanel, ByVal propertyGrid As IPropertyGrid, ByVal CommandLineArgs As Dictionary(Of String, String))

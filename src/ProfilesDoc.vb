@@ -404,7 +404,7 @@ Public Class ProfilesDoc
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         Try
-            Me.Icon = Icon.FromHandle(TORTERIOResources.My.Resources.Resources.Profil_32.GetHicon)
+            Me.Icon = Win32.Win32API.IconFromBitmap(TORTERIOResources.My.Resources.Resources.Profil_32)
             m_UserProfilePath = Path.Combine(PlugInLib.PlugInManager.AppDataPath, "Profile")
             Me.HelpProvider1.HelpNamespace = PlugInLib.PlugInManager.OnlineHelpURL & "Profile/Profile"
 

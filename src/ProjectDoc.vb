@@ -28,7 +28,7 @@ Public Class ProjectDoc : Inherits DockContent
         ApplyLocalization()
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
-        Me.Icon = Icon.FromHandle(My.Resources.Resources.Projekte_32.GetHicon)
+        Me.Icon = Win32.Win32API.IconFromBitmap(My.Resources.Resources.Projekte_32)
     End Sub
 
     Private Sub ApplyLocalization()

@@ -66,7 +66,7 @@ Public Class PropertyDoc
         ' imgDefaultToolStrip.
         prgObject.ToolStrip.ImageList = imgDefaultToolStrip
         'Icons für die Forms zuweisen
-        Me.Icon = Icon.FromHandle(Global.TORTERIO.My.Resources.Resources.plugin_Eigenschaften_32.GetHicon)
+        Me.Icon = Win32.Win32API.IconFromBitmap(Global.TORTERIO.My.Resources.Resources.plugin_Eigenschaften_32)
     End Sub
     Private Sub ApplyLocalization()
         'Alle String-Konstanten Lokalisieren

@@ -7,7 +7,7 @@ Public Class ThemeConfigDoc
 
     Public Sub New()
         InitializeComponent()
-        Me.Icon = Icon.FromHandle(TORTERIOResources.My.Resources.Resources.Themenverwaltung_32.GetHicon)
+        Me.Icon = Win32.Win32API.IconFromBitmap(TORTERIOResources.My.Resources.Resources.Themenverwaltung_32)
     End Sub
 
 

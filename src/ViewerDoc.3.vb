@@ -165,7 +165,7 @@ Partial Public Class ViewerDoc
             ApplyLocalization()
 
             ' Task Icon
-            Me.Icon = Icon.FromHandle(TORTERIOResources.My.Resources.Resources.Graphik_32.GetHicon)
+            Me.Icon = Win32.Win32API.IconFromBitmap(TORTERIOResources.My.Resources.Resources.Graphik_32)
 
             ' die normalen Werte wirken nur, wenn im Profil nichts definiert wurde
             ShadowCopy = PropertyService.Get(Of Boolean)("ELDATIAView.Core.ShadowCopy", False)

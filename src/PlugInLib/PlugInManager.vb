@@ -140,7 +140,7 @@ Namespace PlugInLib
         Public Function LoadInDockContent(cont As PlugInContainer, show As Boolean, floating As Boolean) As Object
             If cont.ServicePlugIn Then Return Nothing
             Dim dock As New FDockContentTemplate With {.PlugIn = cont, .Text = cont.PlugInName}
-            If cont.Icon IsNot Nothing Then dock.Icon = Icon.FromHandle(New Bitmap(cont.Icon).GetHicon())
+            If cont.Icon IsNot Nothing Then dock.Icon = Win32.Win32API.IconFromBitmap(New Bitmap(cont.Icon))
             If Not cont.LazyLoad Then cont.CreatePlugIn()
             If cont.PlugIn IsNot Nothing Then
                 InitializePlugInLayoutParams(cont.PlugIn, dock)
