@@ -460,6 +460,7 @@ Public Class FLayerSettings
 
                     If img.Size.Width <> 16 OrElse img.Height <> 16 Then
                         LogHandler.ShowError(GetType(FLayerSettings), Localization.ResourceManager.Instance.GetResource("TORTERIO.FLayerSettings.MessageTextError$cmdGroupIcon_Click"), Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$cmdGroupIcon_Click_TITLE"), Nothing)
+                        img.Dispose()
                     Else
                         For Each itm As System.Windows.Forms.ListViewItem In lstGroups.SelectedItems
                             Dim tempLayerSettingGroup As LayerSettingGroup = CType(itm.Tag, LayerSettingGroup)
