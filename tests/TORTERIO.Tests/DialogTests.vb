@@ -74,6 +74,30 @@ Public Class DialogTests
     End Try
   End Sub
 
+  ''' <summary>Job 36: one icon given to two layer settings; deleting it from one leaves the other's icon drawable.</summary>
+  <Fact>
+  Public Sub SharedLayerSettingIconStaysWhenDeletedFromOneSetting()
+    TestEnv.CreateDemoProject("LayerIcon")
+    Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    Dim a As LayerSetting = LayerSettingsManager.AddSetting("IconA"), b As LayerSetting = LayerSettingsManager.AddSetting("IconB")
+    Try
+      a.Icon = New Bitmap(16, 16)
+      b.Icon = a.Icon
+      TestEnv.WhenShown(Of FLayerSettings)(Sub(f)
+                                             Ctl(Of ListView)(f, "lstLayerSettings").Items.Cast(Of ListViewItem).Single(Function(i) i.Tag Is a).Selected = True
+                                             Ctl(Of Button)(f, "cmdDeleteIcon").PerformClick()
+                                             Ctl(Of Button)(f, "cmdClose").PerformClick()
+                                           End Sub)
+      TestEnv.CallPrivate(main, "tsbLayerSettings_Click", Nothing, EventArgs.Empty)
+      Assert.Null(a.Icon)
+      Assert.Equal(16, b.Icon.Width)
+    Finally
+      LayerSettingsManager.RemoveSetting(a)
+      LayerSettingsManager.RemoveSetting(b)
+      TestEnv.CloseMain(main)
+    End Try
+  End Sub
+
   ''' <summary>Job 37: the view's state captured into a plan display, changed, then the display applied again from the viewer's split button.</summary>
   <Fact>
   Public Sub PlanDisplayCapturedFromTheViewIsAppliedAgainFromTheSplitButton()
