@@ -665,15 +665,18 @@ Public Class FMultiThemeReport
         If TypeOf DataSource Is DataTable Then
             Dim dt As DataTable = DataSource
             m_DataChanging = True
-            If dt.Columns.Contains("op_elementname") AndAlso e.PropertyValue IsNot Nothing Then
-                Dim objId = e.ElementId
-                Dim filteredRows = (From r In dt.Rows.Cast(Of DataRow) Where r("op_elementname") = objId)
-                ' Only columns that exist and are not read-only are written.
-                If filteredRows.Count > 0 AndAlso dt.Columns.Contains(e.PropertyName) AndAlso Not dt.Columns(e.PropertyName).ReadOnly Then
-                    filteredRows(0)(e.PropertyName) = e.PropertyValue
+            Try
+                If dt.Columns.Contains("op_elementname") AndAlso e.PropertyValue IsNot Nothing Then
+                    Dim objId = e.ElementId
+                    Dim filteredRows = (From r In dt.Rows.Cast(Of DataRow) Where r("op_elementname") = objId)
+                    ' Only columns that exist and are not read-only are written.
+                    If filteredRows.Count > 0 AndAlso dt.Columns.Contains(e.PropertyName) AndAlso Not dt.Columns(e.PropertyName).ReadOnly Then
+                        filteredRows(0)(e.PropertyName) = e.PropertyValue
+                    End If
                 End If
-            End If
-            m_DataChanging = False
+            Finally
+                m_DataChanging = False
+            End Try
         End If
     End Sub
 
