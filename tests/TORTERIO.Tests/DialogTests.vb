@@ -177,6 +177,33 @@ Public Class DialogTests
     End Try
   End Sub
 
+  ''' <summary>The host forwards a change for a column the shown theme lacks; the user's next edit still reaches the host.</summary>
+  <Fact>
+  Public Sub ThemeReportPassesEditsOnAfterAFailedHostChange()
+    TestEnv.CreateDemoProject("ReportHost")
+    Dim main As FMainMDI = TestEnv.ShowMainWindow()
+    Try
+      Dim report As FMultiThemeReport = CType(TestEnv.CallPrivate(main, "OpenThemeReportForm", True), FMultiThemeReport)
+      Assert.True(report.ShowOnlySelected)
+      TestEnv.Pump(300)
+      Dim shown As New DataTable("Raum")
+      shown.Columns.Add("op_elementname")
+      shown.Rows.Add("G1")
+      Dim changed As DataTable = shown.Clone()
+      changed.Columns.Add("Notiz")
+      changed.Rows.Add("G1", "neu")
+      report.DataSource = shown
+      Assert.ThrowsAny(Of Exception)(Sub() report.OnThemeReportValueChanged(main, New ThemeReportValueChangedEventArgs("Notiz", {changed.Rows(0)})))
+      Dim raised As Integer = 0
+      AddHandler report.ThemeReportValueChanged, Sub(s, e) raised += 1
+      Ctl(Of DataVisualizer)(report, "dvReport").MainGrid.Rows(0).Cells("op_elementname").Value = "G2"
+      TestEnv.Pump(300)
+      Assert.Equal(1, raised)
+    Finally
+      TestEnv.CloseMain(main)
+    End Try
+  End Sub
+
   ''' <summary>Job 39: classes nothing in the program opens, each opened by a caller and its main action run.</summary>
   <Fact>
   Public Sub ClassesOfferedToCallersOpenAndRunTheirMainAction()
