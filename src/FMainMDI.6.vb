@@ -338,8 +338,9 @@ Partial Public Class FMainMDI
 
 #Region "Darstellungserkennungsmanager"
     Private Sub tsbPlanDarstellung_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPlanDarstellung.Click
-        Dim FPlanDarst As New FPlanDarstellung
-        FPlanDarst.ShowDialog(Me)
+        Using FPlanDarst As New FPlanDarstellung
+            FPlanDarst.ShowDialog(Me)
+        End Using
 
         PlanDarstellungsManager.RefreshToolBar(Nothing)
     End Sub
@@ -348,8 +349,9 @@ Partial Public Class FMainMDI
 
 #Region "DWF Layer Settings"
     Private Sub tsbLayerSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuLayerSettings.Click
-        Dim FLayerSettings As New FLayerSettings(DWFLayerDocWnd.DWFLayerListCollection)
-        FLayerSettings.ShowDialog(Me)
+        Using FLayerSettings As New FLayerSettings(DWFLayerDocWnd.DWFLayerListCollection)
+            FLayerSettings.ShowDialog(Me)
+        End Using
 
         LayerSettingsManager.RefreshToolBar()
         LayerSettingsManager.ApplyLayerSettings(False)
@@ -455,16 +457,17 @@ Partial Public Class FMainMDI
 #Region "mnuAnsicht"
 
     Private Sub tsbAdmin_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAdmin.Click
-        Dim fLogin As New FLoginForm
-        ' Cancelling the login shows no message. Only a confirmed but unauthenticated login
-        ' reports an error.
-        If fLogin.ShowDialog() = DialogResult.OK Then
-            If fLogin.Authenticated Then
-                MakeAdmin()
-            Else
-                LogHandler.ShowError(GetType(FMainMDI), CStr(TORTERIO.Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$tsbAdmin_Click")), CStr(TORTERIO.Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$tsbAdmin_Click_TITLE")), Nothing)
+        Using fLogin As New FLoginForm
+            ' Cancelling the login shows no message. Only a confirmed but unauthenticated login
+            ' reports an error.
+            If fLogin.ShowDialog() = DialogResult.OK Then
+                If fLogin.Authenticated Then
+                    MakeAdmin()
+                Else
+                    LogHandler.ShowError(GetType(FMainMDI), CStr(TORTERIO.Localization.ResourceManager.Instance.GetResource("TORTERIO.FMainMDI.MessageTextError$tsbAdmin_Click")), CStr(TORTERIO.Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$tsbAdmin_Click_TITLE")), Nothing)
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     ''' <summary>
