@@ -216,7 +216,17 @@ Public Class DialogTests
         Dim themes = Ctl(Of ComboBox)(rep, "cmbThemes")
         themes.SelectedIndex = themes.FindStringExact("Raum")
         TestEnv.Pump(300)
-        Assert.Equal(2, Ctl(Of DataGridView)(rep, "dgTheme").Rows.Count)
+        Dim grid = Ctl(Of DataGridView)(rep, "dgTheme")
+        Assert.Equal(2, grid.Rows.Count)
+        ' Filter "equal" from a right-click on another cell than the selected one, then on an empty cell.
+        For Each col In {"Nummer", "Flaeche"}
+          grid.ClearSelection()
+          grid.Rows(0).Cells("Flaeche").Selected = True
+          TestEnv.CallPrivate(rep, "dgTheme_CellContextMenuStripNeeded", grid, New DataGridViewCellContextMenuStripNeededEventArgs(grid.Columns(col).Index, 1))
+          TestEnv.CallPrivate(rep, "cmnuFilter_ItemClicked", Nothing, New ToolStripItemClickedEventArgs(Ctl(Of ToolStripItem)(rep, "tsbSelectFilter")))
+          Assert.Equal({"1.02"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Nummer").Value)))
+          TestEnv.CallPrivate(rep, "cmnuFilter_ItemClicked", Nothing, New ToolStripItemClickedEventArgs(Ctl(Of ToolStripItem)(rep, "tsbRemoveFilter")))
+        Next
       End Using
 
       Using wiz As New FRepWiz
