@@ -165,7 +165,7 @@ Partial Public Class ViewerDoc
                         If ifcStyle.ColorOverride.HasValue AndAlso styleEntLabel IsNot Nothing Then
                             Dim c = ifcStyle.ColorOverride.Value
 
-                            Return New Xbim.Ifc.XbimColour("xxx", c.R, c.G, c.B, c.A)
+                            Return New Xbim.Ifc.XbimColour("xxx", c.R / 255.0F, c.G / 255.0F, c.B / 255.0F, c.A / 255.0F)
 
                         End If
 
@@ -190,7 +190,7 @@ Partial Public Class ViewerDoc
 
                     ' The fourth argument, 0.6, is the alpha, so overridden elements draw partly
                     ' see-through. IfcEntityId.Value throws if the stored style has no id.
-                    Return New Xbim.Ifc.XbimColour(ifcStyle.Color.R, ifcStyle.Color.G, ifcStyle.Color.B, 0.6F, 0F, 0F, 0F, 0F, 0F) With {.Name = ifcStyle.IfcEntityId.Value.ToString}
+                    Return New Xbim.Ifc.XbimColour(ifcStyle.Color.R / 255.0F, ifcStyle.Color.G / 255.0F, ifcStyle.Color.B / 255.0F, 0.6F, 0F, 0F, 0F, 0F, 0F) With {.Name = ifcStyle.IfcEntityId.Value.ToString}
                 End If
 
             End If
