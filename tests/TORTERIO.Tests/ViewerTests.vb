@@ -203,6 +203,18 @@ Public Class ViewerTests
                End Sub)
   End Sub
 
+  ''' <summary>A plain number typed into the scale box, without "1:", zooms to that scale.</summary>
+  <Fact>
+  Public Sub APlainNumberInTheScaleBoxSetsThatScale()
+    WithViewer(Sub(main, viewer)
+                 Dim target As Double = Math.Round(Doc().DisplayScale * 2)
+                 CType(TestEnv.Member(viewer, "tscDisplayScale"), ToolStripComboBox).Text = CStr(target)
+                 TestEnv.CallPrivate(viewer, "tscDisplayScale_LostFocus", viewer, EventArgs.Empty)
+                 TestEnv.Pump(300)
+                 Assert.InRange(Doc().DisplayScale, target * 0.95, target * 1.05)
+               End Sub)
+  End Sub
+
   Private Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
   Private Declare Function XDefaultRootWindow Lib "libX11.so.6" (d As IntPtr) As IntPtr
   Private Declare Function XCreateSimpleWindow Lib "libX11.so.6" (d As IntPtr, parent As IntPtr, x As Integer, y As Integer, w As UInteger, h As UInteger, bw As UInteger, border As IntPtr, bg As IntPtr) As IntPtr
