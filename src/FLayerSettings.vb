@@ -150,6 +150,7 @@ Public Class FLayerSettings
                 LogHandler.ShowError(GetType(FLayerSettings), Localization.ResourceManager.Instance.GetResource("TORTERIO.FLayerSettings.MessageTextError$cmdNew_Click"), Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$cmdNew_Click_TITLE"), Nothing)
             End If
         End If
+        dlg.Dispose()
     End Sub
     Private Sub cmdEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEdit.Click
         Try
@@ -157,6 +158,7 @@ Public Class FLayerSettings
             ' choose from. The list is refreshed whatever the dialog result.
             Dim dlg As New FLayerSettingEdit(Me.m_DWFLayerList, CType(lstLayerSettings.SelectedItems(0).Tag, LayerSetting), LayerSettingsManager.LayerSettingGroupsNoneSystem.Values.ToList)
             dlg.ShowDialog(Me)
+            dlg.Dispose()
             RefreshLayerSettingsList()
 
         Catch ex As Exception
@@ -386,12 +388,14 @@ Public Class FLayerSettings
                 LogHandler.ShowError(GetType(FLayerSettings), Localization.ResourceManager.Instance.GetResource("TORTERIO.FLayerSettings.MessageTextError$cmdGroupnew_Click"), Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$cmdGroupnew_Click_TITLE"), Nothing)
             End If
         End If
+        dlg.Dispose()
     End Sub
 
     Private Sub cmdGroupEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGroupEdit.Click
         Try
             Dim dlg As New FLayerSettingGroupEdit(CType(lstGroups.SelectedItems(0).Tag, LayerSettingGroup))
             dlg.ShowDialog(Me)
+            dlg.Dispose()
             RefreshGroupList()
             ' Setting rows show their group in a column, so they are refreshed after a group edit
             ' too.

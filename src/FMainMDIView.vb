@@ -176,8 +176,10 @@ Partial Public Class FMainMDI
           ' A selection from the dialog takes precedence, and any "-project" switch is then
           ' ignored.
           ProjectDocWnd.InitializeProjects(dlg.SelectedProject)
+          dlg.Dispose()
           Return True
         End If
+        dlg.Dispose()
       End If
 
       If pCmdLineArgs.ContainsKey("-project") Then

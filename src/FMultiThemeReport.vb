@@ -740,6 +740,7 @@ Public Class FMultiThemeReport
                 Dim sdv As DataVisualizer.SerializeableDataVisualizer = CType(frmSchema.SelectedDataRow("SDV"), DataVisualizer.SerializeableDataVisualizer)
                 FMultiThemeReportSaving.FMultiThemeReportSaving.LoadSchema(Me.dvReport, Me.cmbTables, sdv)
             End If
+            frmSchema.Dispose()
         Catch ex As Exception
             LogHandler.ShowError(GetType(FMultiThemeReport), "Fehler beim Laden des Schemas.", ex)
         End Try

@@ -395,6 +395,7 @@ Public Class FileLinksDoc
                         lList.Remove(lItemName)
                         lList.Add(lFTermin.Termin, lFTermin.Termin.Name)
                     End If
+                    lFTermin.Dispose()
                 Else
                     MsgBox("Fehler beim Editieren des Termins (Zusatzinformationen nicht vorhanden)!", MsgBoxStyle.Critical, "Fehler...")
 
@@ -430,6 +431,7 @@ Public Class FileLinksDoc
                     lList.Remove(lItemName)
                     lList.Add(lFTermin.Termin, lFTermin.Termin.Name)
                 End If
+                lFTermin.Dispose()
             End If
         Catch ex As Exception
         End Try

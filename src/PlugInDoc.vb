@@ -444,6 +444,7 @@ Public Class PlugInDoc
         Else
             selectedFiles.Clear()
         End If
+        form.Dispose()
     End Sub
 
     Private Sub OnRequestApplicationExit(sender As Object, ByRef e As FormClosingEventArgs)

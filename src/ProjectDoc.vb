@@ -730,6 +730,7 @@ Public Class ProjectDoc : Inherits DockContent
 
                         End If
                     End If
+                    frm.Dispose()
                 End If
             Catch ex As Exception
                 LogHandler.ShowError(GetType(ProjectDoc), Localization.ResourceManager.Instance.GetResource("TORTERIO.ProjectDoc.MessageTextError$cmnuProjectTree_ItemClicked_9"), Localization.ResourceManager.Instance.GetResource("TORTERIO.Common.MessageTextError$ERROR_TITLE"), ex)
