@@ -142,7 +142,7 @@ Partial Class FileLinksDoc
         Me.imgDocuments.Images.SetKeyName(9, "txt")
         Me.imgDocuments.Images.SetKeyName(10, "log")
         Me.imgDocuments.Images.SetKeyName(11, "rtf")
-        Me.imgDocuments.Images.SetKeyName(12, "xls")
+        Me.imgDocuments.Images.SetKeyName(12, "xlsx")
         Me.imgDocuments.Images.SetKeyName(13, "zip")
         Me.imgDocuments.Images.SetKeyName(14, "DirOpen")
         Me.imgDocuments.Images.SetKeyName(15, "DirClosed")
