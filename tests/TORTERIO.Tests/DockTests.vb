@@ -325,6 +325,30 @@ Public Class DockTests
              End Sub)
   End Sub
 
+  ''' <summary>Twenty profile backups in the folder: a save removes the oldest ones, not the newest backup of a profile whose name sorts first.</summary>
+  <Fact>
+  Public Sub ASaveRemovesTheOldestProfileBackupsWhateverProfileTheyBelongTo()
+    WithMain("Dock", Sub(main, dir)
+               Menu(main, "mnuProfilesDoc")
+               Dim doc As ProfilesDoc = CType(TestEnv.Member(main, "ProfilesDocWnd"), ProfilesDoc)
+               Dim name = "P" & Guid.NewGuid().ToString("N").Substring(0, 6)
+               Enter(name)
+               CType(TestEnv.Member(doc, "cmdNew"), Button).PerformClick()
+               Dim folder = Path.Combine(PlugInManager.AppDataPath, "Profile")
+               Dim old = Enumerable.Range(10, 20).Select(Function(i) Path.Combine(folder, "z.profile.bak_20000101000000" & i)).ToList()
+               Dim newest = Path.Combine(folder, "0.profile.bak_2099010100000000")
+               For Each f In old.Concat({newest})
+                 IO.File.WriteAllText(f, "")
+               Next
+               doc.SaveProfileFunc(name.ToLower())
+               Assert.True(IO.File.Exists(newest))
+               Assert.False(IO.File.Exists(old(0)))
+               For Each f In old.Concat({newest}).Where(AddressOf IO.File.Exists)
+                 IO.File.Delete(f)
+               Next
+             End Sub)
+  End Sub
+
   ''' <summary>The layer window shows the plan's layers from the start; a layer copied under a chosen parent takes copies of its objects.</summary>
   <Fact>
   Public Sub TheLayerWindowShowsThePlansLayersAndCopiesALayerWithItsObjects()
