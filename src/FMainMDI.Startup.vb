@@ -223,17 +223,17 @@ Partial Public Class FMainMDI
 
     Try
       preLogInitstring.Add("Init Windows user: " & Now.ToString("yyyy.MM.dd HH:mm:ss"))
-      Dim PerVerWin7 As New Version(6, 3)
+      Dim PerVerWin81 As New Version(6, 3)
 
       ' DPI awareness is set here, before visual styles and any window exist. Below version 6.3
       ' the default path calls nothing, and the -dpiaware path falls back to SetProcessDPIAware.
       If Not xpenableDPIAware Then
         'Default
-        If Environment.OSVersion.Version >= PerVerWin7 Then
+        If Environment.OSVersion.Version >= PerVerWin81 Then
           Win32API.DPIAware.SetProcessDpiAwareness(Win32API.DPIAware.PROCESS_DPI_AWARENESS.Process_DPI_Unaware)
         End If
       Else
-        If Environment.OSVersion.Version >= PerVerWin7 Then
+        If Environment.OSVersion.Version >= PerVerWin81 Then
           Win32API.DPIAware.SetProcessDpiAwareness(Win32API.DPIAware.PROCESS_DPI_AWARENESS.Process_System_DPI_Aware)
         Else
           Win32API.DPIAware.SetProcessDPIAware()

@@ -331,8 +331,8 @@ Public Class FMultiThemeReport
                 ' 0.01 avoids dividing by zero at 0%. For example, 30 s at 25% gives 30 / 25.01 ×
                 ' 100 ≈ 120 s in total, so 90 s remain and 00:01:30 is shown. Only the hour,
                 ' minute and second parts are shown, so whole days are dropped.
-                Dim estofs = (dur.TotalSeconds / (m_Provider.CurrentProgress + 0.01)) * 100
-                Dim estimation = New TimeSpan(0, 0, CInt(estofs))
+                Dim estimatedSeconds = (dur.TotalSeconds / (m_Provider.CurrentProgress + 0.01)) * 100
+                Dim estimation = New TimeSpan(0, 0, CInt(estimatedSeconds))
                 estimation = estimation - dur
                 lblStatus.Text = Format(m_Provider.CurrentProgress, "N1") + "% (" + Path.GetFileNameWithoutExtension(m_Provider.CurrentFile) + ")"
                 lblInfo2.Text = "Restzeit (geschätzt): " + Format(New Date(1, 1, 1, estimation.Hours, estimation.Minutes, estimation.Seconds), "HH:mm:ss")

@@ -24,7 +24,7 @@ Public Class PlanDarstellungsManager
 
   Private Shared m_ToolStrip As ToolStrip = Nothing
 
-  Private Shared m_NondeKey As Guid = New Guid("0259CCFB-5110-421D-A9A1-5727283EB3BF")
+  Private Shared m_NoneKey As Guid = New Guid("0259CCFB-5110-421D-A9A1-5727283EB3BF")
   Private Shared m_ClearKey As Guid = New Guid("57FFB927-9376-4C65-A978-215E203E5B04")
 
   Public Shared Property GroupLvl As Integer
@@ -164,10 +164,10 @@ Public Class PlanDarstellungsManager
   ''' </summary>
   Private Shared Function GetNoneDarstellung(Optional useCurrentDarstellung As Boolean = False) As PlanDarstellung
 
-    Dim None As PlanDarstellung = New PlanDarstellung(m_NondeKey)
+    Dim None As PlanDarstellung = New PlanDarstellung(m_NoneKey)
     If useCurrentDarstellung = True Then
       None = GetCurrentPlanDarstellung()
-      None.Key = m_NondeKey
+      None.Key = m_NoneKey
     End If
     None.IsSystem = True
     None.Name = "None"
@@ -313,7 +313,7 @@ Public Class PlanDarstellungsManager
 
 
       ' The None entry comes first, all others by Sort.
-      Dim sortedDarstellungen = m_PlanDarstellungen.OrderBy(Function(x) x.Key <> m_NondeKey).ThenBy(Function(x) x.Value.Sort).ToDictionary(Function(x) x.Key, Function(x) x.Value)
+      Dim sortedDarstellungen = m_PlanDarstellungen.OrderBy(Function(x) x.Key <> m_NoneKey).ThenBy(Function(x) x.Value.Sort).ToDictionary(Function(x) x.Key, Function(x) x.Value)
 
       For Each item As PlanDarstellung In sortedDarstellungen.Values
         If item IsNot Nothing Then
@@ -414,7 +414,7 @@ Public Class PlanDarstellungsManager
 
       ' A Nothing preset makes this comparison Nothing, which If treats as False, so it takes the
       ' None branch and only clears the data highlight.
-      If darstellung?.Key <> m_NondeKey Then
+      If darstellung?.Key <> m_NoneKey Then
         ' Only written when there are entries, so otherwise the earlier session value stays. With
         ' several entries sharing a first key component, the first one wins.
         If darstellung?.SymbolRepresentations?.Count > 0 Then
@@ -518,11 +518,11 @@ Public Class PlanDarstellungsManager
 
       Dim ndarstellung As PlanDarstellung = Nothing
 
-      If Not PlanDarstellungen.ContainsKey(m_NondeKey) Then
+      If Not PlanDarstellungen.ContainsKey(m_NoneKey) Then
         ndarstellung = GetNoneDarstellung()
         PlanDarstellungen.Add(ndarstellung.Key, ndarstellung)
       Else
-        ndarstellung = PlanDarstellungen(m_NondeKey)
+        ndarstellung = PlanDarstellungen(m_NoneKey)
       End If
 
       RefreshToolBar(ndarstellung)

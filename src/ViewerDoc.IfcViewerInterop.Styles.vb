@@ -92,13 +92,13 @@ Partial Public Class ViewerDoc
 
                 ' This styled item has no Item set. It only carries the style inside the
                 ' material's styled representation.
-                Dim firstStyleItemtry As IIfcStyledItem = model.Instances.[New](styleItemType.Type)
+                Dim styledItem As IIfcStyledItem = model.Instances.[New](styleItemType.Type)
 
-                styledRepresentation.Items.Add(firstStyleItemtry)
+                styledRepresentation.Items.Add(styledItem)
 
-                firstStyleItemtry.Styles.Add(IfcStyleAss)
+                styledItem.Styles.Add(IfcStyleAss)
 
-                Dim relPrope As IIfcRelDefinesByProperties = model.Instances.[New](relDefinesByPropertyType.Type)
+                Dim relDefinesByProperties As IIfcRelDefinesByProperties = model.Instances.[New](relDefinesByPropertyType.Type)
                 Dim materialLayer As IIfcMaterialLayer = model.Instances.[New](materialLayerType.Type)
                 materialLayer.Material = IfcMAterial
                 ' The layer thickness of 1 is only there so the layer can be referenced by the
@@ -113,19 +113,19 @@ Partial Public Class ViewerDoc
                 propertyRefMat.Name = "MaterialLayerPropTest"
                 propertySet.HasProperties.Add(propertyRef)
                 propertySet.HasProperties.Add(propertyRefMat)
-                relPrope.RelatedObjects.Add(IFCElement)
-                relPrope.RelatingPropertyDefinition = propertySet
+                relDefinesByProperties.RelatedObjects.Add(IFCElement)
+                relDefinesByProperties.RelatingPropertyDefinition = propertySet
 
 
                 ' An existing styled item on the representation item is reused and its styles
                 ' replaced. A second styled item is added only when none exists.
                 If firstStyleItem Is Nothing Then
-                    Dim firstStyleItemtry2 As IIfcStyledItem = model.Instances.[New](styleItemType.Type)
+                    Dim firstRepStyledItem As IIfcStyledItem = model.Instances.[New](styleItemType.Type)
 
-                    firstStyleItemtry2.Item = firstRep
+                    firstRepStyledItem.Item = firstRep
 
 
-                    firstStyleItemtry2.Styles.Add(IfcStyleAss)
+                    firstRepStyledItem.Styles.Add(IfcStyleAss)
 
                 Else
                     ' Clearing first leaves the red assignment as the only style on that item.

@@ -524,11 +524,11 @@ Partial Public Class ViewerDoc
                         ' No distance limit is passed, so any camera in the plan can be chosen.
                         ' Its Z comes from the containing room, or 0 when there is none.
                         Dim camera As TORTERIOGraphObjects.ISHGBase = getClosestCamera(base)
-                        Dim rum As TORTERIOIfc.TORTERIOIfcElement = GetContainingIFCRoom(base)
+                        Dim room As TORTERIOIfc.TORTERIOIfcElement = GetContainingIFCRoom(base)
 
                         If camera IsNot Nothing Then
                             camPosition = camera
-                            camPosition.Z = If(rum IsNot Nothing, IFCRoomZPos(rum, 1.8), 0)
+                            camPosition.Z = If(room IsNot Nothing, IFCRoomZPos(room, 1.8), 0)
                         End If
 
                     End If
@@ -536,9 +536,9 @@ Partial Public Class ViewerDoc
                     ' When the plan object is itself a camera, only its Z is adjusted, and only
                     ' when a containing room is found.
                     If base.GewerkID = 1001 Then
-                        Dim rum As TORTERIOIfc.TORTERIOIfcElement = GetContainingIFCRoom(base)
-                        If rum IsNot Nothing Then
-                            camPosition.Z = IFCRoomZPos(rum, 1.8)
+                        Dim room As TORTERIOIfc.TORTERIOIfcElement = GetContainingIFCRoom(base)
+                        If room IsNot Nothing Then
+                            camPosition.Z = IFCRoomZPos(room, 1.8)
                         End If
                     End If
 
