@@ -25,8 +25,7 @@ Public Class DBLayerThemeReport
         temp = New MemoryStream(buffer)
 
         ' GDI+ reads from the stream for the bitmap's whole life, so temp is left open here.
-        Dim Bitmap As Bitmap = New Bitmap(temp)
-        Return Bitmap
+        Return New Bitmap(temp)
     End Function
     ''' <summary>
     ''' Wandelt das Bitmap in einen Buffer

@@ -205,14 +205,14 @@ Partial Public Class FMainMDI
 
                 ' Publishes the open state to other sessions. OnPrintWindowClosed sets it back to
                 ' 0.
-                SessionService.Set("ELDATIAView_Main", "ELDATIAView_Print_WindowOpen", CInt(1))
+                SessionService.Set("ELDATIAView_Main", "ELDATIAView_Print_WindowOpen", 1)
 
                 ' Attached once per dialog instance, so a reopened dialog does not get a second
                 ' handler.
                 AddHandler m_DlgSimplePrint.FormClosed, AddressOf OnPrintWindowClosed
             Else
                 m_DlgSimplePrint.Show()
-                SessionService.Set("ELDATIAView_Main", "ELDATIAView_Print_WindowOpen", CInt(1))
+                SessionService.Set("ELDATIAView_Main", "ELDATIAView_Print_WindowOpen", 1)
             End If
 
         Catch ex As Exception
@@ -234,7 +234,7 @@ Partial Public Class FMainMDI
     End Sub
 
     Private Sub OnPrintWindowClosed(sender As Object, e As FormClosedEventArgs)
-        SessionService.Set("ELDATIAView_Main", "ELDATIAView_Print_WindowOpen", CInt(0))
+        SessionService.Set("ELDATIAView_Main", "ELDATIAView_Print_WindowOpen", 0)
     End Sub
 #End Region
 

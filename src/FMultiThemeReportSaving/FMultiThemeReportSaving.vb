@@ -41,8 +41,7 @@ Namespace FMultiThemeReportSaving
             ' Bitmap constructor throw.
             Using layoutImage As Bitmap = New Bitmap(visualizer.Width, visualizer.Height)
                 visualizer.DrawToBitmap(layoutImage, New Rectangle(0, 0, visualizer.Width, visualizer.Height))
-                Dim schemaNr As Integer = DBLayerThemeReport.InsertSchema(ds, userid, "Themenbericht", jsonschema, layoutName, layoutImage, isTemp, True)
-                Return schemaNr
+                Return DBLayerThemeReport.InsertSchema(ds, userid, "Themenbericht", jsonschema, layoutName, layoutImage, isTemp, True)
             End Using
         End Function
 
