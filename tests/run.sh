@@ -13,4 +13,7 @@ rm -rf "$out/plugins" && cp -r src/bin/Debug/plugins "$out/plugins"
 export XDG_CONFIG_HOME=$(mktemp -d)
 # My.Settings (user.config) goes to XDG_DATA_HOME under Mono: keep it per run as well.
 export XDG_DATA_HOME=$XDG_CONFIG_HOME
+# Mono's file dialogs open in the desktop folder and refuse to save where it is missing.
+mkdir "$XDG_CONFIG_HOME/Desktop"
+echo "XDG_DESKTOP_DIR=\"$XDG_CONFIG_HOME/Desktop\"" > "$XDG_CONFIG_HOME/user-dirs.dirs"
 timeout 1800 xvfb-run -a mono --debug "$out/xunit.console.exe" "$out/TORTERIO.Tests.dll" -noshadow -parallel none "$@"
