@@ -12,7 +12,7 @@ Public Class DialogTests
     Return CType(XMLDoc.CurrentXMLDoc.GraphDoc.LayerManager.GetLayer(name), TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer).Frozen
   End Function
 
-  ''' <summary>admin login, Datei > Layer settings: new, edit (engine layer), switch off, save; read back, applied, toggled from the viewer's toolbar.</summary>
+  ''' <summary>Admin login, Datei > Layer settings: new, edit (engine layer), switch off, save; read back, applied, toggled from the viewer's toolbar.</summary>
   <Fact>
   Public Sub LayerSettingCreatedEditedSwitchedSavedThenReadBackAndApplied()
     TestEnv.CreateDemoProject("Layers")
@@ -74,7 +74,7 @@ Public Class DialogTests
     End Try
   End Sub
 
-  ''' <summary>one icon given to two layer settings; deleting it from one leaves the other's icon drawable.</summary>
+  ''' <summary>One icon given to two layer settings; deleting it from one leaves the other's icon drawable.</summary>
   <Fact>
   Public Sub SharedLayerSettingIconStaysWhenDeletedFromOneSetting()
     TestEnv.CreateDemoProject("LayerIcon")
@@ -98,7 +98,7 @@ Public Class DialogTests
     End Try
   End Sub
 
-  ''' <summary>the view's state captured into a plan display, changed, then the display applied again from the viewer's split button.</summary>
+  ''' <summary>The view's state captured into a plan display, changed, then the display applied again from the viewer's split button.</summary>
   <Fact>
   Public Sub PlanDisplayCapturedFromTheViewIsAppliedAgainFromTheSplitButton()
     TestEnv.CreateDemoProject("PlanView")
@@ -134,7 +134,7 @@ Public Class DialogTests
     End Try
   End Sub
 
-  ''' <summary>theme report over both plans (FThemeReportFiles), hide empty columns, go to an element of the other plan.</summary>
+  ''' <summary>Theme report over both plans (FThemeReportFiles), hide empty columns, go to an element of the other plan.</summary>
   <Fact>
   Public Sub ThemeReportOverTwoPlansHidesEmptyColumnsAndGoesToElement()
     Dim dir As String = TestEnv.CreateDemoProject("Report")
@@ -204,7 +204,7 @@ Public Class DialogTests
     End Try
   End Sub
 
-  ''' <summary>classes nothing in the program opens, each opened by a caller and its main action run.</summary>
+  ''' <summary>Classes nothing in the program opens, each opened by a caller and its main action run.</summary>
   <Fact>
   Public Sub ClassesOfferedToCallersOpenAndRunTheirMainAction()
     Dim dir As String = TestEnv.CreateDemoProject("Callers")

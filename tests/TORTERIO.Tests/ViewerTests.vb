@@ -102,7 +102,7 @@ Public Class ViewerTests
                End Sub)
   End Sub
 
-  ''' <summary>resting the mouse on an element's outline shows its theme fields that have a value as the quick info.</summary>
+  ''' <summary>Resting the mouse on an element's outline shows its theme fields that have a value as the quick info.</summary>
   <Fact>
   Public Sub HoveringAnElementShowsItsThemeValuesAsQuickInfo()
     WithViewer(Sub(main, viewer)
@@ -145,7 +145,7 @@ Public Class ViewerTests
                End Sub)
   End Sub
 
-  ''' <summary>the viewer's print button opens the print window (session flag set), the paper chosen in its printer panel reaches the print document, closing clears the flag.</summary>
+  ''' <summary>The viewer's print button opens the print window (session flag set), the paper chosen in its printer panel reaches the print document, closing clears the flag.</summary>
   <Fact>
   Public Sub PrintButtonOpensThePrintWindowWhosePaperReachesTheDocument()
     WithViewer(Sub(main, viewer)
