@@ -168,18 +168,17 @@ Partial Public Class FMainMDI
       XMLStructure.XMLProject.LoadProjects(Path.Combine(PlugInManager.AppDataPath, "Projects\Projects.xml"))
 
       If pCmdLineArgs.ContainsKey("-showprojects") Then
-        Dim dlg = New FProjectSelector()
+        Using dlg = New FProjectSelector()
 
-        ' The cursor is reset so the modal selector does not show a wait cursor.
-        Me.Cursor = Cursors.Default
-        If dlg.ShowDialog(Me) = DialogResult.OK Then
-          ' A selection from the dialog takes precedence, and any "-project" switch is then
-          ' ignored.
-          ProjectDocWnd.InitializeProjects(dlg.SelectedProject)
-          dlg.Dispose()
-          Return True
-        End If
-        dlg.Dispose()
+          ' The cursor is reset so the modal selector does not show a wait cursor.
+          Me.Cursor = Cursors.Default
+          If dlg.ShowDialog(Me) = DialogResult.OK Then
+            ' A selection from the dialog takes precedence, and any "-project" switch is then
+            ' ignored.
+            ProjectDocWnd.InitializeProjects(dlg.SelectedProject)
+            Return True
+          End If
+        End Using
       End If
 
       If pCmdLineArgs.ContainsKey("-project") Then

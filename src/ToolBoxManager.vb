@@ -41,13 +41,7 @@ Public Class ToolBoxManager
                         Dim ts As ToolStrip = CType(c, ToolStrip)
                         ' Names must be unique across the whole form; a duplicate makes Add throw.
                         t.Add(ts.Name, ts)
-                        Dim nr As DataRow = dtTools.NewRow
-                        nr("Name") = ts.Name
-                        nr("LocX") = ts.Location.X
-                        nr("LocY") = ts.Location.Y
-                        nr("Visible") = ts.Visible
-                        nr("Parent") = c.Parent.Name
-                        dtTools.Rows.Add(nr)
+                        AddToolRow(ts)
                     End If
                 End If
             End If
@@ -63,6 +57,17 @@ Public Class ToolBoxManager
 
         Return t
     End Function
+
+    ''' <summary>One row of dtTools: the toolstrip's name, place, visibility and parent.</summary>
+    Private Sub AddToolRow(ByVal ts As ToolStrip)
+        Dim nr As DataRow = dtTools.NewRow
+        nr("Name") = ts.Name
+        nr("LocX") = ts.Location.X
+        nr("LocY") = ts.Location.Y
+        nr("Visible") = ts.Visible
+        nr("Parent") = ts.Parent.Name
+        dtTools.Rows.Add(nr)
+    End Sub
     ''' <summary>
     ''' Save the toolbar state
     ''' </summary>
@@ -73,14 +78,7 @@ Public Class ToolBoxManager
             dtTools.Rows.Clear()
             For Each ts As ToolStrip In ToolBoxes.Values
                 ' A toolstrip taken off its form has no place to save.
-                If ts.Parent Is Nothing Then Continue For
-                Dim tr As DataRow = dtTools.NewRow
-                tr("Name") = ts.Name
-                tr("LocX") = ts.Location.X
-                tr("LocY") = ts.Location.Y
-                tr("Visible") = ts.Visible
-                tr("Parent") = ts.Parent.Name
-                dtTools.Rows.Add(tr)
+                If ts.Parent IsNot Nothing Then AddToolRow(ts)
             Next
             dtHBtns.Columns.Clear()
             dtHBtns.Columns.Add("Name")
