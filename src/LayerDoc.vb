@@ -615,31 +615,31 @@ Public Class LayerDoc
                 Dim parent As TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer = layer.ParentLayer
 
                 Using frm As New FSelectParentLayer(parent, Me.m_Layers)
-                If frm.ShowDialog = DialogResult.OK Then
-                    parent = frm.ParentLayer
-                    If parent Is Nothing AndAlso Not layer.LayerManager Is Nothing AndAlso layer.LayerManager.AllLayers.ContainsKey("TORTERIO") Then
-                        parent = layer.LayerManager.AllLayers("TORTERIO")
-                    End If
-
-                    If Not parent Is Nothing Then
-                        Dim keys As List(Of TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer) = Me.CopyLayer(layer, parent, True)
-
-                        ' The theme swap covers the copied layer and every copied sublayer.
-                        If Not keys Is Nothing And chaThema Then
-                            Me.ChangeThema(keys)
+                    If frm.ShowDialog = DialogResult.OK Then
+                        parent = frm.ParentLayer
+                        If parent Is Nothing AndAlso Not layer.LayerManager Is Nothing AndAlso layer.LayerManager.AllLayers.ContainsKey("TORTERIO") Then
+                            parent = layer.LayerManager.AllLayers("TORTERIO")
                         End If
 
-                    Else
-                        Throw New Exception("Der Layer besitzt keinen übergeordneten Layer!")
+                        If Not parent Is Nothing Then
+                            Dim keys As List(Of TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer) = Me.CopyLayer(layer, parent, True)
+
+                            ' The theme swap covers the copied layer and every copied sublayer.
+                            If Not keys Is Nothing And chaThema Then
+                                Me.ChangeThema(keys)
+                            End If
+
+                        Else
+                            Throw New Exception("Der Layer besitzt keinen übergeordneten Layer!")
+                        End If
+
+                        If PlugInManager.Instance.ElementsDataProviders.ContainsKey("BaseObjectData") Then
+                            PlugInManager.Instance.ElementsDataProviders("BaseObjectData").PublishAll(XMLDoc.CurrentXMLDoc)
+                        End If
+
+
+                        Me.LoadLayers()
                     End If
-
-                    If PlugInManager.Instance.ElementsDataProviders.ContainsKey("BaseObjectData") Then
-                        PlugInManager.Instance.ElementsDataProviders("BaseObjectData").PublishAll(XMLDoc.CurrentXMLDoc)
-                    End If
-
-
-                    Me.LoadLayers()
-                End If
                 End Using
             End If
         Catch ex As Exception
@@ -668,19 +668,19 @@ Public Class LayerDoc
                 themas.Sort()
 
                 Using AFChangeThema As New FChangeThema(dic, themas)
-                If AFChangeThema.ShowDialog() = DialogResult.OK Then
-                    If Not AFChangeThema.ChangedLayers Is Nothing Then
-                        For Each item As KeyValuePair(Of TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer, Dictionary(Of String, String)) In AFChangeThema.ChangedLayers
-                            For Each titem As KeyValuePair(Of String, String) In item.Value
-                                Me.ChangeObjectThema(item.Key, titem.Key, titem.Value)
+                    If AFChangeThema.ShowDialog() = DialogResult.OK Then
+                        If Not AFChangeThema.ChangedLayers Is Nothing Then
+                            For Each item As KeyValuePair(Of TORTERIO2DEngine.TORTERIOLayers.TORTERIOLayer, Dictionary(Of String, String)) In AFChangeThema.ChangedLayers
+                                For Each titem As KeyValuePair(Of String, String) In item.Value
+                                    Me.ChangeObjectThema(item.Key, titem.Key, titem.Value)
+                                Next
                             Next
-                        Next
+                        End If
+
+                        ' The tree is reloaded only when the dialog returns OK.
+                        Me.LoadLayers()
+
                     End If
-
-                    ' The tree is reloaded only when the dialog returns OK.
-                    Me.LoadLayers()
-
-                End If
                 End Using
             End If
         Catch ex As Exception

@@ -416,14 +416,14 @@ Public Class ProfilesDoc
                     ' first is kept in the dictionary.
                     If Path.GetFileNameWithoutExtension(ProfFile).ToLower <> "ishstd" Then
                         Try
-                        Dim TmpProfile As UserProfile = LoadProfileFromFile(ProfFile)
-                        Dim newListViewItem As ListViewItem = lstProfilesNew.Items.Add(TmpProfile.Name)
-                        ' Das komplette Objekt als Tag eintragen
-                        newListViewItem.Tag = TmpProfile
-                        ' Als Bildindex wird das erste Profile-Bild verwendet
-                        newListViewItem.ImageIndex = 0
-                        'Tmp Profil dem Profile Dictioniary hinzufügen.
-                        If Not m_UserProfiles.ContainsKey(TmpProfile.Key) Then m_UserProfiles.Add(TmpProfile.Key, TmpProfile)
+                            Dim TmpProfile As UserProfile = LoadProfileFromFile(ProfFile)
+                            Dim newListViewItem As ListViewItem = lstProfilesNew.Items.Add(TmpProfile.Name)
+                            ' Das komplette Objekt als Tag eintragen
+                            newListViewItem.Tag = TmpProfile
+                            ' Als Bildindex wird das erste Profile-Bild verwendet
+                            newListViewItem.ImageIndex = 0
+                            'Tmp Profil dem Profile Dictioniary hinzufügen.
+                            If Not m_UserProfiles.ContainsKey(TmpProfile.Key) Then m_UserProfiles.Add(TmpProfile.Key, TmpProfile)
                         Catch ex As Exception
                             TORTERIO.LogHandler.LogError(GetType(ProfilesDoc), "Fehler beim Laden des Profils (" & ProfFile & ").", ex)
                         End Try
