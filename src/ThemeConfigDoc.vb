@@ -144,7 +144,7 @@ Public Class ThemeConfigDoc
             ofile.Filter = "Themendefinitionen|*.xml"
             ofile.CheckFileExists = True
             If (ofile.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso System.IO.File.Exists(ofile.FileName)) Then
-                Dim myFormatter As New System.Runtime.Serialization.Formatters.Soap.SoapFormatter
+                Dim myFormatter As New System.Runtime.Serialization.Formatters.Soap.SoapFormatter With {.Binder = New ThemeFileBinder}
                 Using myStream As New System.IO.FileStream(ofile.FileName, IO.FileMode.Open)
                     Dim thms As TORTERIOCollections.TORTERIOHashArrayList = myFormatter.Deserialize(myStream)
 
@@ -186,6 +186,23 @@ Public Class ThemeConfigDoc
             MsgBox("Fehler beim Löschen eines Themas!" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Löschen...")
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Lets an import create only the types that an export writes: the theme list, its themes and
+    ''' categories, their field tables (with the table's version), hashtables, arrays and strings.
+    ''' The file names each type, so any other type is refused before it is created.
+    ''' </summary>
+    Private Class ThemeFileBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Private Shared ReadOnly ThemeTypes As Type() = {GetType(TORTERIOCollections.TORTERIOHashArrayList), GetType(TORTERIOTheme), GetType(TORTERIOCategory), GetType(Hashtable), GetType(DataTable), GetType(Version), GetType(String), GetType(Object())}
+
+        Public Overrides Function BindToType(assemblyName As String, typeName As String) As Type
+            Dim t As Type = ThemeTypes.FirstOrDefault(Function(x) x.FullName = typeName)
+            If t Is Nothing Then Throw New System.Runtime.Serialization.SerializationException(typeName)
+            Return t
+        End Function
+    End Class
 #End Region
 
 

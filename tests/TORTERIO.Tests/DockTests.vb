@@ -395,8 +395,37 @@ Public Class DockTests
                CType(TestEnv.Member(doc, "cmdThemeImport"), Button).PerformClick()
                Assert.Equal(2, CType(XMLDoc.MainXMLDoc.Themes("Raum"), TORTERIOTheme).FieldTable.Rows.Count)
                Assert.Contains("Raum", list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+               ' A file that holds another type is refused before that type is created.
+               Dim other = Path.Combine(dir, "other.xml")
+               Using s As New FileStream(other, FileMode.Create)
+                 Call New Runtime.Serialization.Formatters.Soap.SoapFormatter().Serialize(s, New NotATheme())
+               End Using
+               WhenShown(Of Form)(Sub(f)
+                                    WhenShown(Of Form)(Sub(m) Press(m, "OK"))
+                                    Controls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = other
+                                    Press(f, "Open")
+                                  End Sub)
+               CType(TestEnv.Member(doc, "cmdThemeImport"), Button).PerformClick()
+               Assert.False(NotATheme.Created)
              End Sub)
   End Sub
+
+  ''' <summary>A serializable type that is no theme list; notes when a deserializer creates it.</summary>
+  <Serializable>
+  Public Class NotATheme
+    Implements Runtime.Serialization.ISerializable
+    Public Shared Created As Boolean
+
+    Public Sub New()
+    End Sub
+
+    Protected Sub New(info As Runtime.Serialization.SerializationInfo, context As Runtime.Serialization.StreamingContext)
+      Created = True
+    End Sub
+
+    Public Sub GetObjectData(info As Runtime.Serialization.SerializationInfo, context As Runtime.Serialization.StreamingContext) Implements Runtime.Serialization.ISerializable.GetObjectData
+    End Sub
+  End Class
 
   ''' <summary>A field added in a theme's fields editor (admin window) is saved with the plan's data.</summary>
   <Fact>
