@@ -119,7 +119,7 @@ Public Class FRepWiz
                 ' Setting the index raises SelectedIndexChanged right away, so the field list is
                 ' filled for "Alle Themen" before the theme names are added.
                 Me.cmbThemes.SelectedIndex = 0
-                For Each t As XMLStructure.TORTERIOTheme In XMLDocument.XMLDoc.MainXMLDoc.Themes
+                For Each t As XMLStructure.TORTERIOTheme In XMLDocument.XMLDoc.CurrentXMLDoc.Themes
                     Me.cmbThemes.Items.Add(t.ThemeName)
                 Next
                 'Objekte anzeigen

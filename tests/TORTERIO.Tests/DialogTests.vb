@@ -229,8 +229,13 @@ Public Class DialogTests
         Next
       End Using
 
+      ' The wizard lists the themes of the plan shown, also when the project's start plan has none.
+      Dim startPlan = XMLDoc.MainXMLDoc
+      XMLDoc.MainXMLDoc = New XMLDoc
       Using wiz As New FRepWiz
         wiz.Show()
+        XMLDoc.MainXMLDoc = startPlan
+        Assert.Contains("Raum", Ctl(Of ComboBox)(wiz, "cmbThemes").Items.Cast(Of String))
         Ctl(Of CheckBox)(wiz, "chkAutoDir").Checked = True
         Ctl(Of Button)(wiz, "cmdDotIt").PerformClick()
         Assert.True(wiz.DoReport)
