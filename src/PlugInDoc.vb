@@ -154,7 +154,7 @@ Public Class PlugInDoc
         ' not written back.
         If pDropEvent Then Exit Sub
 
-        PlugInCont = CType(trvPlugIns.SelectedNode.Tag, PlugInContainer)
+        PlugInCont = CType(trvPlugIns.SelectedNode?.Tag, PlugInContainer)
 
         If PlugInCont Is Nothing Then Exit Sub
 
@@ -485,7 +485,7 @@ Public Class PlugInDoc
 
     Private Sub trvPlugIns_KeyDown(sender As Object, e As KeyEventArgs) Handles trvPlugIns.KeyDown
         If e.KeyData = Keys.Enter Then
-            If (trvPlugIns.SelectedNode.Tag IsNot Nothing) Then
+            If (trvPlugIns.SelectedNode?.Tag IsNot Nothing) Then
                 OpenPlugIn(DirectCast(trvPlugIns.SelectedNode.Tag, PlugInContainer))
             End If
         End If
@@ -516,7 +516,7 @@ Public Class PlugInDoc
         ' A matching node is cloned with its whole subtree. A non-matching node is kept only as
         ' the parent of matching descendants.
         If node.Text.IndexOf(filter, StringComparison.OrdinalIgnoreCase) >= 0 Then
-            filteredNode = CType(node.Clone(), TreeNode)
+            Return CType(node.Clone(), TreeNode)
         End If
 
         For Each childNode As TreeNode In node.Nodes

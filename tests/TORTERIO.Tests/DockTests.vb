@@ -258,6 +258,15 @@ Public Class DockTests
                  tree.SelectedNode = Nothing
                  tree.SelectedNode = node
                  Assert.True(check.Checked)
+                 ' A new filter rebuilds the tree without a selection; the checkbox then changes no setting.
+                 Dim marked As String = Settings.ss_PlugInStartUp
+                 search.Text = "FM"
+                 check.Checked = False
+                 Assert.Equal(marked, Settings.ss_PlugInStartUp)
+                 ' A matching folder keeps its plug-ins once.
+                 Dim folder As New TreeNode("Tools")
+                 folder.Nodes.Add("FMS Baum")
+                 Assert.Equal(1, CType(TestEnv.CallPrivate(doc, "FilterNode", folder, ""), TreeNode).Nodes.Count)
                  TestEnv.CallPrivate(doc, "trvPlugIns_NodeMouseDoubleClick", tree, New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 2, 0, 0))
                  TestEnv.Pump(300)
                  Assert.True(doc.PManager.LoadedPlugIns.ContainsKey("FMS Baum"))
