@@ -148,8 +148,8 @@ Partial Public Class ViewerDoc
             ' Reason 2 clips the buffer to the rectangle the viewer reports, widened by 3.
             ' Otherwise the clip is the whole control from (1,1).
             If e.nReason = 2 Then
-                Dim DrawPage As New RectangleF(pRect.Left, pRect.Bottom, pRect.Right + 3 - pRect.Left, pRect.Top + 3)
-                Dim usedRegion As New Region(New RectangleF(DrawPage.Left, DrawPage.Bottom, DrawPage.Right + 3 - DrawPage.Left, DrawPage.Top + 3))
+                Dim DrawPage As New RectangleF(pRect.Left, pRect.Bottom, pRect.Right + 3 - pRect.Left, pRect.Top + 3 - pRect.Bottom)
+                Dim usedRegion As New Region(DrawPage)
                 pBufGfx.Graphics.Clip = usedRegion
             ElseIf Not pBufGfx Is Nothing Then
                 Dim DrawPage As New Region(New RectangleF(1, 1, dwfMain.Width, dwfMain.Height))

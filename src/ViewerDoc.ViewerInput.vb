@@ -21,7 +21,7 @@ Partial Public Class ViewerDoc
         ' counts as handled. Only the branch with no selectable hit hands the event back to the
         ' viewer.
         e.pHandled.state = True
-        If XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc Is Nothing Then Exit Sub
+        If XMLDocument.XMLDoc.CurrentXMLDoc?.GraphDoc Is Nothing Then Exit Sub
 
         'VORSICHT 
         'wenn RotatedDrawing=TRUE dann muss hier die Koordinate zurück gerechnet werden
@@ -63,7 +63,7 @@ Partial Public Class ViewerDoc
         Dim GElements As ArrayList = XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.GetGraphElementsByPoint(dwfClickPoint, Me.dwfMain.CreateGraphics, False, False, True, -1)
         ' Entries are keyed by layer draw order, and only the first hit per draw order is kept.
         ' Values enumerate in ascending key order, so the loop below opens the menu for the hit
-        ' with the lowest draw order and then exits.
+        ' with the lowest draw order that has a data node, and then exits.
         Dim NodesByZOrder As New SortedDictionary(Of Integer, TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase)
         If GElements Is Nothing Then Exit Sub
         For Each ge As TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase In GElements
@@ -81,6 +81,7 @@ Partial Public Class ViewerDoc
 
             For Each e1 As TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase In NodesByZOrder.Values
                 Dim g1 As TORTERIOGraphNode = e1.AttachedObjects
+                If g1 Is Nothing Then Continue For
                 g1.GElement = e1
                 ' The menu is placed at the raw viewer coordinates, not at the rotated click
                 ' point.
@@ -175,7 +176,7 @@ Partial Public Class ViewerDoc
 
     Private Sub dwfMain_OnKeyDown(ByVal sender As System.Object, ByVal e As AxExpressViewerDll.IAdViewerEvents_OnKeyDownEvent) Handles dwfMain.OnKeyDown
 
-        Dim CurrentDoc As TORTERIO2DEngine.TORTERIODocuments.ISHGDocument = XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc
+        Dim CurrentDoc As TORTERIO2DEngine.TORTERIODocuments.ISHGDocument = XMLDocument.XMLDoc.CurrentXMLDoc?.GraphDoc
         ' Auto-repeated key-downs are ignored. pKeyDown is set at the end of this handler and
         ' cleared only in OnKeyUp.
         If pKeyDown Then Exit Sub
@@ -207,7 +208,7 @@ Partial Public Class ViewerDoc
 
             Case 68 ' D 
                 Select Case True
-                    Case CurrentDoc.CMDActive AndAlso CurrentDoc.CMDLast = TORTERIODocuments.ISHGDocument.DrawCommands.GripPointMove
+                    Case CurrentDoc IsNot Nothing AndAlso CurrentDoc.CMDActive AndAlso CurrentDoc.CMDLast = TORTERIODocuments.ISHGDocument.DrawCommands.GripPointMove
                         ' The grip point is read before Abort so the same grip point is handed to
                         ' Rotate.
                         Dim gp As ISHGGripPoint = CurrentDoc.SelectedGripPoint
@@ -236,7 +237,7 @@ Partial Public Class ViewerDoc
                 pDeselectMode = True
 
             Case 17  'STRG
-                If Not XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc Is Nothing Then
+                If Not XMLDocument.XMLDoc.CurrentXMLDoc?.GraphDoc Is Nothing Then
 
                     ' Ctrl flips SelectionMode between 0 and 1 on key-down, and OnKeyUp flips it
                     ' back, so the other mode holds only while Ctrl is held. Both handlers must
@@ -279,7 +280,7 @@ Partial Public Class ViewerDoc
                 pDeselectMode = False
 
             Case 17  'STRG
-                If Not XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc Is Nothing Then
+                If Not XMLDocument.XMLDoc.CurrentXMLDoc?.GraphDoc Is Nothing Then
 
                     If XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.SelectionMode = 0 Then
                         XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.SelectionMode = 1
@@ -294,6 +295,7 @@ Partial Public Class ViewerDoc
 
     Private Sub dwfMain_OnLButtonDblClick(ByVal sender As System.Object, ByVal e As AxExpressViewerDll.IAdViewerEvents_OnLButtonDblClickEvent) Handles dwfMain.OnLButtonDblClick
 
+        If XMLDocument.XMLDoc.CurrentXMLDoc?.GraphDoc Is Nothing Then Exit Sub
         With XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc
 
             'Graphnode transformieren wegen Rotation

@@ -62,6 +62,10 @@ Public Class ViewerTests
                  Dim ctrl = TestEnv.Member(viewer, "dwfMain")
                  ctrl.GetType().GetMethod("Control_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {ctrl, New KeyEventArgs(Keys.Escape)})
                  Assert.Equal(0, Doc().SelectedObjects.Count)
+                 ' A right-click on an element that has no data node opens no menu for it.
+                 CType(Doc().GraphObjects("G1"), TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase).AttachedObjects = Nothing
+                 Dim p = Doc().TransformPoint(New TORTERIOPoint(70, 50))
+                 Mouse(viewer, "OnMouseDown", p.X, p.Y, MouseButtons.Right)
                End Sub)
   End Sub
 
