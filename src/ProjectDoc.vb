@@ -126,7 +126,7 @@ Public Class ProjectDoc : Inherits DockContent
                 ' The combos are synced under pDropEvent so that setting their text does not
                 ' reload anything.
                 pDropEvent = True
-                cmbProjects.Text = XMLProject.ActiveProject.Name
+                cmbProjects.Text = XMLProject.ActiveProject?.Name
                 cmbProjGroups.Text = XMLProject.ActiveProjectGroup
                 pDropEvent = False
 
@@ -278,6 +278,10 @@ Public Class ProjectDoc : Inherits DockContent
 
                             e.Node.Checked = False
                             XMLProject.ActiveProjectGroup = ActGroup
+                            ' FillProjectCombo reads the group from the combo, so it shows the
+                            ' previous group first.
+                            pDropEvent = True
+                            cmbProjGroups.Text = ActGroup
                             FillProjectCombo(False)
                         Catch ex As Exception
 
@@ -696,7 +700,7 @@ Public Class ProjectDoc : Inherits DockContent
             XMLProject.SaveProjects(Path.Combine(PlugInManager.AppDataPath, "Projects\Projects.xml"))
         ElseIf sDevice = mnuReload.Name Then 'Neu laden
             ' Reload applies only to project nodes. Group nodes are ignored.
-            If trvProjects.SelectedNode.Parent IsNot Nothing Then '------------------neu Laden-- für Projekt (inkl Projektgruppe..)---------------------------------
+            If trvProjects.SelectedNode?.Parent IsNot Nothing Then '------------------neu Laden-- für Projekt (inkl Projektgruppe..)---------------------------------
                 LoadProject(trvProjects.SelectedNode.Name)
             End If
         ElseIf sDevice = mnuCopy.Name Then 'Projekt Kopieren

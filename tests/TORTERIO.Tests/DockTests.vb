@@ -48,16 +48,30 @@ Public Class DockTests
   <Fact>
   Public Sub AProjectSwitchLoadsItsStartPlanAndTheExplorerShowsItsFolder()
     Dim dirs = WriteProjects()
+    ' No project is flagged active, so the window starts without a plan, as a new process would.
+    Dim file = Path.Combine(PlugInManager.AppDataPath, "Projects", "Projects.xml")
+    Dim list = XDocument.Load(file)
+    list.Root.Element("Project").SetAttributeValue("Active", "False")
+    list.Save(file)
+    XMLDoc.CurrentXMLDoc = Nothing
     Dim main As FMainMDI = TestEnv.ShowMainWindow()
     Try
       Dim doc As ProjectDoc = CType(TestEnv.Member(main, "ProjectDocWnd"), ProjectDoc)
       Dim viewer As ViewerDoc = CType(TestEnv.Member(main, "ViewerDocWnd"), ViewerDoc)
-      Menu(main, "mnuExplorerDoc")
+      ' Right-click, double-click and keys in the graphics window do nothing without a plan.
+      TestEnv.Mouse(viewer, "OnMouseDown", 10, 10, MouseButtons.Right)
+      TestEnv.Mouse(viewer, "OnMouseDoubleClick", 10, 10)
+      For Each key In {Keys.D, Keys.ControlKey}
+        For Each name In {"OnKeyDown", "OnKeyUp"}
+          GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(TestEnv.Member(viewer, "dwfMain"), {New KeyEventArgs(key)})
+        Next
+      Next
       Dim projects = CType(TestEnv.Member(doc, "cmbProjects"), ComboBox)
       projects.SelectedIndex = projects.Items.IndexOf("Beta")
       TestEnv.Pump(1500)
       Assert.Equal("Beta", XMLProject.ActiveProject.Name)
       Assert.Equal(Path.Combine(dirs(1), "second.dwf"), viewer.DWFPath)
+      Menu(main, "mnuExplorerDoc")
       Dim tree = CType(TestEnv.Member(TestEnv.Member(main, "ProjectFileTreeDocWnd"), "trvDirTree"), AsyncTreeView)
       Assert.Equal(dirs(1), tree.BaseDir)
       ' A group chosen in the group combo loads its first project (Mono raises no TextChanged for it).
@@ -66,6 +80,20 @@ Public Class DockTests
       TestEnv.Pump(1500)
       Assert.Equal("Gamma", XMLProject.ActiveProject.Name)
       Assert.Equal(Path.Combine(dirs(2), "demo.dwf"), viewer.DWFPath)
+      Assert.Equal(dirs(2), tree.BaseDir)
+      ' A project of another group whose plan is missing fails to load, and the previous group stays.
+      IO.File.Delete(Path.Combine(dirs(0), "demo.dwf"))
+      Dim projectTree = CType(TestEnv.Member(doc, "trvProjects"), TreeView)
+      Dim alpha = projectTree.Nodes("Tests").Nodes("Alpha")
+      alpha.Checked = True
+      WhenShown(Of Form)(Sub(f)
+                           WhenShown(Of Form)(Sub(m) Press(m, "OK"))
+                           Press(f, "Yes")
+                         End Sub)
+      TestEnv.CallPrivate(doc, "trvProjects_NodeMouseClick", projectTree, New TreeNodeMouseClickEventArgs(alpha, MouseButtons.Left, 1, 0, 0))
+      Assert.Equal("G2", XMLProject.ActiveProjectGroup)
+      Assert.Equal("G2", groups.Text)
+      Assert.Equal("Gamma", projects.Text)
     Finally
       CloseMain(main)
     End Try
@@ -113,6 +141,9 @@ Public Class DockTests
       tree.SelectedNode = tree.Nodes("Tests").Nodes("Beta")
       WhenShown(Of Form)(Sub(f) Press(f, "Yes"))
       menuClick("mnuDeleteProject")
+      ' Reload with no node selected does nothing.
+      tree.SelectedNode = Nothing
+      menuClick("mnuReload")
       menuClick("mnuSaveProjects")
       Dim saved = XDocument.Load(Path.Combine(PlugInManager.AppDataPath, "Projects", "Projects.xml")).Root
       Assert.Contains("Neu", saved.Elements("Group").Select(Function(g) CStr(g.Attribute("Name"))))
