@@ -10,9 +10,10 @@ Imports WeifenLuo.WinFormsUI.Docking
 ''' <summary>The dock windows as the main window creates and joins them.</summary>
 Public Class DockTests
 
-  ''' <summary>Answers an input box (or a file dialog's name box) with text.</summary>
-  Private Shared Sub Enter(text As String, Optional button As String = Nothing)
+  ''' <summary>Answers an input box (or a file dialog's name box) with text, then, if given, the message that follows with answer.</summary>
+  Private Shared Sub Enter(text As String, Optional button As String = Nothing, Optional answer As String = Nothing)
     WhenShown(Of Form)(Sub(f)
+                If answer IsNot Nothing Then WhenShown(Of Form)(Sub(m) Press(m, answer))
                 Dim box As Control = If(CType(Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown), Control),
                                         Controls(f).OfType(Of TextBox)().First(Function(t) Not t.Multiline))
                 box.Text = text
@@ -440,11 +441,7 @@ Public Class DockTests
                Using s As New FileStream(other, FileMode.Create)
                  Call New Runtime.Serialization.Formatters.Soap.SoapFormatter().Serialize(s, New NotATheme())
                End Using
-               WhenShown(Of Form)(Sub(f)
-                                    WhenShown(Of Form)(Sub(m) Press(m, "OK"))
-                                    Controls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = other
-                                    Press(f, "Open")
-                                  End Sub)
+               Enter(other, "Open", "OK")
                CType(TestEnv.Member(doc, "cmdThemeImport"), Button).PerformClick()
                Assert.False(NotATheme.Created)
              End Sub)
